@@ -1,0 +1,4 @@
+Imports DuplicateCleaner
+Namespace Global.Comparers
+
+End Namespace

@@ -1,0 +1,578 @@
+Imports BrightIdeasSoftware
+
+Partial Public NotInheritable Class MainForm
+    Inherits System.Windows.Forms.Form
+
+#Region "Main Window and ListView Controls and GroupBox"
+    Private Sub ApplyCellFormatting(ByVal e As Object, ByVal t As FormatCellEventArgs)
+        Try
+            Dim item As MediaEntry = CType(t.Model, MediaEntry)
+            If item.filename IsNot Nothing Then
+                ' Highlighting
+                If item.IsChecked Then t.SubItem.Font = AppSettings.BoldFont
+                ' Column Tag 1 gets the seed and zip styling. A checked seed adds Bold to
+                ' BoldFont's style, and an unchecked seed replaces the cell's style with Bold
+                ' alone.
+                If CInt(t.Column.Tag) = 1 Then
+                    If item.isseed Then
+                        If item.IsChecked Then
+                            t.SubItem.Font = New Font(AppSettings.BoldFont, AppSettings.BoldFont.Style Or FontStyle.Bold)
+                        Else
+                            t.SubItem.Font = New Font(t.SubItem.Font, FontStyle.Bold)
+                        End If
+                    End If
+                    If item.isZip Then
+                        t.SubItem.ForeColor = Color.DarkBlue
+                    End If
+                End If
+                If SearchText <> String.Empty Then
+                    If FindTB.searchcolumns.Contains(t.Column.AspectName) Then
+                        ' Highlighting is a case-insensitive ordinal substring match. It applies
+                        ' only to columns listed in searchcolumns.
+                        If t.CellValue.ToString.IndexOf(SearchText, StringComparison.OrdinalIgnoreCase) >= 0 Then
+                            t.SubItem.BackColor = Color.Yellow
+                        End If
+                    End If
+                End If
+            End If
+        Catch ex As Exception
+            MsgBox(StringDecoder.Decode(-151136206) & ex.Message)
+        End Try
+    End Sub
+    Private Sub HandleBeforeSorting(ByVal sender As Object, ByVal e As BeforeSortingEventArgs)
+        Try
+            ' Saves the selection before the sort. It is restored by the matching call with False
+            ' in HandleAfterSorting.
+            CatalogCommands.SaveOrRestoreSelection(True)
+            Dim vlist1 = CType(GetVirtualListViewSlot1.VirtualListDataSource, FileListSource)
+            If vlist1.NeedsRefresh Then
+                vlist1.NeedsRefresh = False
+                ' A pending refresh replaces this sort with a reload. The flag is cleared first so
+                ' the next sort request is not cancelled as well.
+                e.Canceled = True
+                BeginLoad(False, False, False, False)
+            End If
+            vlist1 = Nothing
+        Catch
+        End Try
+    End Sub
+    Private Sub HandleAfterSorting(ByVal sender As Object, ByVal e As AfterSortingEventArgs)
+        Try
+            If GetVirtualListViewSlot1.SelectedItems IsNot Nothing Then CatalogCommands.SaveOrRestoreSelection(False)
+        Catch
+        End Try
+    End Sub
+
+    Private Sub HandleFilterToggle(ByVal sender As Object, ByVal e As EventArgs)
+        If AutoRefresh Then
+            ' Without grouping, the view checkbox decides SortByColumn before the reload.
+            If Not GroupingEnabled Then CType(GetVirtualListViewSlot1.VirtualListDataSource, FileListSource).SortByColumn = chk_view.Checked
+            BeginLoad(True, False, False, False)
+        End If
+    End Sub
+
+    Private Sub SuppressMouseEvent(ByVal sender As Object, ByVal e As MouseEventArgs)
+        ' The cast fails for any other argument type, so attach this only to events that raise
+        ' HandledMouseEventArgs.
+        CType(e, HandledMouseEventArgs).Handled = True
+    End Sub
+    Private Sub RefreshAndFocusList(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        SaveSelectedIndex()
+        GetVirtualListViewSlot1.Focus()
+    End Sub
+    Public Sub SaveSelectedIndex()
+        Try
+            If GetComboBoxSlot1.Enabled And AutoRefresh Then
+                Dim vlist1 = CType(GetVirtualListViewSlot1.VirtualListDataSource, FileListSource)
+                vlist1.NeedsRefresh = False
+                ' The combo index becomes the current level's DateFilter. The work is skipped
+                ' while the combo is disabled or the list is not loaded.
+                vlist1.DateFilter(vlist1.SortLevel) = GetComboBoxSlot1.SelectedIndex
+                vlist1 = Nothing
+                BeginLoad(False, False, False, False)
+            End If
+        Catch ex As Exception
+            MsgBox(StringDecoder.Decode(-151136228) & ex.Message)
+        End Try
+    End Sub
+
+    Private Sub HandleSelectionSaved(ByVal sender As Object, ByVal e As EventArgs)
+        SaveSelectedIndex()
+    End Sub
+
+    Private Sub UpdateSelectionCountLabel(ByVal sender As Object, ByVal e As EventArgs)
+        Dim dlg = GetVirtualListViewSlot1.SelectedIndices.Count
+        If dlg > 0 Then
+            ProgressLabel.Text = AppSettings.Translate(278, CStr(dlg), String.Empty)
+            ProgressLabel.Visible = True
+        Else
+            ProgressLabel.Visible = False
+        End If
+    End Sub
+    Private Sub RenameFileOnEdit(ByVal sender As Object, ByVal e As CellEditEventArgs)
+        Try
+            Dim item As String = e.NewValue.ToString()
+            If GetVirtualListViewSlot1.FocusedItem Is Nothing Then
+                e.Cancel = True
+            ElseIf item = GetVirtualListViewSlot1.FocusedItem.Text Then
+                e.Cancel = True
+            End If
+
+            ' Any earlier cancel carries through here. An empty name, an unchanged name, no
+            ' focused item, or any column other than filename all reject the edit.
+            If item = String.Empty Or e.Cancel = True Or e.Column.AspectName <> "filename" Then
+                e.Cancel = True
+            Else
+                Dim oldname, newname As String
+                ' The paths come from the first selected entry. folder_name is joined to the name
+                ' with no separator, so it must already end with one.
+                Dim itemf = CType(GetVirtualListViewSlot1.SelectedObjects.Item(0), MediaEntry)
+                oldname = itemf.folder_name & itemf.filename
+                newname = itemf.folder_name & item
+                Try
+                    Try
+                        Dim ioo As New IO.FileInfo(oldname)
+                        ioo.MoveTo(newname)
+                    Catch ex As Exception
+                        ' When FileInfo.MoveTo throws, the shell MoveFileW call is tried with the
+                        ' same prefix added to both paths. The first exception's message is
+                        ' rethrown only if that fallback also fails, and the outer catch then
+                        ' cancels the edit.
+                        If Not ShellFileOps.MoveFileW(StringDecoder.Decode(-151143747) & oldname, StringDecoder.Decode(-151143747) & newname) Then
+                            Throw New Exception(ex.Message)
+                        End If
+                    End Try
+                    ' The stored name is updated only after the file on disk has been renamed. A
+                    ' failed move jumps to the catch, so the list never shows a name that is not
+                    ' on disk.
+                    CType(GetVirtualListViewSlot1.VirtualListDataSource, FileListSource).SetDescription(itemf.Id, item)
+                Catch ex As Exception
+                    MsgBox(StringDecoder.Decode(-151136028) & ex.Message)
+                    e.Cancel = True
+                End Try
+            End If
+        Catch ex As Exception
+            MsgBox(StringDecoder.Decode(-151136028) & ex.Message)
+        End Try
+    End Sub
+    Private Sub HandleListKeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+        ' Enter alone opens the file and Ctrl+Alt+Enter opens its folder. Enter with only one of
+        ' Ctrl or Alt does neither.
+        If e.KeyCode = Keys.Enter And Not (e.Control Or e.Alt) Then
+            e.SuppressKeyPress = True
+            Start_File()
+        End If
+        If e.KeyCode = Keys.Enter And e.Control And e.Alt Then
+            e.SuppressKeyPress = True
+            Open_File_Folder()
+        End If
+        If e.KeyCode = Keys.A And e.Control Then
+            e.SuppressKeyPress = True
+            Dim vlist1 = CType(GetVirtualListViewSlot1.VirtualListDataSource, FileListSource)
+            If Not vlist1.IsFullyLoaded Then
+                ' When not every row is loaded, rows 0 to RowCount are requested before SelectAll.
+                ' The grouping provider is used instead when groups are on. This lets the
+                ' selection reach rows that were never displayed.
+                vlist1.NextLimit = -1
+                If GroupingEnabled Then
+                    CType(GetVirtualListViewSlot1.GroupingStrategy, VirtualGroupProvider).CacheHint(0, 0, 0, vlist1.RowCount)
+                Else
+                    vlist1.PrepareCache(0, vlist1.RowCount)
+                End If
+            End If
+            GetVirtualListViewSlot1.SelectAll()
+        End If
+        ' Delete without Shift or Ctrl toggles the check of the single selected row. When zero or
+        ' several rows are selected, SelectedItem is Nothing and the flags are updated in bulk.
+        If e.KeyCode = Keys.Delete And Not (e.Shift Or e.Control) Then
+            e.SuppressKeyPress = True
+            If GetVirtualListViewSlot1.SelectedItem IsNot Nothing Then
+                GetVirtualListViewSlot1.SelectedItem.Checked = Not GetVirtualListViewSlot1.SelectedItem.Checked
+            Else
+                CatalogCommands.UpdateSelectedFlags(True, False)
+            End If
+        End If
+        ' Ctrl+N is left unhandled when the search box is hidden.
+        If e.Control And e.KeyCode = Keys.N Then
+            If FindTB.Visible Then
+                e.SuppressKeyPress = True
+                FindTB.FindTB_Click(False)
+            End If
+        End If
+        ' With Scroll Lock on, Up and Down scroll the view by one row without moving the
+        ' selection. The top index is never taken below 0.
+        If Control.IsKeyLocked(Keys.Scroll) Then
+            If e.KeyCode = Keys.Down Then
+                e.SuppressKeyPress = True
+                GetVirtualListViewSlot1.TopItemIndex += 1
+            End If
+            If e.KeyCode = Keys.Up Then
+                e.SuppressKeyPress = True
+                If GetVirtualListViewSlot1.TopItemIndex > 0 Then GetVirtualListViewSlot1.TopItemIndex -= 1
+            End If
+        End If
+        If e.Control And e.KeyCode = Keys.F Then
+            e.SuppressKeyPress = True
+            ShowSearchBox()
+        End If
+    End Sub
+
+    Private Sub HandleMenuKeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+        ' While a cell is being edited, nothing here runs, so _menuPending stays set until a later
+        ' key or click.
+        If GetVirtualListViewSlot1.IsCellEditing Then 'cant alternate between controls while editing cell.
+        Else
+            ' In VB, And binds tighter than Or, so this reads as Apps, or Shift+F10, and only
+            ' while AutoRefresh is set.
+            If (e.KeyCode = Keys.Apps Or e.Shift And e.KeyCode = Keys.F10) AndAlso AutoRefresh Then
+                load_LVcbo()
+                lvcm.Show(GetVirtualListViewSlot1, 0, 0)
+            End If
+            ' _menuPending is set by MarkMenuPending. Whichever comes first, the next key or
+            ' mouse-down, clears it and runs Alt_KeyUp once.
+            If _menuPending Then
+                _menuPending = False
+                Alt_KeyUp()
+                ResumePreviewIfPlaying()
+            End If
+        End If
+    End Sub
+
+    Private Sub MarkMenuPending(sender As Object, e As System.EventArgs)
+        _menuPending = True
+    End Sub
+    Private Sub HandleMouseDownMenu(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+        If _menuPending Then
+            _menuPending = False
+            Alt_KeyUp()
+            ResumePreviewIfPlaying()
+        End If
+    End Sub
+    Private Sub ShowSearchBox()
+        ' The first call shows the box owned by this form. Later calls just bring it forward. In
+        ' both cases the text is selected so typing replaces it.
+        If Not FindTB.Visible Then
+            FindTB.Show(Me)
+            FindTB.lvibox.Focus()
+            FindTB.lvibox.SelectAll()
+        Else
+            FindTB.Focus()
+            FindTB.lvibox.Focus()
+            FindTB.lvibox.SelectAll()
+        End If
+    End Sub
+
+#End Region
+
+#Region "Mouse Right-Click Group by Options"
+    Private Sub ToggleFilterFromMenu(sender As Object, e As EventArgs)
+        Try
+            ' A missing focused item throws here, and the error is shown by the catch.
+            Dim gname = "gname" & AppUtils.GetExtension(GetVirtualListViewSlot1.FocusedItem.Text)
+            If gname <> String.Empty Then
+                Dim vlist1 = CType(GetVirtualListViewSlot1.VirtualListDataSource, FileListSource)
+                ' Choosing the active extension again clears it. Tag and keyword filters are
+                ' cleared in either case.
+                If gname = vlist1.TextFilter(vlist1.SortLevel) Then
+                    vlist1.TextFilter(vlist1.SortLevel) = String.Empty
+                Else
+                    vlist1.TextFilter(vlist1.SortLevel) = gname
+                End If
+                vlist1.TagFilter(vlist1.SortLevel) = String.Empty
+                vlist1.KeywordFilter(vlist1.SortLevel) = String.Empty
+                RefreshFilterLabel()
+                vlist1 = Nothing
+                SaveSelectedIndex()
+            End If
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+    End Sub
+
+    Private Sub OnSearchResetClicked(sender As Object, e As EventArgs)
+        ResetFilters()
+    End Sub
+    Public Sub ResetFilters()
+        Try
+            If AutoRefresh Then
+                Dim vlist1 = CType(GetVirtualListViewSlot1.VirtualListDataSource, FileListSource)
+                ' Every filter is indexed by SortLevel, so a reset affects only the current
+                ' level's filters.
+                vlist1.TextFilter(vlist1.SortLevel) = String.Empty
+                vlist1.NameFilter(vlist1.SortLevel) = String.Empty
+                vlist1.RatingFilter(vlist1.SortLevel) = 0
+                vlist1.RangeFilter(vlist1.SortLevel) = String.Empty
+                vlist1.TagFilter(vlist1.SortLevel) = String.Empty
+                vlist1.KeywordFilter(vlist1.SortLevel) = String.Empty
+                vlist1 = Nothing
+            End If
+            For Each child In GetAboutMenu.DropDownItems.OfType(Of ToolStripMenuItem)()
+                ' The item tagged "x0x0x" is the only one left checked after a reset.
+                If CStr(child.Tag) = "x0x0x" Then
+                    child.Checked = True
+                Else
+                    child.Checked = False
+                End If
+            Next
+            RefreshFilterLabel()
+            SaveSelectedIndex()
+        Catch ex As Exception
+            MsgBox(StringDecoder.Decode(-151136052) & ex.Message)
+        End Try
+    End Sub
+    Private Sub ToggleSeedFilter(sender As Object, e As EventArgs)
+        Dim item As MediaEntry = CType(GetVirtualListViewSlot1.SelectedObject, MediaEntry)
+        If item IsNot Nothing Then
+            Dim vlist1 = CType(GetVirtualListViewSlot1.VirtualListDataSource, FileListSource)
+            ' RatingFilter stores the row's GroupIndex, and 0 means off. Turning it on clears the
+            ' folder filter, but turning it off leaves NameFilter as it is.
+            If vlist1.RatingFilter(vlist1.SortLevel) = 0 Then
+                vlist1.RatingFilter(vlist1.SortLevel) = item.GroupIndex
+                vlist1.NameFilter(vlist1.SortLevel) = String.Empty
+            Else
+                vlist1.RatingFilter(vlist1.SortLevel) = 0
+            End If
+            RefreshFilterLabel()
+            vlist1 = Nothing
+            SaveSelectedIndex()
+        End If
+    End Sub
+    Private Sub OpenFolderFilter(ByVal sender As Object, ByVal e As EventArgs)
+        Dim item As MediaEntry = CType(GetVirtualListViewSlot1.SelectedObject, MediaEntry)
+        If item IsNot Nothing Then
+            ToggleFolderFilter(item.folder_name)
+        End If
+    End Sub
+    Private Sub ClearFilters(ByVal sender As Object, ByVal e As EventArgs)
+        ResetFilters()
+    End Sub
+    Private Sub ToggleFolderFilter(e As String)
+        Try
+            If e <> String.Empty Then
+                Dim vlist1 = CType(GetVirtualListViewSlot1.VirtualListDataSource, FileListSource)
+                If e = vlist1.NameFilter(vlist1.SortLevel) Then
+                    vlist1.NameFilter(vlist1.SortLevel) = String.Empty
+                Else
+                    vlist1.NameFilter(vlist1.SortLevel) = e
+                End If
+                RefreshFilterLabel()
+                vlist1 = Nothing
+                SaveSelectedIndex()
+            End If
+        Catch
+            MsgBox(StringDecoder.Decode(-151136083))
+        End Try
+    End Sub
+    Public Sub RefreshFilterLabel()
+        Try
+            If AutoRefresh Then
+                Dim vlist1 = CType(GetVirtualListViewSlot1.VirtualListDataSource, FileListSource)
+                ' KeywordFilter and DateFilter are not tested here. The keyword only counts
+                ' together with TagFilter, and the date filter is shown by the combo below.
+                If vlist1.NameFilter(vlist1.SortLevel) = String.Empty And vlist1.TextFilter(vlist1.SortLevel) = String.Empty And vlist1.RatingFilter(vlist1.SortLevel) < 1 And vlist1.TagFilter(vlist1.SortLevel) = String.Empty And vlist1.RangeFilter(vlist1.SortLevel) = String.Empty Then
+                    GetLabelSlot2.Text = AppSettings.Translate(368, String.Empty, String.Empty)
+                    GetButtonSlot5.Visible = False
+                Else
+                    Dim filterText As String = String.Empty
+                    If vlist1.TextFilter(vlist1.SortLevel) <> String.Empty Then
+                        filterText = filterText & AppSettings.Translate(59, String.Empty, String.Empty) & StringDecoder.Decode(-151136075) & vlist1.TextFilter(vlist1.SortLevel)
+                    End If
+                    If vlist1.RatingFilter(vlist1.SortLevel) > 0 Then
+                        If filterText <> String.Empty Then
+                            filterText &= StringDecoder.Decode(-151136116)
+                        End If
+                        filterText = filterText & AppSettings.Translate(61, String.Empty, String.Empty) & StringDecoder.Decode(-151136075) & CStr(vlist1.RatingFilter(vlist1.SortLevel))
+                    End If
+                    If vlist1.NameFilter(vlist1.SortLevel) <> String.Empty Then
+                        If filterText <> String.Empty Then
+                            filterText &= StringDecoder.Decode(-151136116)
+                        End If
+                        filterText &= AppSettings.Translate(56, String.Empty, String.Empty)
+                    End If
+                    If vlist1.TagFilter(vlist1.SortLevel) <> String.Empty Then
+                        Dim presetIndex As Integer = -1
+                        If filterText <> String.Empty Then
+                            filterText &= StringDecoder.Decode(-151136116)
+                        End If
+                        ' The loop has no exit, so the last preset matching both tag and keyword
+                        ' wins. FilterPresetKeywords and FilterPresetNames must be at least as
+                        ' long as FilterPresetTags.
+                        For i As Integer = 0 To AppSettings.FilterPresetTags.Length - 1
+                            If vlist1.TagFilter(vlist1.SortLevel) = AppSettings.FilterPresetTags(i) And vlist1.KeywordFilter(vlist1.SortLevel) = AppSettings.FilterPresetKeywords(i) Then
+                                presetIndex = i
+                            End If
+                        Next
+                        If presetIndex > -1 Then
+                            filterText = filterText & StringDecoder.Decode(-151136121) & AppSettings.FilterPresetNames(presetIndex) & StringDecoder.Decode(-151136097)
+                        Else
+                            filterText = filterText & StringDecoder.Decode(-151136121) & AppSettings.Translate(483, String.Empty, String.Empty) & StringDecoder.Decode(-151136097)
+                        End If
+                    End If
+                    If vlist1.RangeFilter(vlist1.SortLevel) <> String.Empty Then
+                        If filterText <> String.Empty Then
+                            filterText &= StringDecoder.Decode(-151136116)
+                        End If
+                        ' RangeFilter holds "start|end" as two integers, for example "10|20" gives
+                        ' 10 and 20. A malformed value throws into the empty Catch before the
+                        ' label is assigned.
+                        Dim parts As String() = vlist1.RangeFilter(vlist1.SortLevel).Split("|"c)
+                        Dim rangeStart As Integer = CInt(parts(0))
+                        Dim rangeEnd As Integer = CInt(parts(1))
+                        filterText &= DescribeRange(rangeStart, rangeEnd)
+                    End If
+                    GetLabelSlot2.Text = filterText
+                    GetButtonSlot5.Visible = True
+                    ' Keeps the clear button 8 pixels to the right of the label's current width.
+                    GetButtonSlot5.Left = GetLabelSlot2.Left + GetLabelSlot2.Width + 8
+                End If
+                GetComboBoxSlot1.SelectedIndex = vlist1.DateFilter(vlist1.SortLevel)
+                vlist1 = Nothing
+            Else
+                GetLabelSlot2.Text = AppSettings.Translate(368, String.Empty, String.Empty)
+                GetButtonSlot5.Visible = False
+            End If
+        Catch
+        End Try
+    End Sub
+    Private Sub ApplyRowFormatting(ByVal sender As Object, ByVal e As FormatRowEventArgs)
+        Try
+            Dim node = CType(e.Model, FileTreeHelper.FileNode)
+            Select Case node.Kind
+                Case 1
+                    e.Item.Font = New Font(GetTreeListViewSlot1.Font, FontStyle.Bold)
+                Case 2
+                    e.Item.Font = New Font(GetTreeListViewSlot1.Font, FontStyle.Italic)
+                    ' An empty node is greyed before the checked state is tested, so a checked
+                    ' node with no files still shows grey.
+                    If node.FileCount = 0 Then
+                        e.Item.ForeColor = Color.DarkGray
+                    ElseIf node.Checked Then
+                        e.Item.Font = AppSettings.BoldFont
+                        e.Item.ForeColor = Color.DarkRed
+                    Else
+                        e.Item.ForeColor = Color.Gray
+                    End If
+                Case Else
+                    If node.FileCount = 0 Then
+                        e.Item.ForeColor = Color.DarkGray
+                    ElseIf node.IsProtected Then
+                        e.Item.ForeColor = Color.DimGray
+                    ElseIf node.Checked Then
+                        e.Item.Font = AppSettings.BoldFont
+                        e.Item.ForeColor = Color.IndianRed
+                    End If
+            End Select
+            ' A checked node keeps its style and adds Italic. An unchecked node is set to Italic
+            ' alone, which drops the Bold given to Kind 1.
+            If node.Order > -1 Then
+                If node.Checked Then
+                    e.Item.Font = New Font(e.Item.Font, e.Item.Font.Style Or FontStyle.Italic)
+                Else
+                    e.Item.Font = New Font(e.Item.Font, FontStyle.Italic)
+                End If
+            End If
+        Catch
+        End Try
+    End Sub
+    Private Sub ToggleCategoryFilter(sender As Object, e As EventArgs)
+        Try
+            Dim node = CType(GetTreeListViewSlot1.SelectedObject, FileTreeHelper.FileNode)
+            If node IsNot Nothing Then
+                ' The node's RawPath toggles the folder filter the same way ToggleFolderFilter
+                ' does.
+                Dim path As String = node.RawPath
+                Dim vlist1 = CType(GetVirtualListViewSlot1.VirtualListDataSource, FileListSource)
+                If path = vlist1.NameFilter(vlist1.SortLevel) Then
+                    vlist1.NameFilter(vlist1.SortLevel) = String.Empty
+                Else
+                    vlist1.NameFilter(vlist1.SortLevel) = path
+                End If
+                RefreshFilterLabel()
+                vlist1 = Nothing
+                SaveSelectedIndex()
+            End If
+            ' Switches to the results view even when no tree node is selected.
+            SetViewMode(ViewMode.Results, False)
+        Catch ex As Exception
+            MsgBox(StringDecoder.Decode(-151136105) & ex.Message)
+        End Try
+    End Sub
+    Private Sub CopyTextToLabel(sender As Object, e As EventArgs)
+        GetLabelSlot4.Text = GetCheckBoxSlot6.Text
+    End Sub
+    Private Sub ShowTreeDialog(sender As Object, e As EventArgs)
+        If Not TreeDialog.Visible Then
+            TreeDialog.Show(Me)
+        Else
+            TreeDialog.Focus()
+        End If
+    End Sub
+    Private Sub ShowOtherDialog(sender As Object, e As EventArgs)
+        If Not OtherDialog.Visible Then
+            OtherDialog.Show(Me)
+        Else
+            OtherDialog.Focus()
+        End If
+    End Sub
+#End Region
+
+#Region "Scanning Form options"
+    Private Sub SyncFolderMenuEnabled(sender As Object, e As EventArgs)
+        GetCheckBoxSlot6.Enabled = Not GetCheckBoxSlot5.Checked
+    End Sub
+    Private Sub SyncSeedMenuEnabled(sender As Object, e As EventArgs)
+        ArchiveCheckBox.Enabled = Not OptionsMenuItem2.Checked
+    End Sub
+    Private Sub SyncZipMenuEnabled(sender As Object, e As EventArgs)
+        ExitMenuItem.Enabled = Not HelpMenuItem.Checked
+    End Sub
+    Private Sub SyncCategoryMenuEnabled(sender As Object, e As EventArgs)
+        ApplyButton.Enabled = Not RefreshMenuItem.Checked
+    End Sub
+    Private Sub ResetBlankNumberFirst(sender As Object, e As EventArgs)
+        ' An emptied box gets its text and Value reset to 0, so the control never holds blank
+        ' text.
+        If GetNumericUpDown41.Text = String.Empty Then
+            GetNumericUpDown41.Text = StringDecoder.Decode(-151144256)
+            GetNumericUpDown41.Value = 0
+        End If
+    End Sub
+    Private Sub ResetBlankNumberSecond(sender As Object, e As EventArgs)
+        If fuzzy_end.Text = String.Empty Then
+            fuzzy_end.Text = StringDecoder.Decode(-151144256)
+            fuzzy_end.Value = 0
+        End If
+    End Sub
+
+    Private Sub SyncPanelEnabled(sender As Object, e As EventArgs)
+        PageSizeUpDown.Enabled = ShowHiddenCheck.Checked
+        audio_scan_match_label.Visible = Not ShowHiddenCheck.Checked
+    End Sub
+    Private Sub UpdateOptionControls(sender As System.Object, e As EventArgs)
+        ' FilterCombo indexes 0 and 2 disable these two items, and index 0 also disables the next
+        ' two.
+        ToolsMenuItem2.Enabled = Not (FilterCombo.SelectedIndex = 0 Or FilterCombo.SelectedIndex = 2)
+        ViewMenuItem.Enabled = Not (FilterCombo.SelectedIndex = 0 Or FilterCombo.SelectedIndex = 2)
+        GetCheckBoxSlot1.Enabled = Not FilterCombo.SelectedIndex = 0
+        ZoomMenuItem.Enabled = Not FilterCombo.SelectedIndex = 0
+        ' The interval input is shown only for index 4.
+        GetIntervalInput.Visible = (FilterCombo.SelectedIndex = 4)
+    End Sub
+#End Region
+    Private Sub HandleBranchCollapsed(ByVal e As Object, ByVal t As TreeBranchCollapsedEventArgs)
+        Dim u = CType(t.Model, FileEntry)
+        ' Only these two icon keys are swapped, and any other key is left unchanged.
+        If u.ImageKey = "Spin1.ico" Then
+            u.ImageKey = "closedfolder.ico"
+        End If
+        u = Nothing
+    End Sub
+    Private Sub HandleBranchExpanded(ByVal e As Object, ByVal t As TreeBranchExpandedEventArgs)
+        Dim u = CType(t.Model, FileEntry)
+        If u.ImageKey = "closedfolder.ico" Then
+            u.ImageKey = "Spin1.ico"
+        End If
+        u = Nothing
+    End Sub
+
+End Class
