@@ -130,12 +130,12 @@ Partial Public NotInheritable Class MainForm
         Close()
     End Sub
 
-    Private Sub OnCollapseAll(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        CollapseAll()
+    Private Sub OnBrowserCollapseAll(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        GetTreeListView52().CollapseAll()
     End Sub
 
-    Private Sub OnExpandAll(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        ExpandAll()
+    Private Sub OnBrowserExpandAll(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        GetTreeListView52().ExpandAll()
     End Sub
 
     Private Sub OnSetFlatView(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -10,7 +10,6 @@ Partial Public NotInheritable Class MainForm
     Friend WithEvents _layoutTable13 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents _layoutTable14 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents _layoutTable15 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents _footerLayout As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents _label18 As System.Windows.Forms.Label
     Friend WithEvents _label19 As System.Windows.Forms.Label
     Friend WithEvents _autoPlayCheck As System.Windows.Forms.CheckBox
@@ -25,7 +24,6 @@ Partial Public NotInheritable Class MainForm
     Friend WithEvents _button14 As System.Windows.Forms.Button
     Friend WithEvents _openButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents _saveButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _deleteButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents _button15 As System.Windows.Forms.Button
     Friend WithEvents _controlsPanel As System.Windows.Forms.FlowLayoutPanel
     Friend WithEvents _button16 As System.Windows.Forms.Button
@@ -39,9 +37,7 @@ Partial Public NotInheritable Class MainForm
     Friend WithEvents _mainPicture As System.Windows.Forms.PictureBox
     Friend WithEvents _picture8 As System.Windows.Forms.PictureBox
     Friend WithEvents _fileMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _toolLabel As System.Windows.Forms.ToolStripLabel
     Friend WithEvents _printButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _logoPicture As System.Windows.Forms.PictureBox
     Friend WithEvents _combo8 As System.Windows.Forms.ComboBox
     Friend WithEvents _applyButton As System.Windows.Forms.Button
     Friend WithEvents _exitButton As System.Windows.Forms.ToolStripButton

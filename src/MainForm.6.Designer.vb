@@ -8,7 +8,7 @@ Partial Class MainForm
     Friend WithEvents layoutTable8 As TableLayoutPanel
     Friend WithEvents flowPanel16 As FlowLayoutPanel
     Friend WithEvents layoutTable9 As TableLayoutPanel
-    Friend WithEvents database As SideMenu
+    Friend WithEvents SideMenuPanel As SideMenu
     Friend WithEvents databaseButton As Button
     Friend WithEvents mainToolStrip As ToolStrip
     Friend WithEvents toolStripLabel1 As ToolStripLabel

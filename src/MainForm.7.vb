@@ -228,7 +228,7 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub OnExpandSelected(sender As Object, e As EventArgs)
+    Private Sub OnBrowserExpandSelected(sender As Object, e As EventArgs)
         Try
             If GetTreeListView52().SelectedObjects.Count > 0 Then
 
@@ -260,7 +260,7 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub OnCollapseSelected(sender As Object, e As EventArgs)
+    Private Sub OnBrowserCollapseSelected(sender As Object, e As EventArgs)
 
         If GetTreeListView52().SelectedObjects.Count > 0 Then
 
