@@ -803,7 +803,7 @@ Module CatalogCommands
                         ' updates rare.
                         If reccount Mod 500 = 1 Then
                             MainForm.BasicProgressBar.Value = reccount
-                            MainForm.StatusBar.Refresh()
+                            MainForm.statusStrip.Refresh()
                         End If
                     Catch
                         ' Any conversion or insert error in a row stops the import here instead of

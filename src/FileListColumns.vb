@@ -266,7 +266,7 @@ Partial Module FileListColumns
             Dim form As MainForm = AppContext.Forms.MainForm
             Dim sourceList As VirtualObjectListView = form.GetVirtualListViewSlot1()
             Dim dataSource As New FileListSource(sourceList, showHash, showAudio, showImageSize, showHardLink, showGroups)
-            form.SetVirtualListViewSlot1(sourceList)
+            form.objectListView = sourceList
             targetList.VirtualListDataSource = dataSource
 
             AppContext.Forms.MainForm.GetVirtualListViewSlot1().CheckedAspectName = StringDecoder.Decode(-151178491)

@@ -404,17 +404,17 @@ Friend NotInheritable Class FileListSource
             If AppContext.Forms.MainForm.ScanWorker.IsBusy = False Then
                 LoadRows(RowCount)
                 If IsFullyLoaded Then
-                    AppContext.Forms.MainForm.StatusText.Text =
+                    AppContext.Forms.MainForm.StatusLabel.Text =
                         AppSettings.Translate(377, CStr(RowCount), String.Empty)
                 Else
-                    AppContext.Forms.MainForm.StatusText.Text =
+                    AppContext.Forms.MainForm.StatusLabel.Text =
                         AppSettings.Translate(377, StringDecoder.Decode(-151148713) & RowCount, String.Empty)
                 End If
 
                 ' While IsBuilding is set, a Sort raised by BuildList only records the column and
                 ' order without reloading.
                 IsBuilding = True
-                AppContext.Forms.MainForm.ResultsList.BuildList()
+                AppContext.Forms.MainForm.objectListView.BuildList()
                 IsBuilding = False
             End If
         End If

@@ -82,8 +82,8 @@ Partial Public Class FolderPickerForm
         ' Any failure reading the entry, such as an empty selection while an item has focus, shows
         ' the message below instead of raising.
         Try
-            If Not AppContext.Forms().MainForm().ResultsListView.FocusedItem Is Nothing Then
-                Dim entry As MediaEntry = AppContext.Forms().MainForm().ResultsListView.SelectedObjects(0)
+            If Not AppContext.Forms().MainForm().objectListView.FocusedItem Is Nothing Then
+                Dim entry As MediaEntry = AppContext.Forms().MainForm().objectListView.SelectedObjects(0)
                 Me.PathComboBox.Text = entry.folder_name
             End If
         Catch ex As Exception

@@ -56,7 +56,7 @@ Friend Module FormLocalizer
             frm.MenuEntry3.Text = AppSettings.Translate(102, "", "")
             ' Uses the same translation as ViewMenuItem below, but strips a fixed substring from
             ' it for this label.
-            frm.GetToolLabel.Text = AppSettings.Translate(139, "", "").Replace(StringDecoder.Decode(-151180850), "")
+            frm.ToolLabel.Text = AppSettings.Translate(139, "", "").Replace(StringDecoder.Decode(-151180850), "")
             frm.GetPrintButton.Text = AppSettings.Translate(488, "", "")
             frm.MenuEntry4.Text = AppSettings.Translate(242, "", "")
             frm.ToolSaveButton.Text = AppSettings.Translate(479, "", "")
@@ -204,11 +204,11 @@ Friend Module FormLocalizer
             frm.OptionCheck17.Text = AppSettings.Translate(422, "", "")
             frm.OptionCheck18.Text = AppSettings.Translate(500, "", "")
             frm.PathLabel.Text = AppSettings.Translate(279, "", "") & StringDecoder.Decode(-151131714)
-            frm.DateLabel.Text = AppSettings.Translate(280, "", "") & StringDecoder.Decode(-151131714)
+            frm.GetDateLabel.Text = AppSettings.Translate(280, "", "") & StringDecoder.Decode(-151131714)
             frm.OptionCheck19.Text = AppSettings.Translate(445, "", "")
             frm.OptionCheck20.Text = AppSettings.Translate(204, "", "")
             frm.OptionCheck21.Text = AppSettings.Translate(453, "", "")
-            frm.GetNextButton.Text = AppSettings.Translate(205, "", "")
+            frm.NextButton.Text = AppSettings.Translate(205, "", "")
             frm.GetLoopCheck.Text = AppSettings.Translate(482, "", "")
             frm.MenuEntry11.Text = AppSettings.Translate(138, "", "")
             frm.MenuEntry12.Text = AppSettings.Translate(404, "", "")

@@ -98,7 +98,7 @@ Module ItemMarkingTasks
 
         AppContext.Forms.ProgressForm.ShowProgress()
 
-        AppContext.Forms.MainForm.StatusPictureBox.Image = ImageResources.Image065
+        AppContext.Forms.MainForm.Button_ModeMultiManage.Image = ImageResources.Image065
 
         request.Processed = True
         request.IncludeChildren = False

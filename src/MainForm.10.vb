@@ -5,7 +5,7 @@ Partial Public NotInheritable Class MainForm
 
 #Region "Load and resize stuff"
     ' set which context menu items are shown for the selection
-    Private Sub ContextMenu_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub ContextMenu_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenu.Opening
         If GetTreeListViewSlot1.SelectedObjects.Count > 1 Then
             ContextAddFolderMenuItem.Visible = False
             GetMenuItemSlot14.Visible = False
@@ -65,7 +65,7 @@ Partial Public NotInheritable Class MainForm
         AppUtils.TidySeparators(ContextMenu)
     End Sub
 
-    Private Sub CopySelectedNames(ByVal sender As System.Object, ByVal e As System.EventArgs) ' copy full path
+    Private Sub CopySelectedNames(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContextClipboardMenuItem.Click ' copy full path
         Try
             If GetTreeListViewSlot1.SelectedObjects Is Nothing = False Then
                 Dim TextToAdd As String = String.Empty
@@ -85,7 +85,7 @@ Partial Public NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub OpenItemFolder(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OpenItemFolder(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContextRenameMenuItem.Click
         Try
             Dim SelectedItemObject As FileTreeHelper.FileNode = CType(GetTreeListViewSlot1.SelectedObject, FileTreeHelper.FileNode) ' find item in listview
             If SelectedItemObject Is Nothing = False Then
@@ -96,7 +96,7 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     'goto the item that matches this item
-    Private Sub NavigateToRelatedItem(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NavigateToRelatedItem(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GetMenuItemSlot14.Click
         Dim dbRead As SQLiteDataReader
         Dim dbCom As SQLiteCommand
         Dim item2 As Integer
@@ -191,19 +191,19 @@ Partial Public NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub OnPropertiesButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnPropertiesButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles button1.Click
         ShowFileProperties()
     End Sub
 
-    Private Sub OnPropertiesMenuClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnPropertiesMenuClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuEntry55.Click
         ShowFileProperties()
     End Sub
 
     ' listview column click
-    Private Sub ResultsListView_ColumnClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs)
+    Private Sub ResultsListView_ColumnClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles GetFolderListView.ColumnClick
         Try
             Cursor = Cursors.WaitCursor 'change cursor
-            ListViewSortHelper.SortListViewColumn(ResultsListView, e.Column, False, True)
+            ListViewSortHelper.SortListViewColumn(GetFolderListView, e.Column, False, True)
         Catch
             MsgBox(StringDecoder.Decode(-151135944)) ' can't sort
         End Try
@@ -219,7 +219,7 @@ Partial Public NotInheritable Class MainForm
     ''' Checks each selected node. Null entries are skipped. An error stops the loop, and nodes
     ''' already handled keep their new state.
     ''' </summary>
-    Private Sub EnableSelectedItems(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub EnableSelectedItems(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContextPreviewMenuItem.Click
         Try
             For a As Integer = 0 To (GetTreeListViewSlot1.SelectedObjects.Count - 1)
                 If GetTreeListViewSlot1.SelectedObjects(a) Is Nothing = False Then
@@ -235,7 +235,7 @@ Partial Public NotInheritable Class MainForm
     ''' Unchecks each selected node. Null entries are skipped, and an error leaves the nodes before
     ''' it already unchecked.
     ''' </summary>
-    Private Sub DisableSelectedItems(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DisableSelectedItems(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContextRemoveMenuItem.Click
         Try
             For a As Integer = 0 To (GetTreeListViewSlot1.SelectedObjects.Count - 1)
                 If GetTreeListViewSlot1.SelectedObjects(a) Is Nothing = False Then
@@ -321,14 +321,14 @@ Partial Public NotInheritable Class MainForm
     ''' The idle handlers leave the picture alone while ExportWorker is busy, so the current pane
     ''' look stays in place during an export.
     ''' </summary>
-    Private Sub ShowDefaultBackground(sender As Object, e As EventArgs)
+    Private Sub ShowDefaultBackground(sender As Object, e As EventArgs) Handles Panel_Mode.MouseEnter
         If Not ExportWorker.IsBusy = True Then FirstPaneButton.BackgroundImage = ImageResources.Image136
     End Sub
     ''' <summary>
     ''' The selected pane gets one image and the others another. UseAltBackground picks a second
     ''' image set for panes one, two and five.
     ''' </summary>
-    Private Sub ShowPaneOneBackground(sender As Object, e As EventArgs)
+    Private Sub ShowPaneOneBackground(sender As Object, e As EventArgs) Handles Panel_Mode.MouseLeave
         ' if selected tab
         If CurrentMode = ViewMode.Page1 Then
             FirstPaneButton.BackgroundImage = ImageResources.Image132
@@ -337,7 +337,7 @@ Partial Public NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub ShowPaneTwoIdleBackground(sender As Object, e As EventArgs)
+    Private Sub ShowPaneTwoIdleBackground(sender As Object, e As EventArgs) Handles MainLayout.MouseEnter
         If Not ExportWorker.IsBusy = True Then
             If UseAltBackground Then
                 GetMainLayout.BackgroundImage = ImageResources.Image136
@@ -346,7 +346,7 @@ Partial Public NotInheritable Class MainForm
             End If
         End If
     End Sub
-    Private Sub ShowPaneTwoBackground(sender As Object, e As EventArgs)
+    Private Sub ShowPaneTwoBackground(sender As Object, e As EventArgs) Handles MainLayout.MouseLeave
         ' if selected tab
         If CurrentMode = ViewMode.Page2 Then
             If UseAltBackground Then
@@ -363,10 +363,10 @@ Partial Public NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub ShowPaneThreeIdleBackground(sender As Object, e As EventArgs)
+    Private Sub ShowPaneThreeIdleBackground(sender As Object, e As EventArgs) Handles PreviewLayout.MouseEnter
         If Not ExportWorker.IsBusy = True Then PreviewLayout.BackgroundImage = ImageResources.Image135
     End Sub
-    Private Sub ShowPaneThreeBackground(sender As Object, e As EventArgs)
+    Private Sub ShowPaneThreeBackground(sender As Object, e As EventArgs) Handles PreviewLayout.MouseLeave
         ' if selected tab
         If CurrentMode = ViewMode.Page3 Then
             PreviewLayout.BackgroundImage = ImageResources.Image131
@@ -375,10 +375,10 @@ Partial Public NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub ShowPaneFourIdleBackground(sender As Object, e As EventArgs)
+    Private Sub ShowPaneFourIdleBackground(sender As Object, e As EventArgs) Handles GetThumbnailLayout.MouseEnter
         If Not ExportWorker.IsBusy = True Then GetThumbnailLayout.BackgroundImage = ImageResources.Image135
     End Sub
-    Private Sub ShowPaneFourBackground(sender As Object, e As EventArgs)
+    Private Sub ShowPaneFourBackground(sender As Object, e As EventArgs) Handles GetThumbnailLayout.MouseLeave
         ' if selected tab
         If CurrentMode = ViewMode.Page4 Then
             GetThumbnailLayout.BackgroundImage = ImageResources.Image131
@@ -387,7 +387,7 @@ Partial Public NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub ShowPaneFiveIdleBackground(sender As Object, e As EventArgs)
+    Private Sub ShowPaneFiveIdleBackground(sender As Object, e As EventArgs) Handles GetToolbarLayout.MouseEnter
         If Not ExportWorker.IsBusy = True Then
             If UseAltBackground Then
                 GetToolbarLayout.BackgroundImage = ImageResources.Image136
@@ -396,7 +396,7 @@ Partial Public NotInheritable Class MainForm
             End If
         End If
     End Sub
-    Private Sub ShowPaneFiveBackground(sender As Object, e As EventArgs)
+    Private Sub ShowPaneFiveBackground(sender As Object, e As EventArgs) Handles GetToolbarLayout.MouseLeave
         ' if selected tab
         If CurrentMode = ViewMode.Page5 Then
             If UseAltBackground Then
@@ -413,10 +413,10 @@ Partial Public NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub ShowPaneSixIdleBackground(sender As Object, e As EventArgs)
+    Private Sub ShowPaneSixIdleBackground(sender As Object, e As EventArgs) Handles FooterLayout.MouseEnter
         If Not ExportWorker.IsBusy = True Then GetFooterLayout.BackgroundImage = ImageResources.Image135
     End Sub
-    Private Sub ShowPaneSixBackground(sender As Object, e As EventArgs)
+    Private Sub ShowPaneSixBackground(sender As Object, e As EventArgs) Handles FooterLayout.MouseLeave
         ' if selected tab
         If CurrentMode = ViewMode.Page6 Then
             GetFooterLayout.BackgroundImage = ImageResources.Image131
@@ -445,12 +445,12 @@ Partial Public NotInheritable Class MainForm
         End Select
     End Sub
 
-    Private Sub OnTabChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnTabChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MainTabs.SelectedIndexChanged
         UpdateImageKeys()
         UpdateTabContent()
     End Sub
 
-    Private Sub OnEditClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnEditClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles fileSettingsItem.Click
         ShowEditDialog()
     End Sub
 
@@ -465,11 +465,11 @@ Partial Public NotInheritable Class MainForm
         UpdateMenuState()
     End Sub
 
-    Private Sub OnRefreshClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnRefreshClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles toolsRefreshItem.Click
         UpdateMenuState()
     End Sub
 
-    Private Sub OnSelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnSelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActionComboBox.SelectedIndexChanged
         ' Index 5 refreshes the controls first and then opens the settings dialog.
         If ActionComboBox.SelectedIndex = 5 Then
             UpdateMenuState()
@@ -502,7 +502,7 @@ Partial Public NotInheritable Class MainForm
 
 #Region "Start Now"
     'start now button clicked
-    Private Sub OnRunClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnRunClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RunButton.Click
         RunOperation()
     End Sub
 
@@ -575,12 +575,12 @@ Partial Public NotInheritable Class MainForm
 
 #End Region
 
-    Private Sub OpenLinkOne(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OpenLinkOne(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles button5.Click
         ' An empty string is passed as the path for the import.
         ProfileStore.ImportProfileFile(String.Empty)
     End Sub
 
-    Private Sub OpenLinkTwo(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OpenLinkTwo(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles button6.Click
         ProfileStore.ExportProfileFile()
     End Sub
 
@@ -611,19 +611,19 @@ Partial Public NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub OnFilterPanelClick(sender As Object, e As EventArgs)
+    Private Sub OnFilterPanelClick(sender As Object, e As EventArgs) Handles toolsScanItem.Click
         ShowFilterPanel()
     End Sub
 
-    Private Sub OnSearchPanelClick(sender As Object, e As EventArgs)
+    Private Sub OnSearchPanelClick(sender As Object, e As EventArgs) Handles searchMenuItem.Click
         ShowSearchPanel()
     End Sub
 
-    Private Sub OpenLinkOneMenu(sender As Object, e As EventArgs)
+    Private Sub OpenLinkOneMenu(sender As Object, e As EventArgs) Handles fileOpenItem.Click
         ProfileStore.ImportProfileFile(String.Empty)
     End Sub
 
-    Private Sub OpenLinkTwoMenu(sender As Object, e As EventArgs)
+    Private Sub OpenLinkTwoMenu(sender As Object, e As EventArgs) Handles fileSaveItem.Click
         ProfileStore.ExportProfileFile()
     End Sub
 
@@ -634,7 +634,7 @@ Partial Public NotInheritable Class MainForm
         ShowLicenseDialog(String.Empty)
     End Sub
 
-    Private Sub OnSearchSubmit(sender As Object, e As EventArgs)
+    Private Sub OnSearchSubmit(sender As Object, e As EventArgs) Handles MenuEntry21.Click
         ShowLicenseDialog(String.Empty)
     End Sub
 
@@ -645,50 +645,50 @@ Partial Public NotInheritable Class MainForm
     ''' FetchLatestVersion runs on the worker thread. The check that follows runs in
     ''' RunWorkerCompleted, after the fetch has finished.
     ''' </summary>
-    Private Sub CheckUpdates_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub CheckUpdates_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles GetWorkerSlot1.DoWork
         UpdateChecker.FetchLatestVersion()
     End Sub
 
-    Private Sub CheckUpdates_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub CheckUpdates_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles GetWorkerSlot1.RunWorkerCompleted
         UpdateChecker.CheckForUpdate(True)
     End Sub
 
-    Private Sub ShowHelpIndex(sender As Object, e As EventArgs)
+    Private Sub ShowHelpIndex(sender As Object, e As EventArgs) Handles menuItem2.Click
         Help.ShowHelp(Me, AppInfo.ReleaseTag, HelpNavigator.TopicId, StringDecoder.Decode(-151135857))
     End Sub
 
-    Private Sub ShowHelpSearch(sender As Object, e As EventArgs)
+    Private Sub ShowHelpSearch(sender As Object, e As EventArgs) Handles menuItem3.Click
         Help.ShowHelp(Me, AppInfo.ReleaseTag, HelpNavigator.TopicId, StringDecoder.Decode(-151135847))
     End Sub
 
-    Private Sub ShowHelpContents(sender As Object, e As EventArgs)
+    Private Sub ShowHelpContents(sender As Object, e As EventArgs) Handles menuItem4.Click
         Help.ShowHelp(Me, AppInfo.ReleaseTag, HelpNavigator.TopicId, StringDecoder.Decode(-151135854))
     End Sub
 
-    Private Sub ShowHelpTroubleshooting(sender As Object, e As EventArgs)
+    Private Sub ShowHelpTroubleshooting(sender As Object, e As EventArgs) Handles secondMenuItem1.Click
         Help.ShowHelp(Me, AppInfo.ReleaseTag, HelpNavigator.TopicId, StringDecoder.Decode(-151136145))
     End Sub
 
-    Private Sub ShowHelpFaq(sender As Object, e As EventArgs)
+    Private Sub ShowHelpFaq(sender As Object, e As EventArgs) Handles secondMenuItem2.Click
         Help.ShowHelp(Me, AppInfo.ReleaseTag, HelpNavigator.TopicId, StringDecoder.Decode(-151136135))
     End Sub
 
-    Private Sub ShowHelpGlossary(sender As Object, e As EventArgs)
+    Private Sub ShowHelpGlossary(sender As Object, e As EventArgs) Handles secondMenuItem3.Click
         Help.ShowHelp(Me, AppInfo.ReleaseTag, HelpNavigator.TopicId, StringDecoder.Decode(-151136142))
     End Sub
 
-    Private Sub ShowHelpShortcuts(sender As Object, e As EventArgs)
+    Private Sub ShowHelpShortcuts(sender As Object, e As EventArgs) Handles scanMenuItem.Click
         Help.ShowHelp(Me, AppInfo.ReleaseTag, HelpNavigator.TopicId, StringDecoder.Decode(-151136180))
     End Sub
 
-    Private Sub ShowHelpAbout(sender As Object, e As EventArgs)
+    Private Sub ShowHelpAbout(sender As Object, e As EventArgs) Handles scanMenuItem2.Click
         Help.ShowHelp(Me, AppInfo.ReleaseTag, HelpNavigator.TopicId, StringDecoder.Decode(-151136167))
     End Sub
 
     ''' <summary>
     ''' The help topic depends on whether Page6 is the current mode.
     ''' </summary>
-    Private Sub ShowContextHelp(sender As Object, e As EventArgs)
+    Private Sub ShowContextHelp(sender As Object, e As EventArgs) Handles scanHelpButton.Click
         If CurrentMode = ViewMode.Page6 Then
             Help.ShowHelp(Me, AppInfo.ReleaseTag, HelpNavigator.TopicId, StringDecoder.Decode(-151136174))
         Else
@@ -696,7 +696,7 @@ Partial Public NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub ShowHelpUpdates(sender As Object, e As EventArgs)
+    Private Sub ShowHelpUpdates(sender As Object, e As EventArgs) Handles _menuItem15.Click
         Help.ShowHelp(Me, AppInfo.ReleaseTag, HelpNavigator.TopicId, StringDecoder.Decode(-151136200))
     End Sub
 
@@ -704,7 +704,7 @@ Partial Public NotInheritable Class MainForm
     ''' With grouping off, rows take the selected or normal colour unless HighlightSelected is set.
     ''' Rows whose filename is Nothing keep their colour.
     ''' </summary>
-    Private Sub FormatRowColors(sender As Object, e As BrightIdeasSoftware.FormatRowEventArgs)
+    Private Sub FormatRowColors(sender As Object, e As BrightIdeasSoftware.FormatRowEventArgs) Handles objectListView.FormatRow
         Try
             If Not GroupingEnabled Then
                 If Not HighlightSelected Then

@@ -4,7 +4,7 @@ Partial Public NotInheritable Class MainForm
     Inherits System.Windows.Forms.Form
 
 #Region "Main Window and ListView Controls and GroupBox"
-    Private Sub ApplyCellFormatting(ByVal e As Object, ByVal t As FormatCellEventArgs)
+    Private Sub ApplyCellFormatting(ByVal e As Object, ByVal t As FormatCellEventArgs) Handles objectListView.FormatCell
         Try
             Dim item As MediaEntry = CType(t.Model, MediaEntry)
             If item.filename IsNot Nothing Then
@@ -39,7 +39,7 @@ Partial Public NotInheritable Class MainForm
             MsgBox(StringDecoder.Decode(-151136206) & ex.Message)
         End Try
     End Sub
-    Private Sub HandleBeforeSorting(ByVal sender As Object, ByVal e As BeforeSortingEventArgs)
+    Private Sub HandleBeforeSorting(ByVal sender As Object, ByVal e As BeforeSortingEventArgs) Handles objectListView.BeforeSorting
         Try
             ' Saves the selection before the sort. It is restored by the matching call with False
             ' in HandleAfterSorting.
@@ -56,14 +56,14 @@ Partial Public NotInheritable Class MainForm
         Catch
         End Try
     End Sub
-    Private Sub HandleAfterSorting(ByVal sender As Object, ByVal e As AfterSortingEventArgs)
+    Private Sub HandleAfterSorting(ByVal sender As Object, ByVal e As AfterSortingEventArgs) Handles objectListView.AfterSorting
         Try
             If GetVirtualListViewSlot1.SelectedItems IsNot Nothing Then CatalogCommands.SaveOrRestoreSelection(False)
         Catch
         End Try
     End Sub
 
-    Private Sub HandleFilterToggle(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub HandleFilterToggle(ByVal sender As Object, ByVal e As EventArgs) Handles chk_view.CheckedChanged
         If AutoRefresh Then
             ' Without grouping, the view checkbox decides SortByColumn before the reload.
             If Not GroupingEnabled Then CType(GetVirtualListViewSlot1.VirtualListDataSource, FileListSource).SortByColumn = chk_view.Checked
@@ -71,12 +71,12 @@ Partial Public NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub SuppressMouseEvent(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub SuppressMouseEvent(ByVal sender As Object, ByVal e As MouseEventArgs) Handles GetComboBoxSlot1.MouseWheel
         ' The cast fails for any other argument type, so attach this only to events that raise
         ' HandledMouseEventArgs.
         CType(e, HandledMouseEventArgs).Handled = True
     End Sub
-    Private Sub RefreshAndFocusList(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RefreshAndFocusList(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GetComboBoxSlot1.SelectionChangeCommitted
         SaveSelectedIndex()
         GetVirtualListViewSlot1.Focus()
     End Sub
@@ -96,11 +96,11 @@ Partial Public NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub HandleSelectionSaved(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub HandleSelectionSaved(ByVal sender As Object, ByVal e As EventArgs) Handles GetButtonSlot6.Click
         SaveSelectedIndex()
     End Sub
 
-    Private Sub UpdateSelectionCountLabel(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub UpdateSelectionCountLabel(ByVal sender As Object, ByVal e As EventArgs) Handles objectListView.SelectedIndexChanged
         Dim dlg = GetVirtualListViewSlot1.SelectedIndices.Count
         If dlg > 0 Then
             ProgressLabel.Text = AppSettings.Translate(278, CStr(dlg), String.Empty)
@@ -109,7 +109,7 @@ Partial Public NotInheritable Class MainForm
             ProgressLabel.Visible = False
         End If
     End Sub
-    Private Sub RenameFileOnEdit(ByVal sender As Object, ByVal e As CellEditEventArgs)
+    Private Sub RenameFileOnEdit(ByVal sender As Object, ByVal e As CellEditEventArgs) Handles objectListView.CellEditFinishing
         Try
             Dim item As String = e.NewValue.ToString()
             If GetVirtualListViewSlot1.FocusedItem Is Nothing Then
@@ -155,7 +155,7 @@ Partial Public NotInheritable Class MainForm
             MsgBox(StringDecoder.Decode(-151136028) & ex.Message)
         End Try
     End Sub
-    Private Sub HandleListKeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub HandleListKeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles objectListView.KeyDown
         ' Enter alone opens the file and Ctrl+Alt+Enter opens its folder. Enter with only one of
         ' Ctrl or Alt does neither.
         If e.KeyCode = Keys.Enter And Not (e.Control Or e.Alt) Then
@@ -217,7 +217,7 @@ Partial Public NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub HandleMenuKeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub HandleMenuKeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles objectListView.KeyUp
         ' While a cell is being edited, nothing here runs, so _menuPending stays set until a later
         ' key or click.
         If GetVirtualListViewSlot1.IsCellEditing Then 'cant alternate between controls while editing cell.
@@ -226,7 +226,7 @@ Partial Public NotInheritable Class MainForm
             ' while AutoRefresh is set.
             If (e.KeyCode = Keys.Apps Or e.Shift And e.KeyCode = Keys.F10) AndAlso AutoRefresh Then
                 load_LVcbo()
-                lvcm.Show(GetVirtualListViewSlot1, 0, 0)
+                listContextMenu.Show(GetVirtualListViewSlot1, 0, 0)
             End If
             ' _menuPending is set by MarkMenuPending. Whichever comes first, the next key or
             ' mouse-down, clears it and runs Alt_KeyUp once.
@@ -238,10 +238,10 @@ Partial Public NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub MarkMenuPending(sender As Object, e As System.EventArgs)
+    Private Sub MarkMenuPending(sender As Object, e As System.EventArgs) Handles mainMenu.MenuActivate
         _menuPending = True
     End Sub
-    Private Sub HandleMouseDownMenu(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub HandleMouseDownMenu(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles objectListView.MouseDown
         If _menuPending Then
             _menuPending = False
             Alt_KeyUp()
@@ -265,7 +265,7 @@ Partial Public NotInheritable Class MainForm
 #End Region
 
 #Region "Mouse Right-Click Group by Options"
-    Private Sub ToggleFilterFromMenu(sender As Object, e As EventArgs)
+    Private Sub ToggleFilterFromMenu(sender As Object, e As EventArgs) Handles GetMenuItemSlot3.Click
         Try
             ' A missing focused item throws here, and the error is shown by the catch.
             Dim gname = "gname" & AppUtils.GetExtension(GetVirtualListViewSlot1.FocusedItem.Text)
@@ -289,7 +289,7 @@ Partial Public NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub OnSearchResetClicked(sender As Object, e As EventArgs)
+    Private Sub OnSearchResetClicked(sender As Object, e As EventArgs) Handles GetButtonSlot5.Click
         ResetFilters()
     End Sub
     Public Sub ResetFilters()
@@ -320,7 +320,7 @@ Partial Public NotInheritable Class MainForm
             MsgBox(StringDecoder.Decode(-151136052) & ex.Message)
         End Try
     End Sub
-    Private Sub ToggleSeedFilter(sender As Object, e As EventArgs)
+    Private Sub ToggleSeedFilter(sender As Object, e As EventArgs) Handles GroupFilterMenuItem.Click
         Dim item As MediaEntry = CType(GetVirtualListViewSlot1.SelectedObject, MediaEntry)
         If item IsNot Nothing Then
             Dim vlist1 = CType(GetVirtualListViewSlot1.VirtualListDataSource, FileListSource)
@@ -337,13 +337,13 @@ Partial Public NotInheritable Class MainForm
             SaveSelectedIndex()
         End If
     End Sub
-    Private Sub OpenFolderFilter(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OpenFolderFilter(ByVal sender As Object, ByVal e As EventArgs) Handles GetMenuItemSlot4.Click
         Dim item As MediaEntry = CType(GetVirtualListViewSlot1.SelectedObject, MediaEntry)
         If item IsNot Nothing Then
             ToggleFolderFilter(item.folder_name)
         End If
     End Sub
-    Private Sub ClearFilters(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ClearFilters(ByVal sender As Object, ByVal e As EventArgs) Handles GetEditMenu.Click
         ResetFilters()
     End Sub
     Private Sub ToggleFolderFilter(e As String)
@@ -434,7 +434,7 @@ Partial Public NotInheritable Class MainForm
         Catch
         End Try
     End Sub
-    Private Sub ApplyRowFormatting(ByVal sender As Object, ByVal e As FormatRowEventArgs)
+    Private Sub ApplyRowFormatting(ByVal sender As Object, ByVal e As FormatRowEventArgs) Handles treeView.FormatRow
         Try
             Dim node = CType(e.Model, FileTreeHelper.FileNode)
             Select Case node.Kind
@@ -474,7 +474,7 @@ Partial Public NotInheritable Class MainForm
         Catch
         End Try
     End Sub
-    Private Sub ToggleCategoryFilter(sender As Object, e As EventArgs)
+    Private Sub ToggleCategoryFilter(sender As Object, e As EventArgs) Handles ContextAddFolderMenuItem.Click
         Try
             Dim node = CType(GetTreeListViewSlot1.SelectedObject, FileTreeHelper.FileNode)
             If node IsNot Nothing Then
@@ -497,17 +497,17 @@ Partial Public NotInheritable Class MainForm
             MsgBox(StringDecoder.Decode(-151136105) & ex.Message)
         End Try
     End Sub
-    Private Sub CopyTextToLabel(sender As Object, e As EventArgs)
+    Private Sub CopyTextToLabel(sender As Object, e As EventArgs) Handles GetCheckBoxSlot6.TextChanged
         GetLabelSlot4.Text = GetCheckBoxSlot6.Text
     End Sub
-    Private Sub ShowTreeDialog(sender As Object, e As EventArgs)
+    Private Sub ShowTreeDialog(sender As Object, e As EventArgs) Handles treeMenuItemA.Click
         If Not TreeDialog.Visible Then
             TreeDialog.Show(Me)
         Else
             TreeDialog.Focus()
         End If
     End Sub
-    Private Sub ShowOtherDialog(sender As Object, e As EventArgs)
+    Private Sub ShowOtherDialog(sender As Object, e As EventArgs) Handles treeMenuItemB.Click
         If Not OtherDialog.Visible Then
             OtherDialog.Show(Me)
         Else
@@ -517,19 +517,19 @@ Partial Public NotInheritable Class MainForm
 #End Region
 
 #Region "Scanning Form options"
-    Private Sub SyncFolderMenuEnabled(sender As Object, e As EventArgs)
+    Private Sub SyncFolderMenuEnabled(sender As Object, e As EventArgs) Handles GetCheckBoxSlot5.CheckedChanged
         GetCheckBoxSlot6.Enabled = Not GetCheckBoxSlot5.Checked
     End Sub
-    Private Sub SyncSeedMenuEnabled(sender As Object, e As EventArgs)
+    Private Sub SyncSeedMenuEnabled(sender As Object, e As EventArgs) Handles OptionsMenuItem2.CheckedChanged
         ArchiveCheckBox.Enabled = Not OptionsMenuItem2.Checked
     End Sub
-    Private Sub SyncZipMenuEnabled(sender As Object, e As EventArgs)
+    Private Sub SyncZipMenuEnabled(sender As Object, e As EventArgs) Handles HelpMenuItem.CheckedChanged
         ExitMenuItem.Enabled = Not HelpMenuItem.Checked
     End Sub
-    Private Sub SyncCategoryMenuEnabled(sender As Object, e As EventArgs)
+    Private Sub SyncCategoryMenuEnabled(sender As Object, e As EventArgs) Handles RefreshMenuItem.CheckedChanged
         ApplyButton.Enabled = Not RefreshMenuItem.Checked
     End Sub
-    Private Sub ResetBlankNumberFirst(sender As Object, e As EventArgs)
+    Private Sub ResetBlankNumberFirst(sender As Object, e As EventArgs) Handles GetNumericUpDown41.Leave
         ' An emptied box gets its text and Value reset to 0, so the control never holds blank
         ' text.
         If GetNumericUpDown41.Text = String.Empty Then
@@ -537,18 +537,18 @@ Partial Public NotInheritable Class MainForm
             GetNumericUpDown41.Value = 0
         End If
     End Sub
-    Private Sub ResetBlankNumberSecond(sender As Object, e As EventArgs)
+    Private Sub ResetBlankNumberSecond(sender As Object, e As EventArgs) Handles fuzzy_end.Leave
         If fuzzy_end.Text = String.Empty Then
             fuzzy_end.Text = StringDecoder.Decode(-151144256)
             fuzzy_end.Value = 0
         End If
     End Sub
 
-    Private Sub SyncPanelEnabled(sender As Object, e As EventArgs)
+    Private Sub SyncPanelEnabled(sender As Object, e As EventArgs) Handles ShowHiddenCheck.CheckedChanged
         PageSizeUpDown.Enabled = ShowHiddenCheck.Checked
         audio_scan_match_label.Visible = Not ShowHiddenCheck.Checked
     End Sub
-    Private Sub UpdateOptionControls(sender As System.Object, e As EventArgs)
+    Private Sub UpdateOptionControls(sender As System.Object, e As EventArgs) Handles FilterCombo.SelectedIndexChanged
         ' FilterCombo indexes 0 and 2 disable these two items, and index 0 also disables the next
         ' two.
         ToolsMenuItem2.Enabled = Not (FilterCombo.SelectedIndex = 0 Or FilterCombo.SelectedIndex = 2)
@@ -559,7 +559,7 @@ Partial Public NotInheritable Class MainForm
         GetIntervalInput.Visible = (FilterCombo.SelectedIndex = 4)
     End Sub
 #End Region
-    Private Sub HandleBranchCollapsed(ByVal e As Object, ByVal t As TreeBranchCollapsedEventArgs)
+    Private Sub HandleBranchCollapsed(ByVal e As Object, ByVal t As TreeBranchCollapsedEventArgs) Handles secondTreeView.Collapsed
         Dim u = CType(t.Model, FileEntry)
         ' Only these two icon keys are swapped, and any other key is left unchanged.
         If u.ImageKey = "Spin1.ico" Then
@@ -567,7 +567,7 @@ Partial Public NotInheritable Class MainForm
         End If
         u = Nothing
     End Sub
-    Private Sub HandleBranchExpanded(ByVal e As Object, ByVal t As TreeBranchExpandedEventArgs)
+    Private Sub HandleBranchExpanded(ByVal e As Object, ByVal t As TreeBranchExpandedEventArgs) Handles secondTreeView.Expanded
         Dim u = CType(t.Model, FileEntry)
         If u.ImageKey = "closedfolder.ico" Then
             u.ImageKey = "Spin1.ico"

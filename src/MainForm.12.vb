@@ -7,7 +7,7 @@ Partial Public NotInheritable Class MainForm
 
 #Region "Menu Stuff"
 
-    Private Sub UpdateContextMenu(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub UpdateContextMenu(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles treeContextMenu.Opening
         Try
             ' With one item selected, the file entries depend on that item having a path and the
             ' folder entries on HasSubfolders. With several selected, only the open actions stay
@@ -43,15 +43,15 @@ Partial Public NotInheritable Class MainForm
 
             ' Separators are tidied after visibility changes, so hidden items do not leave stray
             ' or doubled separators in the menu.
-            Dim cms As ContextMenuStrip = BaseSearchMenu
+            Dim cms As ContextMenuStrip = treeContextMenu
             AppUtils.TidySeparators(cms)
-            BaseSearchMenu = cms
+            treeContextMenu = cms
 
         Catch ex As Exception
         End Try
     End Sub
 
-    Private Sub UpdateSelectionState(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub UpdateSelectionState(ByVal sender As Object, ByVal e As System.EventArgs) Handles secondTreeView.SelectedIndexChanged
         Try
             Dim FirstOffSet As Integer = GetTreeListView52.SelectedObjects.Count
 
@@ -70,33 +70,33 @@ Partial Public NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub ResizeToHost(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ResizeToHost(ByVal sender As Object, ByVal e As System.EventArgs) Handles pnlSelect.Resize
         ' Kept 2 pixels narrower than the host panel.
         pnlAutoFill.Width = pnlSelect.Width - 2
     End Sub
 
-    Private Sub DrawBorder(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub DrawBorder(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pnlSelect.Paint
         'Draw black border across left side of the panel
         Dim p As New Pen(Color.Black, 1)
         ' Height - 1 is the last visible pixel row, so the line spans the full panel height.
         e.Graphics.DrawLine(p, 0, 0, 0, pnlSelect.Height - 1)
     End Sub
 
-    Private Sub SyncPanelWidth(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SyncPanelWidth(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkAutoFileSize.SizeChanged
         MainTabs.Width = chkAutoFileSize.Width
     End Sub
 
-    Private Sub SyncListWidth(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SyncListWidth(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GetFlowLayoutPanel33.SizeChanged
         GetPageLabel.Width = GetFlowLayoutPanel33.Width
     End Sub
 
-    Private Sub ShowSearchBox(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ShowSearchBox(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles toolStripButton1.Click
         pnlCustomMark.Visible = True
         AppSettings.OpenCustomMarkPanel = True
         pnlCustomMark.Focus()
     End Sub
 
-    Private Sub ToggleSearchBox(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToggleSearchBox(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pnlCustomMark.VisibleChanged
         ' The auto-mark panel is shown exactly when the custom-mark panel is hidden.
         pnlAutoMark.Visible = Not pnlCustomMark.Visible
     End Sub
@@ -106,7 +106,7 @@ Partial Public NotInheritable Class MainForm
         AppUtils.OpenWithShell(WebsiteLink)
     End Sub
 
-    Private Sub OnSecondaryAction(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnSecondaryAction(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles fileCloseItem.Click
         RunOperation()
     End Sub
 
@@ -118,7 +118,7 @@ Partial Public NotInheritable Class MainForm
         ProfileStore.ExportProfileFile()
     End Sub
 
-    Private Sub OnRefreshTree(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnRefreshTree(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles treeMenuRefreshItem.Click
         RefreshTree()
     End Sub
 
@@ -126,37 +126,37 @@ Partial Public NotInheritable Class MainForm
         Help.ShowHelp(Me, AppInfo.ReleaseTag)
     End Sub
 
-    Private Sub OnExit(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnExit(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitMenuItem2.Click, ExitToolButton.Click
         Close()
     End Sub
 
-    Private Sub OnBrowserCollapseAll(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnBrowserCollapseAll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles treeMenuCollapseItem.Click
         GetTreeListView52().CollapseAll()
     End Sub
 
-    Private Sub OnBrowserExpandAll(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnBrowserExpandAll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles treeMenuExpandItem.Click
         GetTreeListView52().ExpandAll()
     End Sub
 
-    Private Sub OnSetFlatView(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnSetFlatView(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles treeMenuPasteItem.Click
         SetFlatView(True)
     End Sub
 
-    Private Sub OnSortByName(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnSortByName(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles treeMenuDeleteItem.Click
         SortByName()
     End Sub
 
-    Private Sub OnSortBySize(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnSortBySize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles treeMenuRenameItem.Click
         SortBySize()
     End Sub
 
-    Private Sub OnShowGroupsToggled(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnShowGroupsToggled(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuShowGroups.CheckedChanged
         ' The setting is stored first, then the tree is rebuilt.
         AppSettings.ShowGroups = mnuShowGroups.Checked
         PopulateTree()
     End Sub
 
-    Private Sub OnResetLayout(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnResetLayout(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuEntry10.Click
         ShowSearchBox()
     End Sub
 
@@ -215,7 +215,7 @@ Partial Public NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub LoadItems(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub LoadItems(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles LoadWorker.DoWork
         Dim myObjFiles As FileListSource = GetVirtualListViewSlot1.VirtualListDataSource
         Dim SFRefreshTerms As Import.ScanState = e.Argument
         Dim i As Integer
@@ -269,7 +269,7 @@ Partial Public NotInheritable Class MainForm
         myObjFiles = Nothing
     End Sub
 
-    Private Sub OnItemsLoaded(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub OnItemsLoaded(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles LoadWorker.RunWorkerCompleted
         Try
             Dim SFRefreshTerms As Import.ScanState = e.Result
 
@@ -363,11 +363,11 @@ Partial Public NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub ComputeTree(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub ComputeTree(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles SaveWorker.DoWork
         e.Result = HashCacheDatabase.RefreshDuplicateGroups()
     End Sub
 
-    Private Sub OnTreeComputed(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub OnTreeComputed(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles SaveWorker.RunWorkerCompleted
         If CurrentMode = ViewMode.FindDuplicates Then
             pbScanStatus.Image = ImageResources.Image070
         Else
@@ -435,7 +435,7 @@ Partial Public NotInheritable Class MainForm
 
 #Region "Scheduled File Amount"
 
-    Private Sub ProcessRequest(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub ProcessRequest(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles ExportWorker.DoWork
         Try
             Dim bpx As ItemMarkingTasks.MarkRequest = e.Argument
 
@@ -487,7 +487,7 @@ Partial Public NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub OnRequestCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub OnRequestCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles ExportWorker.RunWorkerCompleted
         Try
             Dim bpx As ItemMarkingTasks.MarkRequest = e.Result
 
@@ -608,12 +608,12 @@ Partial Public NotInheritable Class MainForm
         Me.BackColor = SystemColors.Window
     End Sub
 
-    Private Sub OnShowGroupsChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnShowGroupsChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GetLoopCheck.CheckedChanged
         GetObjectListView53.ShowGroups = GetLoopCheck.Checked
         RebuildList2()
     End Sub
 
-    Private Sub OnRebuildRequested(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnRebuildRequested(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RebuildMenuItem.Click
         RebuildList2()
     End Sub
 
@@ -628,7 +628,7 @@ Partial Public NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub OnHideDetails(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnHideDetails(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GetZoomOutButton.Click
         RefreshPreview(False)
     End Sub
 

@@ -114,7 +114,7 @@ Partial Public NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub OnPlayerStopClick(sender As Object, e As EventArgs)
+    Private Sub OnPlayerStopClick(sender As Object, e As EventArgs) Handles GetRotateButton.Click
         StopPlayback(False)
     End Sub
 
@@ -151,7 +151,7 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub OnPlaybackTick(sender As Object, e As EventArgs)
+    Private Sub OnPlaybackTick(sender As Object, e As EventArgs) Handles GetSlideTimer.Tick
         ' When the player is no longer playing on a tick, the track has ended. It is rewound to
         ' the start and the button gets the same image as the stopped state.
         If Not _player.IsPlaying() Then
@@ -165,13 +165,13 @@ Partial Public NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub OnProgressScroll(sender As Object, e As EventArgs)
+    Private Sub OnProgressScroll(sender As Object, e As EventArgs) Handles GetZoomTrack.Scroll
         ' The track bar value is in seconds, matching the maximum set when the file was opened.
         _player.SetPosition(GetZoomTrack().Value)
         UpdateProgressDisplay()
     End Sub
 
-    Private Sub OnCloseClick(sender As Object, e As EventArgs)
+    Private Sub OnCloseClick(sender As Object, e As EventArgs) Handles GetBackPicture.Click
         StopPlayback(False)
         GetPlayerPanel().Visible = False
     End Sub
@@ -184,19 +184,19 @@ Partial Public NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub OnPreviewToggleClick(sender As Object, e As EventArgs)
+    Private Sub OnPreviewToggleClick(sender As Object, e As EventArgs) Handles LogoPicture.Click
         TogglePreviewPanel()
     End Sub
 
     Private Sub TogglePreviewPanel()
         If GetSizeLabel().Visible = False Then
             GetMainPicture().Size = New Size(128, 128)
-            GetLogoPicture().Image = ImageResources.Image143()
+            LogoPicture.Image = ImageResources.Image143()
             GetSizeLabel().Visible = True
         Else
             GetSizeLabel().Visible = False
             GetMainPicture().Size = New Size(38, 38)
-            GetLogoPicture().Image = ImageResources.Image039()
+            LogoPicture.Image = ImageResources.Image039()
         End If
     End Sub
 
@@ -251,7 +251,7 @@ Partial Public NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub OnAutoPlayCheckedChanged(sender As Object, e As EventArgs)
+    Private Sub OnAutoPlayCheckedChanged(sender As Object, e As EventArgs) Handles GetAutoPlayCheck.CheckedChanged
         ' The show-size option can only be changed while auto-play is checked.
         GetShowSizeCheck().Enabled = GetAutoPlayCheck().Checked
     End Sub

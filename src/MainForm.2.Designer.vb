@@ -1,60 +1,60 @@
 Partial NotInheritable Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents FileMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents EditMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents FileSeparator2 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ViewMenuItem2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents HelpMenuItem2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents LeftRadioButton As System.Windows.Forms.RadioButton
-    Friend WithEvents RightRadioButton As System.Windows.Forms.RadioButton
-    Friend WithEvents ModeRadioButton As System.Windows.Forms.RadioButton
-    Friend WithEvents ToolsMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents OptionsMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents SortMenuItem3 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents RecentMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents NewMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents OpenMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents SaveMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents PrintMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ZoomMenuItem2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents HelpTopicMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents SortMenuItem11 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents SortMenuItem12 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents OpenDialog As System.Windows.Forms.OpenFileDialog
-    Friend WithEvents SaveDialog As System.Windows.Forms.SaveFileDialog
-    Friend WithEvents CopyMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents PasteMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ClearMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents FirstToolSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents SecondToolSeparator As System.Windows.Forms.ToolStripSeparator
-    Public WithEvents ExportMenuItem2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ThirdToolSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents FourthToolSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ExportMenuItem5 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents RedoMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents FifthToolSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents RunButton As System.Windows.Forms.Button
-    Friend WithEvents CancelButton2 As System.Windows.Forms.Button
-    Friend WithEvents ProgressBar As System.Windows.Forms.ToolStripProgressBar
-    Friend WithEvents ReportMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ExportPdfMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ContextMenu As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents ContextCopyMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ContextPasteMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ContextDeleteMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ContextSeparator2 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents GridMenuItem6 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ContextRenameMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents MainPanel As System.Windows.Forms.Panel
-    Friend WithEvents MainTabs As System.Windows.Forms.TabControl
-    Friend WithEvents FirstTab As System.Windows.Forms.TabPage
-    Friend WithEvents SecondTab As System.Windows.Forms.TabPage
-    Friend WithEvents ThirdTab As System.Windows.Forms.TabPage
-    Friend WithEvents SecondPanel As System.Windows.Forms.Panel
-    Friend WithEvents LogoPicture As System.Windows.Forms.PictureBox
-    Friend WithEvents TitleLabel As System.Windows.Forms.Label
-    Friend WithEvents SubtitleLabel As System.Windows.Forms.Label
-    Friend WithEvents FooterPicture As System.Windows.Forms.PictureBox
-    Friend WithEvents FooterLabel As System.Windows.Forms.Label
+    Friend WithEvents FileMenuItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EditMenuItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileSeparator2 As New System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ViewMenuItem2 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpMenuItem2 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LeftRadioButton As New System.Windows.Forms.RadioButton
+    Friend WithEvents RightRadioButton As New System.Windows.Forms.RadioButton
+    Friend WithEvents ModeRadioButton As New System.Windows.Forms.RadioButton
+    Friend WithEvents ToolsMenuItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OptionsMenuItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SortMenuItem3 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RecentMenuItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NewMenuItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpenMenuItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveMenuItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PrintMenuItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ZoomMenuItem2 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpTopicMenuItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SortMenuItem11 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SortMenuItem12 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpenDialog As New System.Windows.Forms.OpenFileDialog
+    Friend WithEvents SaveDialog As New System.Windows.Forms.SaveFileDialog
+    Friend WithEvents CopyMenuItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PasteMenuItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ClearMenuItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FirstToolSeparator As New System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SecondToolSeparator As New System.Windows.Forms.ToolStripSeparator
+    Public WithEvents ExportMenuItem2 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ThirdToolSeparator As New System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents FourthToolSeparator As New System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ExportMenuItem5 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RedoMenuItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FifthToolSeparator As New System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RunButton As New System.Windows.Forms.Button
+    Friend WithEvents CancelButton2 As New System.Windows.Forms.Button
+    Friend WithEvents ProgressBar As New System.Windows.Forms.ToolStripProgressBar
+    Friend WithEvents ReportMenuItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExportPdfMenuItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenu As New System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ContextCopyMenuItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextPasteMenuItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextDeleteMenuItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextSeparator2 As New System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents GridMenuItem6 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextRenameMenuItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MainPanel As New System.Windows.Forms.Panel
+    Friend WithEvents MainTabs As New System.Windows.Forms.TabControl
+    Friend WithEvents FirstTab As New System.Windows.Forms.TabPage
+    Friend WithEvents SecondTab As New System.Windows.Forms.TabPage
+    Friend WithEvents ThirdTab As New System.Windows.Forms.TabPage
+    Friend WithEvents SecondPanel As New System.Windows.Forms.Panel
+    Friend WithEvents LogoPicture As New System.Windows.Forms.PictureBox
+    Friend WithEvents TitleLabel As New System.Windows.Forms.Label
+    Friend WithEvents SubtitleLabel As New System.Windows.Forms.Label
+    Friend WithEvents FooterPicture As New System.Windows.Forms.PictureBox
+    Friend WithEvents FooterLabel As New System.Windows.Forms.Label
 End Class

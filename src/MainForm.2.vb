@@ -6,52 +6,52 @@ Partial Public NotInheritable Class MainForm
     ''' Handles clauses. Assigning a new control to one of these fields moves its handlers to the
     ''' new control.
     ''' </summary>
-    Friend WithEvents _headerLabel As System.Windows.Forms.Label
-    Friend WithEvents _layoutTable13 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents _layoutTable14 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents _layoutTable15 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents _label18 As System.Windows.Forms.Label
-    Friend WithEvents _label19 As System.Windows.Forms.Label
-    Friend WithEvents _autoPlayCheck As System.Windows.Forms.CheckBox
-    Friend WithEvents _imageList2 As System.Windows.Forms.ImageList
-    Friend WithEvents _button12 As System.Windows.Forms.Button
-    Friend WithEvents _check7 As System.Windows.Forms.CheckBox
-    Friend WithEvents _intervalInput As System.Windows.Forms.NumericUpDown
-    Friend WithEvents _panel4 As System.Windows.Forms.Panel
-    Friend WithEvents _flowPanel21 As System.Windows.Forms.FlowLayoutPanel
-    Friend WithEvents _button13 As System.Windows.Forms.Button
-    Friend WithEvents _label20 As System.Windows.Forms.Label
-    Friend WithEvents _button14 As System.Windows.Forms.Button
-    Friend WithEvents _openButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _saveButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _button15 As System.Windows.Forms.Button
-    Friend WithEvents _controlsPanel As System.Windows.Forms.FlowLayoutPanel
-    Friend WithEvents _button16 As System.Windows.Forms.Button
-    Friend WithEvents _label21 As System.Windows.Forms.Label
-    Friend WithEvents _button17 As System.Windows.Forms.Button
-    Friend WithEvents _label22 As System.Windows.Forms.Label
-    Friend WithEvents _dateLabel As System.Windows.Forms.Label
-    Friend WithEvents _label24 As System.Windows.Forms.Label
-    Friend WithEvents _refreshTimer As System.Windows.Forms.Timer
-    Friend WithEvents _trackBar As System.Windows.Forms.TrackBar
-    Friend WithEvents _mainPicture As System.Windows.Forms.PictureBox
-    Friend WithEvents _picture8 As System.Windows.Forms.PictureBox
-    Friend WithEvents _fileMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _printButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _combo8 As System.Windows.Forms.ComboBox
-    Friend WithEvents _applyButton As System.Windows.Forms.Button
-    Friend WithEvents _exitButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _editMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _iconPicture As System.Windows.Forms.PictureBox
-    Friend WithEvents _buttonLayout As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents _captionLabel As System.Windows.Forms.Label
-    Friend WithEvents _frontPicture As System.Windows.Forms.PictureBox
-    Friend WithEvents _backPicture As System.Windows.Forms.PictureBox
-    Friend WithEvents _menuItem15 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _check8 As System.Windows.Forms.CheckBox
-    Friend WithEvents _check9 As System.Windows.Forms.CheckBox
-    Friend WithEvents _helpMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _aboutMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _headerLabel As New System.Windows.Forms.Label
+    Friend WithEvents _layoutTable13 As New System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents _layoutTable14 As New System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents _layoutTable15 As New System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents _label18 As New System.Windows.Forms.Label
+    Friend WithEvents _label19 As New System.Windows.Forms.Label
+    Friend WithEvents GetAutoPlayCheck As New System.Windows.Forms.CheckBox
+    Friend WithEvents _imageList2 As New System.Windows.Forms.ImageList
+    Friend WithEvents _button12 As New System.Windows.Forms.Button
+    Friend WithEvents _check7 As New System.Windows.Forms.CheckBox
+    Friend WithEvents GetIntervalInput As New System.Windows.Forms.NumericUpDown
+    Friend WithEvents _panel4 As New System.Windows.Forms.Panel
+    Friend WithEvents _flowPanel21 As New System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents _button13 As New System.Windows.Forms.Button
+    Friend WithEvents _label20 As New System.Windows.Forms.Label
+    Friend WithEvents _button14 As New System.Windows.Forms.Button
+    Friend WithEvents GetOpenButton As New System.Windows.Forms.ToolStripButton
+    Friend WithEvents GetSaveButton As New System.Windows.Forms.ToolStripButton
+    Friend WithEvents _button15 As New System.Windows.Forms.Button
+    Friend WithEvents _controlsPanel As New System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents _button16 As New System.Windows.Forms.Button
+    Friend WithEvents GetLabel21 As New System.Windows.Forms.Label
+    Friend WithEvents _button17 As New System.Windows.Forms.Button
+    Friend WithEvents _label22 As New System.Windows.Forms.Label
+    Friend WithEvents GetDateLabel As New System.Windows.Forms.Label
+    Friend WithEvents _label24 As New System.Windows.Forms.Label
+    Friend WithEvents _refreshTimer As New System.Windows.Forms.Timer
+    Friend WithEvents _trackBar As New System.Windows.Forms.TrackBar
+    Friend WithEvents GetMainPicture As New System.Windows.Forms.PictureBox
+    Friend WithEvents _picture8 As New System.Windows.Forms.PictureBox
+    Friend WithEvents GetFileMenu As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GetPrintButton As New System.Windows.Forms.ToolStripButton
+    Friend WithEvents _combo8 As New System.Windows.Forms.ComboBox
+    Friend WithEvents GetApplyButton As New System.Windows.Forms.Button
+    Friend WithEvents _exitButton As New System.Windows.Forms.ToolStripButton
+    Friend WithEvents GetEditMenu As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GetIconPicture As New System.Windows.Forms.PictureBox
+    Friend WithEvents GetButtonLayout As New System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents GetCaptionLabel As New System.Windows.Forms.Label
+    Friend WithEvents _frontPicture As New System.Windows.Forms.PictureBox
+    Friend WithEvents GetBackPicture As New System.Windows.Forms.PictureBox
+    Friend WithEvents _menuItem15 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents _check8 As New System.Windows.Forms.CheckBox
+    Friend WithEvents _check9 As New System.Windows.Forms.CheckBox
+    Friend WithEvents GetHelpMenu As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GetAboutMenu As New System.Windows.Forms.ToolStripMenuItem
 
     ''' <summary>
     ''' MyBase.OnLoad raises the Load event, so exceptions thrown by Load handlers are caught here

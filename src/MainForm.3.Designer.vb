@@ -1,64 +1,64 @@
 Partial Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents previewCaptionLabel As System.Windows.Forms.Label
-    Friend WithEvents optionsPanel As System.Windows.Forms.Panel
-    Friend WithEvents limitLabel As System.Windows.Forms.Label
-    Friend WithEvents limitNoneRadio As System.Windows.Forms.RadioButton
-    Friend WithEvents limitCustomRadio As System.Windows.Forms.RadioButton
-    Friend WithEvents limitNumeric As System.Windows.Forms.NumericUpDown
-    Friend WithEvents limitUnitLabel As System.Windows.Forms.Label
-    Friend WithEvents ageLabel As System.Windows.Forms.Label
-    Public WithEvents recursiveCheck As System.Windows.Forms.CheckBox
-    Public WithEvents hiddenCheck As System.Windows.Forms.CheckBox
-    Public WithEvents systemCheck As System.Windows.Forms.CheckBox
-    Friend WithEvents detailLabel1 As System.Windows.Forms.Label
-    Friend WithEvents detailLabel2 As System.Windows.Forms.Label
-    Friend WithEvents detailLabel3 As System.Windows.Forms.Label
-    Friend WithEvents detailLabel4 As System.Windows.Forms.Label
-    Friend WithEvents detailPicture1 As System.Windows.Forms.PictureBox
-    Friend WithEvents detailLabel5 As System.Windows.Forms.Label
-    Friend WithEvents detailPanel As System.Windows.Forms.Panel
-    Friend WithEvents detailPicture2 As System.Windows.Forms.PictureBox
-    Friend WithEvents detailPicture3 As System.Windows.Forms.PictureBox
-    Friend WithEvents detailPicture4 As System.Windows.Forms.PictureBox
-    Friend WithEvents detailRadio As System.Windows.Forms.RadioButton
-    Public WithEvents detailCheck1 As System.Windows.Forms.CheckBox
-    Friend WithEvents detailMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents detailMenuSeparator As System.Windows.Forms.ToolStripSeparator
-    Public WithEvents detailCheck2 As System.Windows.Forms.CheckBox
-    Public WithEvents detailCheck3 As System.Windows.Forms.CheckBox
-    Public WithEvents detailCheck4 As System.Windows.Forms.CheckBox
-    Friend WithEvents mainSplitContainer As System.Windows.Forms.SplitContainer
-    Friend WithEvents listTitleLabel As System.Windows.Forms.Label
-    Friend WithEvents listView As System.Windows.Forms.ListView
-    Friend WithEvents listInfoLabel As System.Windows.Forms.Label
-    Friend WithEvents listMenuItem1 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents listMenuItem2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents listMenuSeparator1 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents listMenuItem3 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents listMenuItem4 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents listMenuSeparator2 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents listMenuItem5 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents listMenuItem6 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents listMenuItem7 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents listMenuItem8 As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents listCheck1 As System.Windows.Forms.CheckBox
-    Public WithEvents listCheck2 As System.Windows.Forms.CheckBox
-    Public WithEvents listCheck3 As System.Windows.Forms.CheckBox
-    Public WithEvents listLabel As System.Windows.Forms.Label
-    Public WithEvents listPicture As System.Windows.Forms.PictureBox
-    Friend WithEvents listMenuItem9 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents listMenuItem10 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents listImageList As System.Windows.Forms.ImageList
-    Friend WithEvents searchTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents searchMenuSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents searchMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents searchLabel As System.Windows.Forms.Label
-    Friend WithEvents searchContextMenu As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents searchMenuItem1 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents searchMenuItem2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents searchMenuSeparator2 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents searchMenuItem3 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents searchMenuItem4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents previewCaptionLabel As New System.Windows.Forms.Label
+    Friend WithEvents optionsPanel As New System.Windows.Forms.Panel
+    Friend WithEvents limitLabel As New System.Windows.Forms.Label
+    Friend WithEvents limitNoneRadio As New System.Windows.Forms.RadioButton
+    Friend WithEvents limitCustomRadio As New System.Windows.Forms.RadioButton
+    Friend WithEvents limitNumeric As New System.Windows.Forms.NumericUpDown
+    Friend WithEvents limitUnitLabel As New System.Windows.Forms.Label
+    Friend WithEvents ageLabel As New System.Windows.Forms.Label
+    Public WithEvents recursiveCheck As New System.Windows.Forms.CheckBox
+    Public WithEvents hiddenCheck As New System.Windows.Forms.CheckBox
+    Public WithEvents systemCheck As New System.Windows.Forms.CheckBox
+    Friend WithEvents detailLabel1 As New System.Windows.Forms.Label
+    Friend WithEvents detailLabel2 As New System.Windows.Forms.Label
+    Friend WithEvents detailLabel3 As New System.Windows.Forms.Label
+    Friend WithEvents detailLabel4 As New System.Windows.Forms.Label
+    Friend WithEvents detailPicture1 As New System.Windows.Forms.PictureBox
+    Friend WithEvents detailLabel5 As New System.Windows.Forms.Label
+    Friend WithEvents detailPanel As New System.Windows.Forms.Panel
+    Friend WithEvents detailPicture2 As New System.Windows.Forms.PictureBox
+    Friend WithEvents detailPicture3 As New System.Windows.Forms.PictureBox
+    Friend WithEvents detailPicture4 As New System.Windows.Forms.PictureBox
+    Friend WithEvents detailRadio As New System.Windows.Forms.RadioButton
+    Public WithEvents detailCheck1 As New System.Windows.Forms.CheckBox
+    Friend WithEvents detailMenuItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents detailMenuSeparator As New System.Windows.Forms.ToolStripSeparator
+    Public WithEvents detailCheck2 As New System.Windows.Forms.CheckBox
+    Public WithEvents detailCheck3 As New System.Windows.Forms.CheckBox
+    Public WithEvents detailCheck4 As New System.Windows.Forms.CheckBox
+    Friend WithEvents mainSplitContainer As New System.Windows.Forms.SplitContainer
+    Friend WithEvents listTitleLabel As New System.Windows.Forms.Label
+    Friend WithEvents listView As New System.Windows.Forms.ListView
+    Friend WithEvents listInfoLabel As New System.Windows.Forms.Label
+    Friend WithEvents listMenuItem1 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents listMenuItem2 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents listMenuSeparator1 As New System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents listMenuItem3 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents listMenuItem4 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents listMenuSeparator2 As New System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents listMenuItem5 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents listMenuItem6 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents listMenuItem7 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents listMenuItem8 As New System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents listCheck1 As New System.Windows.Forms.CheckBox
+    Public WithEvents listCheck2 As New System.Windows.Forms.CheckBox
+    Public WithEvents listCheck3 As New System.Windows.Forms.CheckBox
+    Public WithEvents listLabel As New System.Windows.Forms.Label
+    Public WithEvents listPicture As New System.Windows.Forms.PictureBox
+    Friend WithEvents listMenuItem9 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents listMenuItem10 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents listImageList As New System.Windows.Forms.ImageList
+    Friend WithEvents searchTextBox As New System.Windows.Forms.TextBox
+    Friend WithEvents searchMenuSeparator As New System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents searchMenuItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents searchLabel As New System.Windows.Forms.Label
+    Friend WithEvents searchContextMenu As New System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents searchMenuItem1 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents searchMenuItem2 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents searchMenuSeparator2 As New System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents searchMenuItem3 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents searchMenuItem4 As New System.Windows.Forms.ToolStripMenuItem
 End Class

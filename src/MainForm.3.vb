@@ -10,10 +10,9 @@ Partial Public NotInheritable Class MainForm
 #End Region
 
     ''' <summary>
-    ''' Wired to Load, FormClosing and FormClosed, so every step below runs on each of those three
-    ''' events, not only at startup.
+    ''' Wired to Load only, so the steps below run once, at startup.
     ''' </summary>
-    Private Sub InitializeForm(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load, Me.FormClosing, Me.FormClosed
+    Private Sub InitializeForm(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
 
         ' =================================== Initialization =================================== '
 
@@ -278,7 +277,7 @@ Partial Public NotInheritable Class MainForm
             ZoomMenuItem2.Image = OptionsMenuItem.Image
             HelpTopicMenuItem.Image = SupportMenuItem.Image
             GetMenuItemSlot7.Image = ZoomMenuItem.Image
-            ContextCaptionItem.Image = CaptionLabel.Image
+            ContextCaptionItem.Image = GetCaptionLabel.Image
             NameLabel.Image = NameImageLabel.Image
             OpenToolButton.Image = OpenMenuItem.Image
             SaveToolButton.Image = SaveMenuItem.Image
@@ -377,10 +376,9 @@ Partial Public NotInheritable Class MainForm
     End Function
 
     ''' <summary>
-    ''' Also handles KeyDown, so this body runs again on every key press that reaches the form, not
-    ''' only when it is first shown.
+    ''' Runs once, when the form is first shown.
     ''' </summary>
-    Private Sub OnFormShown(sender As Object, e As EventArgs) Handles Me.Shown, Me.KeyDown
+    Private Sub OnFormShown(sender As Object, e As EventArgs) Handles Me.Shown
         Try
             ' Closes when LicenseInfo(1) is empty. Execution still continues through the rest of
             ' this method.

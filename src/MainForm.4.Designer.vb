@@ -1,53 +1,53 @@
 Partial Public NotInheritable Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents searchMenuItem5 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents searchMenuSeparator3 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents scanWorker As System.ComponentModel.BackgroundWorker
-    Public WithEvents autoScanCheck As System.Windows.Forms.CheckBox
-    Friend WithEvents scanStartButton As System.Windows.Forms.Button
-    Friend WithEvents scanStopButton As System.Windows.Forms.Button
-    Friend WithEvents scanPauseButton As System.Windows.Forms.Button
-    Friend WithEvents scanResetButton As System.Windows.Forms.Button
-    Friend WithEvents scanModeComboBox As System.Windows.Forms.ComboBox
-    Friend WithEvents scanModeLabel As System.Windows.Forms.Label
-    Friend WithEvents scanMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents scanSettingsButton As System.Windows.Forms.Button
-    Friend WithEvents scanInfoLabel As System.Windows.Forms.Label
-    Friend WithEvents scanHelpButton As System.Windows.Forms.Button
-    Friend WithEvents scanStatusLabel As System.Windows.Forms.Label
-    Friend WithEvents scanMenuItem2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents scanMenuSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents scanStatusStripLabel As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents treeView As BrightIdeasSoftware.TreeListView
-    Friend WithEvents treeImageList As System.Windows.Forms.ImageList
-    Friend WithEvents treeStateImageList As System.Windows.Forms.ImageList
-    Friend WithEvents treeMenuItemA As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents treeMenuSeparatorA As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents treeMenuItemB As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents objectListView As BrightIdeasSoftware.VirtualObjectListView
-    Friend WithEvents objectMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents objectLabel As System.Windows.Forms.Label
-    Public WithEvents objectPicture As System.Windows.Forms.PictureBox
-    Friend WithEvents objectMenuItem1 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents objectMenuItem2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents objectMenuItem3 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents objectMenuItem4 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents objectMenuItem5 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents objectMenuItem6 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents objectMenuItem7 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents objectFlowPanel As System.Windows.Forms.FlowLayoutPanel
-    Friend WithEvents objectLabel2 As System.Windows.Forms.Label
-    Friend WithEvents objectPicture2 As System.Windows.Forms.PictureBox
-    Friend WithEvents objectLabel3 As System.Windows.Forms.Label
-    Friend WithEvents objectMenuItem8 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents objectFlowPanel2 As System.Windows.Forms.FlowLayoutPanel
-    Friend WithEvents objectMenuSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents objectMenuItem9 As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents optionCheck1 As System.Windows.Forms.CheckBox
-    Public WithEvents optionCheck2 As System.Windows.Forms.CheckBox
-    Public WithEvents optionCheck3 As System.Windows.Forms.CheckBox
-    Public WithEvents optionCheck4 As System.Windows.Forms.CheckBox
-    Public WithEvents optionCheck5 As System.Windows.Forms.CheckBox
-    Public WithEvents optionCheck6 As System.Windows.Forms.CheckBox
+    Friend WithEvents searchMenuItem5 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents searchMenuSeparator3 As New System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents scanWorker As New System.ComponentModel.BackgroundWorker
+    Public WithEvents autoScanCheck As New System.Windows.Forms.CheckBox
+    Friend WithEvents scanStartButton As New System.Windows.Forms.Button
+    Friend WithEvents scanStopButton As New System.Windows.Forms.Button
+    Friend WithEvents scanPauseButton As New System.Windows.Forms.Button
+    Friend WithEvents scanResetButton As New System.Windows.Forms.Button
+    Friend WithEvents scanModeComboBox As New System.Windows.Forms.ComboBox
+    Friend WithEvents scanModeLabel As New System.Windows.Forms.Label
+    Friend WithEvents scanMenuItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents scanSettingsButton As New System.Windows.Forms.Button
+    Friend WithEvents scanInfoLabel As New System.Windows.Forms.Label
+    Friend WithEvents scanHelpButton As New System.Windows.Forms.Button
+    Friend WithEvents scanStatusLabel As New System.Windows.Forms.Label
+    Friend WithEvents scanMenuItem2 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents scanMenuSeparator As New System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents scanStatusStripLabel As New System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents treeView As New BrightIdeasSoftware.TreeListView
+    Friend WithEvents treeImageList As New System.Windows.Forms.ImageList
+    Friend WithEvents treeStateImageList As New System.Windows.Forms.ImageList
+    Friend WithEvents treeMenuItemA As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents treeMenuSeparatorA As New System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents treeMenuItemB As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents objectListView As New BrightIdeasSoftware.VirtualObjectListView
+    Friend WithEvents objectMenuItem As New System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents objectLabel As New System.Windows.Forms.Label
+    Public WithEvents objectPicture As New System.Windows.Forms.PictureBox
+    Friend WithEvents objectMenuItem1 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents objectMenuItem2 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents objectMenuItem3 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents objectMenuItem4 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents objectMenuItem5 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents objectMenuItem6 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents objectMenuItem7 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents objectFlowPanel As New System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents objectLabel2 As New System.Windows.Forms.Label
+    Friend WithEvents objectPicture2 As New System.Windows.Forms.PictureBox
+    Friend WithEvents objectLabel3 As New System.Windows.Forms.Label
+    Friend WithEvents objectMenuItem8 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents objectFlowPanel2 As New System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents objectMenuSeparator As New System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents objectMenuItem9 As New System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents optionCheck1 As New System.Windows.Forms.CheckBox
+    Public WithEvents optionCheck2 As New System.Windows.Forms.CheckBox
+    Public WithEvents optionCheck3 As New System.Windows.Forms.CheckBox
+    Public WithEvents optionCheck4 As New System.Windows.Forms.CheckBox
+    Public WithEvents optionCheck5 As New System.Windows.Forms.CheckBox
+    Public WithEvents optionCheck6 As New System.Windows.Forms.CheckBox
 End Class

@@ -199,7 +199,7 @@ Partial Public NotInheritable Class MainForm
                                 GetVirtualListViewSlot1.Focus()
                             End If
                             Changefrom_Views(False, False)
-                            control_multi_result.UpdateView()
+                            SideMenuPanel.ApplyVisibility()
                         End If
 
                     Case ViewMode.MultiManage
@@ -254,7 +254,7 @@ Partial Public NotInheritable Class MainForm
                             End If
                             GetTreeListViewSlot1.Focus()
                             Changefrom_Views(False, False)
-                            control_multi_result.UpdateView()
+                            SideMenuPanel.ApplyVisibility()
                         End If
 
                     Case ViewMode.Finish
@@ -354,7 +354,7 @@ Partial Public NotInheritable Class MainForm
                                 GetTreeListViewSlot1.Focus()
                             End If
                             Changefrom_Views(False, False)
-                            control_multi_result.UpdateView()
+                            SideMenuPanel.ApplyVisibility()
                         End If
                 End Select
                 Me.ResumeLayout()
@@ -415,27 +415,27 @@ Partial Public NotInheritable Class MainForm
     ''' <summary>
     ''' All mode buttons pass force False, so clicking the mode already shown does nothing.
     ''' </summary>
-    Private Sub Button_ModeStart_Click(sender As Object, e As EventArgs)
+    Private Sub Button_ModeStart_Click(sender As Object, e As EventArgs) Handles Button_ModeStart.Click, Panel_Mode.Click
         ChangeFormMode(ViewMode.Start, False)
     End Sub
 
-    Private Sub Button_ModeSingle_Click(sender As Object, e As EventArgs)
+    Private Sub Button_ModeSingle_Click(sender As Object, e As EventArgs) Handles FooterPicture.Click, MainLayout.Click
         ChangeFormMode(ViewMode.Filesearch, False)
     End Sub
 
-    Private Sub Button_ModeResults_Click(sender As Object, e As EventArgs)
+    Private Sub Button_ModeResults_Click(sender As Object, e As EventArgs) Handles PreviewBox.Click, PreviewLayout.Click
         ChangeFormMode(ViewMode.Results, False)
     End Sub
 
-    Private Sub Button_ModeMulti_Click(sender As Object, e As EventArgs)
+    Private Sub Button_ModeMulti_Click(sender As Object, e As EventArgs) Handles Button_ModeMultiManage.Click, GetThumbnailLayout.Click
         ChangeFormMode(ViewMode.MultiManage, False)
     End Sub
 
-    Private Sub Button_ModeMulti_Results_Click(sender As Object, e As EventArgs)
+    Private Sub Button_ModeMulti_Results_Click(sender As Object, e As EventArgs) Handles GetPictureBoxSlot2.Click, FooterLayout.Click
         ChangeFormMode(ViewMode.MultiResults, False)
     End Sub
 
-    Private Sub Button_ModeFinish_Click(sender As Object, e As EventArgs)
+    Private Sub Button_ModeFinish_Click(sender As Object, e As EventArgs) Handles Button_ModeFilesearchCards.Click, GetToolbarLayout.Click
         ChangeFormMode(ViewMode.Finish, False)
     End Sub
 
@@ -494,7 +494,7 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
 
-    Private Sub CopyPicturesToPortableModeToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub CopyPicturesToPortableModeToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles optionMenuItem3.Click
         Dim frm As New EntryEditor()
         Try
             frm.FirstSource = ApplyButton
@@ -544,7 +544,7 @@ Partial Public NotInheritable Class MainForm
             Buttons_Results_DeleteSucessAY.Enabled = d1 And Not RefListView Or d2 And RefListView
             Buttons_Results_DeletePercentOptionsX.Enabled = d1 And Not RefListView Or d2 And RefListView
             Buttons_Results_DeletePercentOptionsY.Enabled = d1 And Not RefListView Or d2 And RefListView
-            control_multi_result.Enabled = d1 And Not RefListView Or d2 And RefListView
+            SideMenuPanel.Enabled = d1 And Not RefListView Or d2 And RefListView
             MenuStrip_SingleList.Enabled = d1 And Not RefListView Or d2 And RefListView
             GetPrintButton.Enabled = d1 And Not RefListView Or d2 And RefListView
             CheckBox_ResultViews_MarkFiles.Enabled = d1 And Not RefListView Or d2 And RefListView
@@ -570,7 +570,7 @@ Partial Public NotInheritable Class MainForm
                 GetFooterLayout.Visible = False
                 GetThumbnailLayout.Visible = False
             End If
-            control_multi_result.Enabled = False
+            SideMenuPanel.Enabled = False
             MenuStrip_SingleList.Enabled = False
             GetPrintButton.Enabled = False
             CheckBox_ResultViews_MarkFiles.Enabled = False
@@ -614,15 +614,15 @@ Partial Public NotInheritable Class MainForm
     ''' <summary>
     ''' The three entries pass 0, 1 and 2; the numbers in the handler names are not what is passed.
     ''' </summary>
-    Private Sub ToolStripTextBox_ComparingSpeedP1_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripTextBox_ComparingSpeedP1_Click(sender As Object, e As EventArgs) Handles optionMenuItem5.Click
         SetComparingSpeed(0)
     End Sub
 
-    Private Sub ToolStripTextBox_ComparingSpeedP5_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripTextBox_ComparingSpeedP5_Click(sender As Object, e As EventArgs) Handles optionMenuItem6.Click
         SetComparingSpeed(1)
     End Sub
 
-    Private Sub ToolStripTextBox_ComparingSpeedP11_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripTextBox_ComparingSpeedP11_Click(sender As Object, e As EventArgs) Handles optionMenuItem7.Click
         SetComparingSpeed(2)
     End Sub
 

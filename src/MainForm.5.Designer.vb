@@ -1,69 +1,69 @@
 Partial Public NotInheritable Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents optionNumeric1 As NumericUpDown
-    Public WithEvents optionCheck7 As CheckBox
-    Friend WithEvents optionNumeric2 As NumericUpDown
-    Friend WithEvents optionLabel1 As Label
-    Friend WithEvents optionLabel2 As Label
-    Friend WithEvents flowPanel1 As FlowLayoutPanel
-    Friend WithEvents flowPanel2 As FlowLayoutPanel
-    Friend WithEvents flowPanel3 As FlowLayoutPanel
-    Friend WithEvents flowPanel4 As FlowLayoutPanel
-    Friend WithEvents layoutTable1 As TableLayoutPanel
-    Friend WithEvents optionCheck8 As CheckBox
-    Friend WithEvents optionLabel3 As Label
-    Friend WithEvents optionCheck9 As CheckBox
-    Friend WithEvents optionLabel4 As Label
-    Friend WithEvents optionLabel5 As Label
-    Friend WithEvents optionNumeric3 As NumericUpDown
-    Friend WithEvents optionNumeric4 As NumericUpDown
-    Friend WithEvents optionNumeric5 As NumericUpDown
-    Friend WithEvents optionNumeric6 As NumericUpDown
-    Friend WithEvents optionLabel6 As Label
-    Friend WithEvents optionNumeric7 As NumericUpDown
-    Friend WithEvents optionLabel7 As Label
-    Friend WithEvents optionNumeric8 As NumericUpDown
-    Friend WithEvents optionMenuItem As ToolStripMenuItem
-    Friend WithEvents flowPanel5 As FlowLayoutPanel
-    Friend WithEvents optionLabel8 As Label
-    Friend WithEvents optionLabel9 As Label
-    Friend WithEvents flowPanel6 As FlowLayoutPanel
-    Friend WithEvents optionPicture1 As PictureBox
-    Friend WithEvents flowPanel7 As FlowLayoutPanel
-    Friend WithEvents optionPicture2 As PictureBox
-    Friend WithEvents flowPanel8 As FlowLayoutPanel
-    Friend WithEvents flowPanel9 As FlowLayoutPanel
-    Friend WithEvents optionPicture3 As PictureBox
-    Friend WithEvents optionLabel10 As Label
-    Friend WithEvents layoutTable2 As TableLayoutPanel
-    Friend WithEvents layoutTable3 As TableLayoutPanel
-    Friend WithEvents optionButton As Button
-    Friend WithEvents layoutTable4 As TableLayoutPanel
-    Friend WithEvents optionNumeric9 As NumericUpDown
-    Friend WithEvents optionNumeric10 As NumericUpDown
-    Friend WithEvents flowPanel10 As FlowLayoutPanel
-    Friend WithEvents optionPicture4 As PictureBox
-    Friend WithEvents flowPanel11 As FlowLayoutPanel
-    Friend WithEvents optionPicture5 As PictureBox
-    Friend WithEvents optionLabel11 As Label
-    Friend WithEvents layoutTable5 As TableLayoutPanel
-    Friend WithEvents flowPanel12 As FlowLayoutPanel
-    Friend WithEvents optionPicture6 As PictureBox
-    Friend WithEvents optionLabel12 As Label
-    Friend WithEvents secondTreeView As BrightIdeasSoftware.TreeListView
-    Friend WithEvents secondListView As BrightIdeasSoftware.ObjectListView
-    Friend WithEvents optionCheck10 As CheckBox
-    Friend WithEvents secondSplitContainer As SplitContainer
-    Friend WithEvents layoutTable6 As TableLayoutPanel
-    Public WithEvents optionCheck11 As CheckBox
-    Friend WithEvents layoutTable7 As TableLayoutPanel
-    Friend WithEvents flowPanel13 As FlowLayoutPanel
-    Public WithEvents optionLabel13 As Label
-    Friend WithEvents flowPanel14 As FlowLayoutPanel
-    Public WithEvents optionLabel14 As Label
-    Friend WithEvents flowPanel15 As FlowLayoutPanel
-    Friend WithEvents optionMenuItem2 As ToolStripMenuItem
-    Friend WithEvents optionMenuItem3 As ToolStripMenuItem
+    Friend WithEvents optionNumeric1 As New NumericUpDown
+    Public WithEvents optionCheck7 As New CheckBox
+    Friend WithEvents optionNumeric2 As New NumericUpDown
+    Friend WithEvents optionLabel1 As New Label
+    Friend WithEvents optionLabel2 As New Label
+    Friend WithEvents flowPanel1 As New FlowLayoutPanel
+    Friend WithEvents flowPanel2 As New FlowLayoutPanel
+    Friend WithEvents flowPanel3 As New FlowLayoutPanel
+    Friend WithEvents flowPanel4 As New FlowLayoutPanel
+    Friend WithEvents layoutTable1 As New TableLayoutPanel
+    Friend WithEvents optionCheck8 As New CheckBox
+    Friend WithEvents optionLabel3 As New Label
+    Friend WithEvents optionCheck9 As New CheckBox
+    Friend WithEvents optionLabel4 As New Label
+    Friend WithEvents optionLabel5 As New Label
+    Friend WithEvents optionNumeric3 As New NumericUpDown
+    Friend WithEvents optionNumeric4 As New NumericUpDown
+    Friend WithEvents optionNumeric5 As New NumericUpDown
+    Friend WithEvents optionNumeric6 As New NumericUpDown
+    Friend WithEvents optionLabel6 As New Label
+    Friend WithEvents optionNumeric7 As New NumericUpDown
+    Friend WithEvents optionLabel7 As New Label
+    Friend WithEvents optionNumeric8 As New NumericUpDown
+    Friend WithEvents optionMenuItem As New ToolStripMenuItem
+    Friend WithEvents flowPanel5 As New FlowLayoutPanel
+    Friend WithEvents optionLabel8 As New Label
+    Friend WithEvents optionLabel9 As New Label
+    Friend WithEvents flowPanel6 As New FlowLayoutPanel
+    Friend WithEvents optionPicture1 As New PictureBox
+    Friend WithEvents flowPanel7 As New FlowLayoutPanel
+    Friend WithEvents optionPicture2 As New PictureBox
+    Friend WithEvents flowPanel8 As New FlowLayoutPanel
+    Friend WithEvents flowPanel9 As New FlowLayoutPanel
+    Friend WithEvents optionPicture3 As New PictureBox
+    Friend WithEvents optionLabel10 As New Label
+    Friend WithEvents layoutTable2 As New TableLayoutPanel
+    Friend WithEvents layoutTable3 As New TableLayoutPanel
+    Friend WithEvents optionButton As New Button
+    Friend WithEvents layoutTable4 As New TableLayoutPanel
+    Friend WithEvents optionNumeric9 As New NumericUpDown
+    Friend WithEvents optionNumeric10 As New NumericUpDown
+    Friend WithEvents flowPanel10 As New FlowLayoutPanel
+    Friend WithEvents optionPicture4 As New PictureBox
+    Friend WithEvents flowPanel11 As New FlowLayoutPanel
+    Friend WithEvents optionPicture5 As New PictureBox
+    Friend WithEvents optionLabel11 As New Label
+    Friend WithEvents layoutTable5 As New TableLayoutPanel
+    Friend WithEvents flowPanel12 As New FlowLayoutPanel
+    Friend WithEvents optionPicture6 As New PictureBox
+    Friend WithEvents optionLabel12 As New Label
+    Friend WithEvents secondTreeView As New BrightIdeasSoftware.TreeListView
+    Friend WithEvents secondListView As New BrightIdeasSoftware.ObjectListView
+    Friend WithEvents optionCheck10 As New CheckBox
+    Friend WithEvents secondSplitContainer As New SplitContainer
+    Friend WithEvents layoutTable6 As New TableLayoutPanel
+    Public WithEvents optionCheck11 As New CheckBox
+    Friend WithEvents layoutTable7 As New TableLayoutPanel
+    Friend WithEvents flowPanel13 As New FlowLayoutPanel
+    Public WithEvents optionLabel13 As New Label
+    Friend WithEvents flowPanel14 As New FlowLayoutPanel
+    Public WithEvents optionLabel14 As New Label
+    Friend WithEvents flowPanel15 As New FlowLayoutPanel
+    Friend WithEvents optionMenuItem2 As New ToolStripMenuItem
+    Friend WithEvents optionMenuItem3 As New ToolStripMenuItem
 
 End Class

@@ -107,19 +107,19 @@ Partial Public NotInheritable Class MainForm
         Me.GetVirtualListViewSlot1.RebuildColumns()
     End Sub
 
-    Private Sub MediaSplitter_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MediaSplitter_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CommandMediatoolstripbutton.Click
         MediaSplitter()
     End Sub
 
-    Private Sub FolderSplitter_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FolderSplitter_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FolderMediatoolstripbutton.Click
         FolderSplitter()
     End Sub
 
-    Private Sub MarksSizeDateSplitter_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MarksSizeDateSplitter_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MarksSizeDateTakenToolStripButton.Click
         MarksSizeDateSplitter()
     End Sub
 
-    Private Sub DetailSplitter_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub DetailSplitter_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CustomMediatoolstripbutton.Click
         DetailSplitter()
     End Sub
 
@@ -252,7 +252,7 @@ Partial Public NotInheritable Class MainForm
 
 #Region "Visiblity"
 
-    Private Sub MoreInfoToolStripButton_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MoreInfoToolStripButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles secondToolButton1.Click
         ToggleFileList(False)
     End Sub
 
@@ -277,14 +277,14 @@ Partial Public NotInheritable Class MainForm
         BrowseButton.Enabled = Not ModeRadioButton.Checked
     End Sub
 
-    Private Sub ContinueAfterCheckBox_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ContinueAfterCheckBox_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles EnableCheckBox.CheckedChanged
         EnableTimeCheck()
     End Sub
-    Private Sub CustomRadioButton_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CustomRadioButton_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ModeCombo.SelectedIndexChanged
         ModeLabel.Text = ModeCombo.Text
     End Sub
 
-    Private Sub ContinueDetection_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ContinueDetection_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ModeRadioButton.CheckedChanged
         EnableTimeCheck()
     End Sub
 
@@ -500,11 +500,11 @@ Partial Public NotInheritable Class MainForm
     ''' <summary>
     ''' The run item is enabled only when a tool path is configured.
     ''' </summary>
-    Private Sub External_Tools_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub External_Tools_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles toolsMenu.DropDownOpening
         GetMenuItemSlot11.Enabled = AppSettings.ExternalToolPath <> String.Empty
     End Sub
 
-    Private Sub RunExternalTool_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RunExternalTool_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles GetMenuItemSlot11.Click
         RunExternalTool()
     End Sub
 
@@ -521,27 +521,27 @@ Partial Public NotInheritable Class MainForm
 
 #Region "Menu Actions"
 
-    Private Sub ImportCatalog_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ImportCatalog_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles toolsImportItem.Click
         CatalogCommands.ImportCatalog()
     End Sub
 
-    Private Sub ExportCatalog_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ExportCatalog_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles toolsExportItem.Click
         CatalogCommands.ExportCatalog(False, String.Empty, False)
     End Sub
 
-    Private Sub ExportCatalogSelected_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ExportCatalogSelected_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExportMenuItem.Click
         CatalogCommands.ExportCatalog(True, String.Empty, False)
     End Sub
 
-    Private Sub ExportCatalogReport_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ExportCatalogReport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExportMenuItem3.Click
         CatalogCommands.ExportCatalog(False, String.Empty, True)
     End Sub
 
-    Private Sub ExportFolderList_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ExportFolderList_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExportMenuItem5.Click
         CatalogCommands.ExportFolderList(True, String.Empty)
     End Sub
 
-    Private Sub ShowOptionsPanel_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ShowOptionsPanel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles toolsOptionsItem.Click
         OptionsPanel.Visible = True
         ' Switches to the duplicate files view unless a duplicate files or folders view is already
         ' showing.
@@ -573,15 +573,15 @@ Partial Public NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub Backup_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Backup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles optionMenuItem2.Click
         ShowBackup()
     End Sub
 
-    Private Sub Language_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Language_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles optionMenuItem.Click
         ShowLanguageForm()
     End Sub
 
-    Private Sub LanguageButton_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub LanguageButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles button7.Click
         ShowLanguageForm()
     End Sub
 
@@ -595,25 +595,25 @@ Partial Public NotInheritable Class MainForm
         AppContext.Current.ResultsForm.ApplyLanguage()
     End Sub
 
-    Private Sub About_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub About_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles helpAboutItem.Click
         AppContext.Current.AboutForm.ShowDialog(Me)
     End Sub
 
-    Private Sub Help_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Help_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuItem1.Click
         Help.ShowHelp(Me, AppInfo.ReleaseTag)
     End Sub
 
-    Private Sub Website_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Website_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SortMenuItem11.Click
         Dim link As String = StringDecoder.Decode(-151136752) & AppInfo.FallbackText
         AppUtils.OpenWithShell(link)
     End Sub
 
-    Private Sub OpenLink_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OpenLink_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SortMenuItem12.Click
         Dim link As String = StringDecoder.Decode(-151136567)
         AppUtils.OpenWithShell(link)
     End Sub
 
-    Private Sub CheckUpdates_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CheckUpdates_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SortMenuItem3.Click
         CheckUpdates()
     End Sub
 
@@ -625,11 +625,11 @@ Partial Public NotInheritable Class MainForm
         Me.Cursor = Cursors.Default
     End Sub
 
-    Private Sub ToolTipsOption_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolTipsOption_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AboutMenuItem.Click
         AppSettings.ShowToolTips = AboutMenuItem.Checked
     End Sub
 
-    Private Sub StatusHintsOption_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub StatusHintsOption_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AboutMenuItem.Click
         AppSettings.ShowStatusHints = AboutMenuItem.Checked
     End Sub
 
@@ -637,26 +637,26 @@ Partial Public NotInheritable Class MainForm
     ''' Auto-select is available only while the paste option is checked. Unchecking paste also
     ''' unchecks auto-select.
     ''' </summary>
-    Private Sub PasteOption_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PasteOption_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles PasteMenuItem2.CheckedChanged
         AutoSelectMenuItem.Enabled = PasteMenuItem2.Checked
         If Not PasteMenuItem2.Checked Then
             AutoSelectMenuItem.Checked = False
         End If
     End Sub
 
-    Private Sub AutoSelectOption_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub AutoSelectOption_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AutoSelectMenuItem.Click
         AppSettings.AutoSelectFirst = AutoSelectMenuItem.Checked
     End Sub
 
-    Private Sub UndoOption_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub UndoOption_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles UndoMenuItem.Click
         AppSettings.KeepUndoHistory = UndoMenuItem.Checked
     End Sub
 
-    Private Sub LanguageOption_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub LanguageOption_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LanguageMenuItem.Click
         AppSettings.UseSystemLanguage = LanguageMenuItem.Checked
     End Sub
 
-    Private Sub LockList_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub LockList_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles objectMenuItem1.Click
         CatalogCommands.LockListView()
     End Sub
 
@@ -664,7 +664,7 @@ Partial Public NotInheritable Class MainForm
     ''' Records that the selection assistant was shown and switches to the duplicate files view
     ''' unless a duplicate view is already showing.
     ''' </summary>
-    Private Sub ShowDuplicateSelection_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ShowDuplicateSelection_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles toolMenuItem.Click
         DuplicateSelection.Visible = True
         AppSettings.SelectionAssistantShown = True
         If Not (CurrentMode = ViewMode.DuplicateFiles) And Not (CurrentMode = ViewMode.DuplicateFolders) Then
@@ -673,7 +673,7 @@ Partial Public NotInheritable Class MainForm
         DuplicateSelection.Focus()
     End Sub
 
-    Private Sub OpenSupport_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OpenSupport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SupportMenuItem.Click
         Try
             Process.Start(New ProcessStartInfo With {.FileName = StringDecoder.Decode(-151136601), .UseShellExecute = True, .WindowStyle = ProcessWindowStyle.Normal, .Arguments = StringDecoder.Decode(-151136588)})
         Catch ex As Exception
@@ -681,7 +681,7 @@ Partial Public NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub ShowProgress_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ShowProgress_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles detailMenuItem.Click
         AppContext.Current.ProgressForm.ShowDialog()
     End Sub
 
@@ -707,7 +707,7 @@ Partial Public NotInheritable Class MainForm
     ''' selection, or a selection that is not a MediaEntry, the exception is swallowed and nothing
     ''' happens.
     ''' </summary>
-    Private Sub EditSeletedFile_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub EditSeletedFile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PreviewMenuItem.Click
         Try
             If FileScanner.IsMediaFile(DirectCast(Me.GetVirtualListViewSlot1.SelectedObject, MediaEntry).filename) Then
                 RefreshPreview(True)

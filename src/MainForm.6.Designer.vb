@@ -1,61 +1,61 @@
 Partial Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents optionMenuItem4 As ToolStripMenuItem
-    Friend WithEvents optionMenuItem5 As ToolStripMenuItem
-    Friend WithEvents optionMenuItem6 As ToolStripMenuItem
-    Friend WithEvents optionMenuItem7 As ToolStripMenuItem
-    Friend WithEvents layoutTable8 As TableLayoutPanel
-    Friend WithEvents flowPanel16 As FlowLayoutPanel
-    Friend WithEvents layoutTable9 As TableLayoutPanel
-    Friend WithEvents SideMenuPanel As SideMenu
-    Friend WithEvents databaseButton As Button
-    Friend WithEvents mainToolStrip As ToolStrip
-    Friend WithEvents toolStripLabel1 As ToolStripLabel
-    Friend WithEvents toolStripButton1 As ToolStripButton
-    Friend WithEvents toolStripButton2 As ToolStripButton
-    Friend WithEvents toolStripButton3 As ToolStripButton
-    Friend WithEvents toolStripButton4 As ToolStripButton
-    Friend WithEvents toolStripLabel2 As ToolStripLabel
-    Friend WithEvents toolStripButton5 As ToolStripButton
-    Friend WithEvents toolStripButton6 As ToolStripButton
-    Friend WithEvents toolStripLabel3 As ToolStripLabel
-    Friend WithEvents toolStripButton7 As ToolStripButton
-    Friend WithEvents toolStripButton8 As ToolStripButton
-    Friend WithEvents toolMenuItem As ToolStripMenuItem
-    Friend WithEvents secondToolStrip As ToolStrip
-    Friend WithEvents secondToolLabel1 As ToolStripLabel
-    Friend WithEvents secondToolLabel2 As ToolStripLabel
-    Friend WithEvents secondToolButton1 As ToolStripButton
-    Friend WithEvents secondToolButton2 As ToolStripButton
-    Friend WithEvents secondMenuItem1 As ToolStripMenuItem
-    Friend WithEvents secondMenuItem2 As ToolStripMenuItem
-    Friend WithEvents secondMenuItem3 As ToolStripMenuItem
-    Friend WithEvents secondMenuSeparator As ToolStripSeparator
-    Friend WithEvents flowPanel17 As FlowLayoutPanel
-    Friend WithEvents panel1 As Panel
-    Friend WithEvents picture1 As PictureBox
-    Friend WithEvents flowPanel18 As FlowLayoutPanel
-    Friend WithEvents picture2 As PictureBox
-    Friend WithEvents picture3 As PictureBox
-    Friend WithEvents label1 As Label
-    Friend WithEvents button1 As Button
-    Friend WithEvents button2 As Button
-    Friend WithEvents button3 As Button
-    Friend WithEvents button4 As Button
-    Friend WithEvents panel2 As Panel
-    Friend WithEvents button5 As Button
-    Friend WithEvents button6 As Button
-    Friend WithEvents button7 As Button
-    Friend WithEvents button8 As Button
-    Friend WithEvents flowPanel19 As FlowLayoutPanel
-    Friend WithEvents button9 As Button
-    Friend WithEvents button10 As Button
-    Friend WithEvents flowPanel20 As FlowLayoutPanel
-    Friend WithEvents check1 As CheckBox
-    Friend WithEvents menuItem1 As ToolStripMenuItem
-    Friend WithEvents menuItem2 As ToolStripMenuItem
-    Friend WithEvents menuItem3 As ToolStripMenuItem
-    Friend WithEvents menuItem4 As ToolStripMenuItem
-    Friend WithEvents check2 As CheckBox
+    Friend WithEvents optionMenuItem4 As New ToolStripMenuItem
+    Friend WithEvents optionMenuItem5 As New ToolStripMenuItem
+    Friend WithEvents optionMenuItem6 As New ToolStripMenuItem
+    Friend WithEvents optionMenuItem7 As New ToolStripMenuItem
+    Friend WithEvents layoutTable8 As New TableLayoutPanel
+    Friend WithEvents flowPanel16 As New FlowLayoutPanel
+    Friend WithEvents layoutTable9 As New TableLayoutPanel
+    Friend WithEvents SideMenuPanel As New SideMenu
+    Friend WithEvents databaseButton As New Button
+    Friend WithEvents mainToolStrip As New ToolStrip
+    Friend WithEvents toolStripLabel1 As New ToolStripLabel
+    Friend WithEvents toolStripButton1 As New ToolStripButton
+    Friend WithEvents toolStripButton2 As New ToolStripButton
+    Friend WithEvents toolStripButton3 As New ToolStripButton
+    Friend WithEvents toolStripButton4 As New ToolStripButton
+    Friend WithEvents toolStripLabel2 As New ToolStripLabel
+    Friend WithEvents toolStripButton5 As New ToolStripButton
+    Friend WithEvents toolStripButton6 As New ToolStripButton
+    Friend WithEvents toolStripLabel3 As New ToolStripLabel
+    Friend WithEvents toolStripButton7 As New ToolStripButton
+    Friend WithEvents toolStripButton8 As New ToolStripButton
+    Friend WithEvents toolMenuItem As New ToolStripMenuItem
+    Friend WithEvents secondToolStrip As New ToolStrip
+    Friend WithEvents secondToolLabel1 As New ToolStripLabel
+    Friend WithEvents secondToolLabel2 As New ToolStripLabel
+    Friend WithEvents secondToolButton1 As New ToolStripButton
+    Friend WithEvents secondToolButton2 As New ToolStripButton
+    Friend WithEvents secondMenuItem1 As New ToolStripMenuItem
+    Friend WithEvents secondMenuItem2 As New ToolStripMenuItem
+    Friend WithEvents secondMenuItem3 As New ToolStripMenuItem
+    Friend WithEvents secondMenuSeparator As New ToolStripSeparator
+    Friend WithEvents flowPanel17 As New FlowLayoutPanel
+    Friend WithEvents panel1 As New Panel
+    Friend WithEvents picture1 As New PictureBox
+    Friend WithEvents flowPanel18 As New FlowLayoutPanel
+    Friend WithEvents picture2 As New PictureBox
+    Friend WithEvents picture3 As New PictureBox
+    Friend WithEvents label1 As New Label
+    Friend WithEvents button1 As New Button
+    Friend WithEvents button2 As New Button
+    Friend WithEvents button3 As New Button
+    Friend WithEvents button4 As New Button
+    Friend WithEvents panel2 As New Panel
+    Friend WithEvents button5 As New Button
+    Friend WithEvents button6 As New Button
+    Friend WithEvents button7 As New Button
+    Friend WithEvents button8 As New Button
+    Friend WithEvents flowPanel19 As New FlowLayoutPanel
+    Friend WithEvents button9 As New Button
+    Friend WithEvents button10 As New Button
+    Friend WithEvents flowPanel20 As New FlowLayoutPanel
+    Friend WithEvents check1 As New CheckBox
+    Friend WithEvents menuItem1 As New ToolStripMenuItem
+    Friend WithEvents menuItem2 As New ToolStripMenuItem
+    Friend WithEvents menuItem3 As New ToolStripMenuItem
+    Friend WithEvents menuItem4 As New ToolStripMenuItem
+    Friend WithEvents check2 As New CheckBox
 End Class

@@ -1,68 +1,68 @@
 Partial Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents AutoSaveCheck As System.Windows.Forms.CheckBox
-    Friend WithEvents OpenMenuItem2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents SaveMenuItem2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ShowGridCheck As System.Windows.Forms.CheckBox
-    Friend WithEvents LoadWorker As System.ComponentModel.BackgroundWorker
-    Friend WithEvents SaveWorker As System.ComponentModel.BackgroundWorker
-    Friend WithEvents StatusLabel2 As System.Windows.Forms.Label
-    Friend WithEvents FilterCombo As System.Windows.Forms.ComboBox
-    Friend WithEvents SortCombo As System.Windows.Forms.ComboBox
-    Friend WithEvents FilterLabel As System.Windows.Forms.Label
-    Friend WithEvents ColumnCombo As System.Windows.Forms.ComboBox
-    Friend WithEvents GroupCombo As System.Windows.Forms.ComboBox
-    Friend WithEvents ViewCombo As System.Windows.Forms.ComboBox
-    Friend WithEvents ViewLabel As System.Windows.Forms.Label
-    Friend WithEvents ThemeCombo As System.Windows.Forms.ComboBox
-    Friend WithEvents PageSizeUpDown As System.Windows.Forms.NumericUpDown
-    Friend WithEvents ShowHiddenCheck As System.Windows.Forms.CheckBox
-    Friend WithEvents ReadOnlyCheck As System.Windows.Forms.CheckBox
-    Friend WithEvents OpenSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ExportMenuItem3 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ExitMenuItem2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents RecentMenuItem2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents FileSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents EditSeparator2 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents UndoMenuItem2 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ViewSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ToolLabel As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents ToolHintLabel As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents NewButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents DeleteButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents RefreshButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents MainLayout As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents TitleLabel3 As System.Windows.Forms.Label
-    Friend WithEvents DetailLabel As System.Windows.Forms.Label
-    Friend WithEvents CountLabel2 As System.Windows.Forms.Label
-    Friend WithEvents IconList As System.Windows.Forms.ImageList
-    Friend WithEvents LogoBox As System.Windows.Forms.PictureBox
-    Friend WithEvents ExportWorker As System.ComponentModel.BackgroundWorker
-    Friend WithEvents ToolSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ModeCombo As System.Windows.Forms.ComboBox
-    Friend WithEvents ModeLabel As System.Windows.Forms.Label
-    Friend WithEvents ToolSaveButton As System.Windows.Forms.ToolStripButton
-    Public WithEvents RebuildMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents SidePanel As System.Windows.Forms.Panel
-    Friend WithEvents SideToolStrip As System.Windows.Forms.ToolStrip
-    Friend WithEvents SideLabel As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents SideHintLabel As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents PrevButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents NextButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents NavSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents SearchButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents FooterLayout As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents VersionLabel As System.Windows.Forms.Label
-    Friend WithEvents AuthorLabel As System.Windows.Forms.Label
-    Friend WithEvents DateLabel2 As System.Windows.Forms.Label
-    Friend WithEvents PathLabel2 As System.Windows.Forms.Label
-    Friend WithEvents UserLabel As System.Windows.Forms.Label
-    Friend WithEvents HostLabel As System.Windows.Forms.Label
-    Friend WithEvents AvatarBox As System.Windows.Forms.PictureBox
-    Friend WithEvents OkButton As System.Windows.Forms.Button
-    Friend WithEvents PreviewLayout As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents PreviewBox As System.Windows.Forms.PictureBox
-    Friend WithEvents PreviewLabel As System.Windows.Forms.Label
+    Friend WithEvents AutoSaveCheck As New System.Windows.Forms.CheckBox
+    Friend WithEvents OpenMenuItem2 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveMenuItem2 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ShowGridCheck As New System.Windows.Forms.CheckBox
+    Friend WithEvents LoadWorker As New System.ComponentModel.BackgroundWorker
+    Friend WithEvents SaveWorker As New System.ComponentModel.BackgroundWorker
+    Friend WithEvents StatusLabel2 As New System.Windows.Forms.Label
+    Friend WithEvents FilterCombo As New System.Windows.Forms.ComboBox
+    Friend WithEvents SortCombo As New System.Windows.Forms.ComboBox
+    Friend WithEvents FilterLabel As New System.Windows.Forms.Label
+    Friend WithEvents ColumnCombo As New System.Windows.Forms.ComboBox
+    Friend WithEvents GroupCombo As New System.Windows.Forms.ComboBox
+    Friend WithEvents ViewCombo As New System.Windows.Forms.ComboBox
+    Friend WithEvents ViewLabel As New System.Windows.Forms.Label
+    Friend WithEvents ThemeCombo As New System.Windows.Forms.ComboBox
+    Friend WithEvents PageSizeUpDown As New System.Windows.Forms.NumericUpDown
+    Friend WithEvents ShowHiddenCheck As New System.Windows.Forms.CheckBox
+    Friend WithEvents ReadOnlyCheck As New System.Windows.Forms.CheckBox
+    Friend WithEvents OpenSeparator As New System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ExportMenuItem3 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExitMenuItem2 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RecentMenuItem2 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileSeparator As New System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents EditSeparator2 As New System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents UndoMenuItem2 As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ViewSeparator As New System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolLabel As New System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolHintLabel As New System.Windows.Forms.ToolStripLabel
+    Friend WithEvents NewButton As New System.Windows.Forms.ToolStripButton
+    Friend WithEvents DeleteButton As New System.Windows.Forms.ToolStripButton
+    Friend WithEvents RefreshButton As New System.Windows.Forms.ToolStripButton
+    Friend WithEvents MainLayout As New System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TitleLabel3 As New System.Windows.Forms.Label
+    Friend WithEvents DetailLabel As New System.Windows.Forms.Label
+    Friend WithEvents CountLabel2 As New System.Windows.Forms.Label
+    Friend WithEvents IconList As New System.Windows.Forms.ImageList
+    Friend WithEvents LogoBox As New System.Windows.Forms.PictureBox
+    Friend WithEvents ExportWorker As New System.ComponentModel.BackgroundWorker
+    Friend WithEvents ToolSeparator As New System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ModeCombo As New System.Windows.Forms.ComboBox
+    Friend WithEvents ModeLabel As New System.Windows.Forms.Label
+    Friend WithEvents ToolSaveButton As New System.Windows.Forms.ToolStripButton
+    Public WithEvents RebuildMenuItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SidePanel As New System.Windows.Forms.Panel
+    Friend WithEvents SideToolStrip As New System.Windows.Forms.ToolStrip
+    Friend WithEvents SideLabel As New System.Windows.Forms.ToolStripLabel
+    Friend WithEvents SideHintLabel As New System.Windows.Forms.ToolStripLabel
+    Friend WithEvents PrevButton As New System.Windows.Forms.ToolStripButton
+    Friend WithEvents NextButton As New System.Windows.Forms.ToolStripButton
+    Friend WithEvents NavSeparator As New System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SearchButton As New System.Windows.Forms.ToolStripButton
+    Friend WithEvents FooterLayout As New System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents VersionLabel As New System.Windows.Forms.Label
+    Friend WithEvents AuthorLabel As New System.Windows.Forms.Label
+    Friend WithEvents DateLabel2 As New System.Windows.Forms.Label
+    Friend WithEvents PathLabel2 As New System.Windows.Forms.Label
+    Friend WithEvents UserLabel As New System.Windows.Forms.Label
+    Friend WithEvents HostLabel As New System.Windows.Forms.Label
+    Friend WithEvents AvatarBox As New System.Windows.Forms.PictureBox
+    Friend WithEvents OkButton As New System.Windows.Forms.Button
+    Friend WithEvents PreviewLayout As New System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents PreviewBox As New System.Windows.Forms.PictureBox
+    Friend WithEvents PreviewLabel As New System.Windows.Forms.Label
 
 End Class

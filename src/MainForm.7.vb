@@ -195,7 +195,7 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub OnPathKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub OnPathKeyDown(sender As Object, e As KeyEventArgs) Handles GetPathTextBox.KeyDown
         Try
             If e.KeyValue = Keys.Enter Or e.KeyValue = Keys.Enter Then
 
@@ -228,7 +228,7 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub OnBrowserExpandSelected(sender As Object, e As EventArgs)
+    Private Sub OnBrowserExpandSelected(sender As Object, e As EventArgs) Handles MenuEntry56.Click
         Try
             If GetTreeListView52().SelectedObjects.Count > 0 Then
 
@@ -260,7 +260,7 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub OnBrowserCollapseSelected(sender As Object, e As EventArgs)
+    Private Sub OnBrowserCollapseSelected(sender As Object, e As EventArgs) Handles MenuEntry57.Click
 
         If GetTreeListView52().SelectedObjects.Count > 0 Then
 
@@ -279,7 +279,7 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub OnOpenSelected(sender As Object, e As EventArgs)
+    Private Sub OnOpenSelected(sender As Object, e As EventArgs) Handles mnuOpenFileLocation.Click
 
         Try
             ' Opens only when exactly one entry is selected. Any failure to start the process is
@@ -296,7 +296,7 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub OnShowPropertiesClicked(sender As Object, e As EventArgs)
+    Private Sub OnShowPropertiesClicked(sender As Object, e As EventArgs) Handles treeMenuPropertiesItem.Click
 
         Try
             If GetTreeListView52().SelectedObjects.Count = 1 Then
@@ -321,7 +321,7 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub OnCollapseAllClicked(sender As Object, e As EventArgs)
+    Private Sub OnCollapseAllClicked(sender As Object, e As EventArgs) Handles treeMenuSelectItem.Click
         ReportSelectedPaths(False)
 
     End Sub

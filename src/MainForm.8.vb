@@ -16,7 +16,7 @@ Partial Public NotInheritable Class MainForm
     ''' item and an off item, and only the one that would change the current state is shown. An
     ''' excluded entry offers only ToolStripMenuItem12.
     ''' </summary>
-    Private Sub UpdateOptionVisibility(sender As Object, e As CancelEventArgs)
+    Private Sub UpdateOptionVisibility(sender As Object, e As CancelEventArgs) Handles searchContextMenu.Opening
 
         If GetObjectListView53().SelectedObjects.Count > 0 Then
 
@@ -147,7 +147,7 @@ Partial Public NotInheritable Class MainForm
     ''' Groups are shown only when sorting by the first column while LoopCheck is checked. Sorting
     ''' by any other column turns grouping off. Any exception is ignored so the sort goes ahead.
     ''' </summary>
-    Private Sub ToggleGroupsOnSort(sender As Object, e As BrightIdeasSoftware.BeforeSortingEventArgs)
+    Private Sub ToggleGroupsOnSort(sender As Object, e As BrightIdeasSoftware.BeforeSortingEventArgs) Handles secondListView.BeforeSorting
 
         Try
 
@@ -167,7 +167,7 @@ Partial Public NotInheritable Class MainForm
     ''' case string must equal the column's AspectName exactly. Clicks on other columns match no
     ''' case, but the row is still refreshed and counted.
     ''' </summary>
-    Private Sub ToggleOptionOnCellClick(sender As Object, e As BrightIdeasSoftware.CellClickEventArgs)
+    Private Sub ToggleOptionOnCellClick(sender As Object, e As BrightIdeasSoftware.CellClickEventArgs) Handles secondListView.CellClick
 
         Try
 
@@ -210,7 +210,7 @@ Partial Public NotInheritable Class MainForm
     ''' <summary>
     ''' Shows properties for the clicked group's key, owned by this form. Any failure is ignored.
     ''' </summary>
-    Private Sub OpenGroupTask(sender As Object, e As GroupTaskClickedEventArgs)
+    Private Sub OpenGroupTask(sender As Object, e As GroupTaskClickedEventArgs) Handles secondListView.GroupTaskClicked
 
         Try
 
@@ -227,7 +227,7 @@ Partial Public NotInheritable Class MainForm
     ''' Bold marks a flag column whose flag is on. The column checked first is bold only when the
     ''' entry is a seed, is included and is not ignored.
     ''' </summary>
-    Private Sub HighlightActiveCells(sender As Object, e As FormatCellEventArgs)
+    Private Sub HighlightActiveCells(sender As Object, e As FormatCellEventArgs) Handles secondListView.FormatCell
 
         If e.Column.AspectName = StringDecoder.Decode(-151137034) Then
 
@@ -309,7 +309,7 @@ Partial Public NotInheritable Class MainForm
     ''' Colour precedence: ignore always wins and the row is grey. Otherwise included rows use the
     ''' default colour and excluded rows are red.
     ''' </summary>
-    Private Sub ColorRowByState(sender As Object, e As FormatRowEventArgs)
+    Private Sub ColorRowByState(sender As Object, e As FormatRowEventArgs) Handles secondListView.FormatRow
 
         Dim info As ScanEntry = e.Model
 
@@ -333,7 +333,7 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub ExpandSelectedNode(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ExpandSelectedNode(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles secondTreeView.MouseDoubleClick
 
         Try
 
@@ -348,7 +348,7 @@ Partial Public NotInheritable Class MainForm
     ''' Only drags that start in the scan list itself are accepted here, as a move. Any other source
     ''' gets no drop effect.
     ''' </summary>
-    Private Sub AllowModelDrop(sender As Object, e As ModelDropEventArgs)
+    Private Sub AllowModelDrop(sender As Object, e As ModelDropEventArgs) Handles secondTreeView.ModelCanDrop
 
         e.Effect = DragDropEffects.None
 
@@ -364,7 +364,7 @@ Partial Public NotInheritable Class MainForm
     ''' Dropping scan entries on this target removes them from the scan list. The count is updated
     ''' once, after all entries are removed.
     ''' </summary>
-    Private Sub RemoveDroppedModels(sender As Object, e As ModelDropEventArgs)
+    Private Sub RemoveDroppedModels(sender As Object, e As ModelDropEventArgs) Handles secondTreeView.ModelDropped
 
         Try
 
@@ -391,7 +391,7 @@ Partial Public NotInheritable Class MainForm
     ''' The copy effect is allowed if at least one dragged tree item has a non-empty FullName. Once
     ''' set, later items do not reset it.
     ''' </summary>
-    Private Sub ValidateCopyDrop(sender As Object, e As ModelDropEventArgs)
+    Private Sub ValidateCopyDrop(sender As Object, e As ModelDropEventArgs) Handles secondListView.ModelCanDrop
 
         Try
 
@@ -422,7 +422,7 @@ Partial Public NotInheritable Class MainForm
     ''' empty string on success and a reason on failure. All the reasons are joined and shown in one
     ''' box, not one box per item.
     ''' </summary>
-    Private Sub ReportDroppedNames(sender As Object, e As ModelDropEventArgs)
+    Private Sub ReportDroppedNames(sender As Object, e As ModelDropEventArgs) Handles secondListView.ModelDropped
 
         Dim FilesNotAdded As String
         Dim ReasonFailed As String
@@ -476,7 +476,7 @@ Partial Public NotInheritable Class MainForm
     ''' Accepts any Explorer drop that carries file paths. Which paths are actually added is decided
     ''' in ReportDroppedFiles.
     ''' </summary>
-    Private Sub AllowFileDrop(sender As Object, e As OlvDropEventArgs)
+    Private Sub AllowFileDrop(sender As Object, e As OlvDropEventArgs) Handles secondListView.CanDrop
 
         If e.DragEventArgs.Data.GetDataPresent(DataFormats.FileDrop) Then
 
@@ -486,7 +486,7 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub ReportDroppedFiles(sender As Object, e As System.Windows.Forms.DragEventArgs)
+    Private Sub ReportDroppedFiles(sender As Object, e As System.Windows.Forms.DragEventArgs) Handles secondListView.DragDrop
 
         Dim File As String
         Dim FilesNotAdded As String
@@ -535,7 +535,7 @@ Partial Public NotInheritable Class MainForm
     ''' <summary>
     ''' The button is enabled only while at least one scan entry is selected.
     ''' </summary>
-    Private Sub UpdateRemoveEnabled(sender As Object, e As System.EventArgs)
+    Private Sub UpdateRemoveEnabled(sender As Object, e As System.EventArgs) Handles secondListView.SelectedIndexChanged
 
         Try
 
@@ -550,13 +550,13 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub ReportSelectedPathsRecursive(sender As Object, e As System.EventArgs)
+    Private Sub ReportSelectedPathsRecursive(sender As Object, e As System.EventArgs) Handles mnuOpenFileScanner.Click
 
         ReportSelectedPaths(True)
 
     End Sub
 
-    Private Sub OnRemoveClick(sender As Object, e As System.EventArgs)
+    Private Sub OnRemoveClick(sender As Object, e As System.EventArgs) Handles OkButton.Click
 
         RemoveSelectedObjects()
 
@@ -596,7 +596,7 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub ConfirmRebuildClick(sender As Object, e As System.EventArgs)
+    Private Sub ConfirmRebuildClick(sender As Object, e As System.EventArgs) Handles ReportMenuItem2.Click
 
         ConfirmRebuildList()
 
@@ -660,13 +660,13 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub OnAddPathClick(sender As Object, e As System.EventArgs)
+    Private Sub OnAddPathClick(sender As Object, e As System.EventArgs) Handles ActionButton10.Click
 
         PromptAndAddPath()
 
     End Sub
 
-    Private Sub OnInputPathClick(sender As Object, e As System.EventArgs)
+    Private Sub OnInputPathClick(sender As Object, e As System.EventArgs) Handles ClearMenuItem.Click
 
         PromptAndAddPath()
 
@@ -749,84 +749,84 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub IncludeSelected(sender As Object, e As System.EventArgs)
+    Private Sub IncludeSelected(sender As Object, e As System.EventArgs) Handles ToolStripMenuItem12.Click
 
         'Include in scan
         ApplyScanOptionsToSelected(True, False, False, False, False, False, False, False, False, False, False, False)
 
     End Sub
 
-    Private Sub ExcludeSelected(sender As Object, e As System.EventArgs)
+    Private Sub ExcludeSelected(sender As Object, e As System.EventArgs) Handles ToolStripMenuItem13.Click
 
         'Exclude from scan
         ApplyScanOptionsToSelected(False, True, False, False, False, False, False, False, False, False, False, False)
 
     End Sub
 
-    Private Sub EnableSelfScan(sender As Object, e As System.EventArgs)
+    Private Sub EnableSelfScan(sender As Object, e As System.EventArgs) Handles ReportMenuItem.Click
 
         'Add to self scan
         ApplyScanOptionsToSelected(False, False, True, False, False, False, False, False, False, False, False, False)
 
     End Sub
 
-    Private Sub DisableSelfScan(sender As Object, e As System.EventArgs)
+    Private Sub DisableSelfScan(sender As Object, e As System.EventArgs) Handles ToolStripMenuItem19.Click
 
         'Remove from self scan
         ApplyScanOptionsToSelected(False, False, False, True, False, False, False, False, False, False, False, False)
 
     End Sub
 
-    Private Sub EnableSeed(sender As Object, e As System.EventArgs)
+    Private Sub EnableSeed(sender As Object, e As System.EventArgs) Handles GetToolStripMenuItem64.Click
 
         'Add to seed
         ApplyScanOptionsToSelected(False, False, False, False, False, False, True, False, False, False, False, False)
 
     End Sub
 
-    Private Sub EnableProtect(sender As Object, e As System.EventArgs)
+    Private Sub EnableProtect(sender As Object, e As System.EventArgs) Handles GetToolStripMenuItem65.Click
 
         'add user protect
         ApplyScanOptionsToSelected(False, False, False, False, True, False, False, False, False, False, False, False)
 
     End Sub
 
-    Private Sub DisableSeed(sender As Object, e As System.EventArgs)
+    Private Sub DisableSeed(sender As Object, e As System.EventArgs) Handles ToolStripMenuItem23.Click
 
         'Remove from seed
         ApplyScanOptionsToSelected(False, False, False, False, False, False, False, True, False, False, False, False)
 
     End Sub
 
-    Private Sub DisableProtect(sender As Object, e As System.EventArgs)
+    Private Sub DisableProtect(sender As Object, e As System.EventArgs) Handles ToolStripMenuItem21.Click
 
         'Remove user protect
         ApplyScanOptionsToSelected(False, False, False, False, False, True, False, False, False, False, False, False)
 
     End Sub
 
-    Private Sub EnableSubScan(sender As Object, e As System.EventArgs)
+    Private Sub EnableSubScan(sender As Object, e As System.EventArgs) Handles ToolStripMenuItem34.Click
 
         'add user scan
         ApplyScanOptionsToSelected(False, False, False, False, False, False, False, False, True, False, False, False)
 
     End Sub
 
-    Private Sub DisableSubScan(sender As Object, e As System.EventArgs)
+    Private Sub DisableSubScan(sender As Object, e As System.EventArgs) Handles ToolStripMenuItem35.Click
 
         'remove user scan
         ApplyScanOptionsToSelected(False, False, False, False, False, False, False, False, False, True, False, False)
 
     End Sub
 
-    Private Sub EnableUniqueFinding(sender As Object, e As System.EventArgs)
+    Private Sub EnableUniqueFinding(sender As Object, e As System.EventArgs) Handles OpenMenuItem2.Click
 
         'Add to find uniques
         ApplyScanOptionsToSelected(False, False, False, False, False, False, False, False, False, False, True, False)
 
     End Sub
 
-    Private Sub DisableUniqueFinding(sender As Object, e As System.EventArgs)
+    Private Sub DisableUniqueFinding(sender As Object, e As System.EventArgs) Handles SaveMenuItem2.Click
 
         'remove from find uniques
         ApplyScanOptionsToSelected(False, False, False, False, False, False, False, False, False, False, False, True)
@@ -836,7 +836,7 @@ Partial Public NotInheritable Class MainForm
     ''' <summary>
     ''' Opens the folder only when exactly one entry is selected. Failures are ignored.
     ''' </summary>
-    Private Sub OpenSelectedFolder(sender As Object, e As System.EventArgs)
+    Private Sub OpenSelectedFolder(sender As Object, e As System.EventArgs) Handles ExportPdfMenuItem.Click
 
         Try
 
@@ -853,7 +853,7 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub RemoveSelectedClick(sender As Object, e As System.EventArgs)
+    Private Sub RemoveSelectedClick(sender As Object, e As System.EventArgs) Handles ImportMenuItem.Click
 
         RemoveSelectedObjects()
 
@@ -870,7 +870,7 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub ConfirmRebuildButtonClick(sender As Object, e As System.EventArgs)
+    Private Sub ConfirmRebuildButtonClick(sender As Object, e As System.EventArgs) Handles ActionButton9.Click
 
         ConfirmRebuildList()
 
@@ -880,7 +880,7 @@ Partial Public NotInheritable Class MainForm
     ''' KeyData includes modifier keys, so only a plain Delete removes entries. Shift+Delete or
     ''' Ctrl+Delete do not.
     ''' </summary>
-    Private Sub RemoveOnDeleteKey(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub RemoveOnDeleteKey(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles secondListView.KeyDown
 
         If e.KeyData = Keys.Delete Then
 
@@ -893,13 +893,13 @@ Partial Public NotInheritable Class MainForm
     ''' <summary>
     ''' Creating folders from the dialog is turned off, so only existing folders can be picked.
     ''' </summary>
-    Private Sub BrowseFolderClick(sender As Object, e As System.EventArgs)
+    Private Sub BrowseFolderClick(sender As Object, e As System.EventArgs) Handles ActionButton11.Click
 
-        Dim dialog = FolderDialog()
+        Dim dialog = folderBrowser
         dialog.ShowNewFolderButton = False
         If dialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
-            Dim NewFolder As String = FolderDialog().SelectedPath
+            Dim NewFolder As String = folderBrowser.SelectedPath
             Dim ReasonFailed As String
 
             ' Guards against an empty SelectedPath even after OK.

@@ -185,7 +185,7 @@ Partial Public NotInheritable Class MainForm
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub OnOpenSelectedFiles(sender As Object, e As System.EventArgs)
+    Private Sub OnOpenSelectedFiles(sender As Object, e As System.EventArgs) Handles ViewFileMenuItem.Click
         OpenSelectedFiles()
     End Sub
 
@@ -225,7 +225,7 @@ Partial Public NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub OnRunSelectedFile(sender As Object, e As System.EventArgs)
+    Private Sub OnRunSelectedFile(sender As Object, e As System.EventArgs) Handles MenuEntry54.Click
         Try
             If GetVirtualListViewSlot1().SelectedObjects.Count = 1 Then
                 Dim entry As MediaEntry = DirectCast(GetVirtualListViewSlot1().SelectedObject, MediaEntry)
@@ -237,7 +237,7 @@ Partial Public NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub OnShowProperties(sender As Object, e As System.EventArgs)
+    Private Sub OnShowProperties(sender As Object, e As System.EventArgs) Handles PrintMenuItem2.Click
         ShowSelectedFileProperties()
     End Sub
 
@@ -261,14 +261,14 @@ Partial Public NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub OnMarkSelected(sender As Object, e As System.EventArgs)
+    Private Sub OnMarkSelected(sender As Object, e As System.EventArgs) Handles CopyMenuItem.Click, CopyToolButton.Click
         CatalogCommands.UpdateSelectedFlags(True, False)
     End Sub
-    Private Sub OnUnmarkSelected(sender As Object, e As System.EventArgs)
+    Private Sub OnUnmarkSelected(sender As Object, e As System.EventArgs) Handles UnmarkMenuItem.Click
         CatalogCommands.UpdateSelectedFlags(False, False)
     End Sub
 
-    Private Sub OnConfirmAction(sender As Object, e As System.EventArgs)
+    Private Sub OnConfirmAction(sender As Object, e As System.EventArgs) Handles FileMenuItem.Click
         ConfirmAndExecuteAction()
     End Sub
 
@@ -278,7 +278,7 @@ Partial Public NotInheritable Class MainForm
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub OnGoClicked(sender As Object, e As System.EventArgs)
+    Private Sub OnGoClicked(sender As Object, e As System.EventArgs) Handles btnStart.Click
         ' Go button pressed
         Dim rescan As Boolean = (CurrentMode = ViewMode.PT_END_SCAN)
 
@@ -286,7 +286,7 @@ Partial Public NotInheritable Class MainForm
         ItemMarkingTasks.BeginMarkRequest(ItemMarkingTasks.MarkAction.ActionEndFolderProcessing, String.Empty, False, rescan, String.Empty, String.Empty, False, False, String.Empty, String.Empty, True, ItemMarkingTasks.MarkScope.PT_NONE, True, False, False, False)
     End Sub
 
-    Private Sub OnRenameSelected(sender As Object, e As EventArgs)
+    Private Sub OnRenameSelected(sender As Object, e As EventArgs) Handles RenameMenuItem.Click
         If GetVirtualListViewSlot1().SelectedObjects.Count = 1 Then
             GetVirtualListViewSlot1().StartCellEdit(GetVirtualListViewSlot1().FocusedItem, 0)
         End If
@@ -295,87 +295,87 @@ Partial Public NotInheritable Class MainForm
     Private Sub OnLockList(sender As Object, e As System.EventArgs)
         CatalogCommands.LockListView()
     End Sub
-    Private Sub OnSetSelectedFlag(sender As Object, e As System.EventArgs)
+    Private Sub OnSetSelectedFlag(sender As Object, e As System.EventArgs) Handles objectMenuItem2.Click
         CatalogCommands.SetSelectedFlag()
     End Sub
-    Private Sub OnDeleteSelected(sender As Object, e As System.EventArgs)
+    Private Sub OnDeleteSelected(sender As Object, e As System.EventArgs) Handles objectMenuItem3.Click
         CatalogCommands.DeleteSelectedItems()
     End Sub
 
-    Private Sub OnAddFolderEntry(sender As Object, e As System.EventArgs)
+    Private Sub OnAddFolderEntry(sender As Object, e As System.EventArgs) Handles MenuEntry41.Click
         CatalogCommands.AddFolderEntry(ItemMarkingTasks.MarkScope.PT_EXCLUDE_FILES, String.Empty)
     End Sub
 
-    Private Sub OnCopyNames(sender As Object, e As System.EventArgs)
+    Private Sub OnCopyNames(sender As Object, e As System.EventArgs) Handles menu_CopyNameToClipboard.Click
         CatalogCommands.CopySelectedNamesToClipboard()
     End Sub
-    Private Sub OnShowNames(sender As Object, e As System.EventArgs)
+    Private Sub OnShowNames(sender As Object, e As System.EventArgs) Handles objectMenuItem4.Click
         CatalogCommands.ShowSelectedFileNames()
     End Sub
-    Private Sub OnScopeStartFoldersOn(sender As Object, e As System.EventArgs)
+    Private Sub OnScopeStartFoldersOn(sender As Object, e As System.EventArgs) Handles listMenuItem1.Click
         ' (1 = 1) evaluates to True and (1 = 0) to False. The "On" handlers pass True and the
         ' "Off" handlers pass False.
         CatalogCommands.ExportSelectedItem((1 = 1), ItemMarkingTasks.MarkScope.PT_START_FOLDERS)
     End Sub
-    Private Sub OnScopeExcludeFilesOn(sender As Object, e As System.EventArgs)
+    Private Sub OnScopeExcludeFilesOn(sender As Object, e As System.EventArgs) Handles listMenuItem3.Click
         CatalogCommands.ExportSelectedItem((1 = 1), ItemMarkingTasks.MarkScope.PT_EXCLUDE_FILES)
     End Sub
-    Private Sub OnScopeExcludeWordsOn(sender As Object, e As System.EventArgs)
+    Private Sub OnScopeExcludeWordsOn(sender As Object, e As System.EventArgs) Handles listMenuItem5.Click
         CatalogCommands.ExportSelectedItem((1 = 1), ItemMarkingTasks.MarkScope.PT_EXCLUDE_WORDS)
     End Sub
-    Private Sub OnScopeFileExtensionsOn(sender As Object, e As System.EventArgs)
+    Private Sub OnScopeFileExtensionsOn(sender As Object, e As System.EventArgs) Handles listMenuItem7.Click
         CatalogCommands.ExportSelectedItem((1 = 1), ItemMarkingTasks.MarkScope.PT_FILE_EXTNS)
     End Sub
-    Private Sub OnScopeExcludeWordsOff(sender As Object, e As System.EventArgs)
+    Private Sub OnScopeExcludeWordsOff(sender As Object, e As System.EventArgs) Handles listMenuItem6.Click
         CatalogCommands.ExportSelectedItem((1 = 0), ItemMarkingTasks.MarkScope.PT_EXCLUDE_WORDS)
     End Sub
-    Private Sub OnScopeFolderFilesOn(sender As Object, e As System.EventArgs)
+    Private Sub OnScopeFolderFilesOn(sender As Object, e As System.EventArgs) Handles listMenuItem9.Click
         CatalogCommands.ExportSelectedItem((1 = 1), ItemMarkingTasks.MarkScope.PT_FLD_FILES)
     End Sub
-    Private Sub OnScopeFolderFilesOff(sender As Object, e As System.EventArgs)
+    Private Sub OnScopeFolderFilesOff(sender As Object, e As System.EventArgs) Handles listMenuItem10.Click
         CatalogCommands.ExportSelectedItem((1 = 0), ItemMarkingTasks.MarkScope.PT_FLD_FILES)
     End Sub
-    Private Sub OnScopeStartFoldersOff(sender As Object, e As System.EventArgs)
+    Private Sub OnScopeStartFoldersOff(sender As Object, e As System.EventArgs) Handles listMenuItem2.Click
         CatalogCommands.ExportSelectedItem((1 = 0), ItemMarkingTasks.MarkScope.PT_START_FOLDERS)
     End Sub
-    Private Sub OnScopeFileExtensionsOff(sender As Object, e As System.EventArgs)
+    Private Sub OnScopeFileExtensionsOff(sender As Object, e As System.EventArgs) Handles listMenuItem8.Click
         CatalogCommands.ExportSelectedItem((1 = 0), ItemMarkingTasks.MarkScope.PT_FILE_EXTNS)
     End Sub
-    Private Sub OnScopeExcludeFilesOff(sender As Object, e As System.EventArgs)
+    Private Sub OnScopeExcludeFilesOff(sender As Object, e As System.EventArgs) Handles listMenuItem4.Click
         CatalogCommands.ExportSelectedItem((1 = 0), ItemMarkingTasks.MarkScope.PT_EXCLUDE_FILES)
     End Sub
-    Private Sub OnOpenFolderOption1(sender As Object, e As System.EventArgs)
+    Private Sub OnOpenFolderOption1(sender As Object, e As System.EventArgs) Handles OpenMenuItem.Click, OpenToolButton.Click
         If GetVirtualListViewSlot1().FocusedItem IsNot Nothing Then
             CatalogCommands.LaunchFile(DirectCast(GetVirtualListViewSlot1().SelectedObjects(0), MediaEntry).folder_name, False, True, False, False)
         End If
     End Sub
-    Private Sub OnOpenFolderOption2(sender As Object, e As System.EventArgs)
+    Private Sub OnOpenFolderOption2(sender As Object, e As System.EventArgs) Handles SaveMenuItem.Click, SaveToolButton.Click
         If GetVirtualListViewSlot1().FocusedItem IsNot Nothing Then
             CatalogCommands.LaunchFile(DirectCast(GetVirtualListViewSlot1().SelectedObjects(0), MediaEntry).folder_name, True, True, False, False)
         End If
     End Sub
-    Private Sub OnOpenFolderOption3(sender As Object, e As System.EventArgs)
+    Private Sub OnOpenFolderOption3(sender As Object, e As System.EventArgs) Handles MenuEntry33.Click
         If GetVirtualListViewSlot1().FocusedItem IsNot Nothing Then
             CatalogCommands.LaunchFile(DirectCast(GetVirtualListViewSlot1().SelectedObjects(0), MediaEntry).folder_name, False, True, False, True)
         End If
     End Sub
-    Private Sub OnOpenFolderOption4(sender As Object, e As System.EventArgs)
+    Private Sub OnOpenFolderOption4(sender As Object, e As System.EventArgs) Handles MenuEntry34.Click
         If GetVirtualListViewSlot1().FocusedItem IsNot Nothing Then
             CatalogCommands.LaunchFile(DirectCast(GetVirtualListViewSlot1().SelectedObjects(0), MediaEntry).folder_name, True, True, False, True)
         End If
     End Sub
-    Private Sub OnOpenFolderOption5(sender As Object, e As System.EventArgs)
+    Private Sub OnOpenFolderOption5(sender As Object, e As System.EventArgs) Handles OptionsMenuItem.Click
         If GetVirtualListViewSlot1().FocusedItem IsNot Nothing Then
             CatalogCommands.LaunchFile(DirectCast(GetVirtualListViewSlot1().SelectedObjects(0), MediaEntry).folder_name, False, False, False, False)
         End If
     End Sub
-    Private Sub OnOpenFolderOption6(sender As Object, e As System.EventArgs)
+    Private Sub OnOpenFolderOption6(sender As Object, e As System.EventArgs) Handles MenuEntry30.Click
         If GetVirtualListViewSlot1().FocusedItem IsNot Nothing Then
             CatalogCommands.LaunchFile(DirectCast(GetVirtualListViewSlot1().SelectedObjects(0), MediaEntry).folder_name, True, False, False, False)
         End If
     End Sub
 
-    Private Sub OnBreakHardLinks(sender As Object, e As System.EventArgs)
+    Private Sub OnBreakHardLinks(sender As Object, e As System.EventArgs) Handles ZoomOutMenuItem.Click
         Try
             ' ObjectListView's SelectedObject is Nothing unless exactly one row is selected, so
             ' the check below also covers multiple selection.
@@ -397,11 +397,11 @@ Partial Public NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub OnMoveUp(sender As Object, e As System.EventArgs)
+    Private Sub OnMoveUp(sender As Object, e As System.EventArgs) Handles PrevButton.Click
         SelectAdjacentCheckedItem(True)
     End Sub
 
-    Private Sub OnMoveDown(sender As Object, e As System.EventArgs)
+    Private Sub OnMoveDown(sender As Object, e As System.EventArgs) Handles NextButton.Click
         SelectAdjacentCheckedItem(False)
     End Sub
 
@@ -443,10 +443,10 @@ Partial Public NotInheritable Class MainForm
     Public Sub ShowSettingsDialog()
         AppContext.GetCurrent().GetSettingsDialog().ShowDialog(Me)
     End Sub
-    Private Sub OnModeChanged(sender As Object, e As System.EventArgs)
+    Private Sub OnModeChanged(sender As Object, e As System.EventArgs) Handles GetModeOptionCheck.CheckedChanged
         UpdateLimitControls()
     End Sub
-    Private Sub OnDependentOptionChanged(sender As Object, e As System.EventArgs)
+    Private Sub OnDependentOptionChanged(sender As Object, e As System.EventArgs) Handles GetDependentOptionCheck.CheckedChanged
         If GetDependentOptionCheck().Checked Then
             GetDependentControl1().Enabled = True
             GetDependentControl2().Enabled = True
@@ -497,16 +497,16 @@ Partial Public NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub OnRangeOptionChanged1(sender As Object, e As System.EventArgs)
+    Private Sub OnRangeOptionChanged1(sender As Object, e As System.EventArgs) Handles GetCheckBoxSlot4.CheckedChanged
         UpdateRangeControls()
     End Sub
-    Private Sub OnRangeOptionChanged2(sender As Object, e As System.EventArgs)
+    Private Sub OnRangeOptionChanged2(sender As Object, e As System.EventArgs) Handles GetCheckBox12.CheckedChanged
         UpdateRangeControls()
     End Sub
-    Private Sub OnRangeOptionChanged3(sender As Object, e As System.EventArgs)
+    Private Sub OnRangeOptionChanged3(sender As Object, e As System.EventArgs) Handles GetCheckBoxSlot2.CheckedChanged
         UpdateRangeControls()
     End Sub
-    Private Sub OnRangeOptionChanged4(sender As Object, e As System.EventArgs)
+    Private Sub OnRangeOptionChanged4(sender As Object, e As System.EventArgs) Handles GetCheckBox14.CheckedChanged
         UpdateRangeControls()
     End Sub
 
@@ -525,7 +525,7 @@ Partial Public NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub OnCheckSlot7Changed(sender As Object, e As System.EventArgs)
+    Private Sub OnCheckSlot7Changed(sender As Object, e As System.EventArgs) Handles GetCheckBoxSlot7.CheckedChanged
         ' The sub option control needs slot 7 checked and the sub option unchecked.
         ' OnSubOptionChanged applies the same rule, so both must change together.
         GetSubOptionControl().Enabled = GetCheckBoxSlot7().Checked And Not GetSubOptionCheck().Checked
@@ -535,15 +535,15 @@ Partial Public NotInheritable Class MainForm
         GetExclusiveOptionCheck().Enabled = Not GetCheckBoxSlot7().Checked
     End Sub
 
-    Private Sub OnSubOptionChanged(sender As Object, e As System.EventArgs)
+    Private Sub OnSubOptionChanged(sender As Object, e As System.EventArgs) Handles GetSubOptionCheck.CheckedChanged
         GetSubOptionControl().Enabled = GetCheckBoxSlot7().Checked And Not GetSubOptionCheck().Checked
     End Sub
 
-    Private Sub OnExclusiveOptionChanged(sender As Object, e As System.EventArgs)
+    Private Sub OnExclusiveOptionChanged(sender As Object, e As System.EventArgs) Handles GetExclusiveOptionCheck.CheckedChanged
         GetCheckBoxSlot7().Enabled = Not GetExclusiveOptionCheck().Checked
     End Sub
 
-    Private Sub OnLimitOptionChanged(sender As Object, e As System.EventArgs)
+    Private Sub OnLimitOptionChanged(sender As Object, e As System.EventArgs) Handles GetLimitOptionCheck.CheckedChanged
         UpdateLimitControls()
     End Sub
 
@@ -557,7 +557,7 @@ Partial Public NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub OnExpandSelected(sender As Object, e As System.EventArgs)
+    Private Sub OnExpandSelected(sender As Object, e As System.EventArgs) Handles ContextCopyMenuItem.Click
 
         Try
             ' BeginUpdate and EndUpdate batch the redraw over all the expansions.
@@ -572,7 +572,7 @@ Partial Public NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub OnCollapseSelected(sender As Object, e As System.EventArgs)
+    Private Sub OnCollapseSelected(sender As Object, e As System.EventArgs) Handles ContextPasteMenuItem.Click
         Try
             For Each t As FileTreeHelper.FileNode In GetTreeListViewSlot1().SelectedObjects
                 If t IsNot Nothing Then
@@ -584,30 +584,30 @@ Partial Public NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub OnExpandAll(sender As Object, e As System.EventArgs)
+    Private Sub OnExpandAll(sender As Object, e As System.EventArgs) Handles objectMenuItem8.Click
         GetTreeListViewSlot1().ExpandAll()
     End Sub
 
-    Private Sub OnCollapseAll(sender As Object, e As System.EventArgs)
+    Private Sub OnCollapseAll(sender As Object, e As System.EventArgs) Handles objectMenuItem9.Click
         GetTreeListViewSlot1().CollapseAll()
     End Sub
 
-    Private Sub OnLockAndScan(sender As Object, e As System.EventArgs)
+    Private Sub OnLockAndScan(sender As Object, e As System.EventArgs) Handles objectMenuItem5.Click
         CatalogCommands.LockListView()
         StartScan()
     End Sub
 
-    Private Sub OnSummaryRequest(sender As Object, e As System.EventArgs)
+    Private Sub OnSummaryRequest(sender As Object, e As System.EventArgs) Handles objectMenuItem6.Click
         ItemMarkingTasks.RunWorkerForRequest(New ItemMarkingTasks.MarkRequest With {.Action = ItemMarkingTasks.MarkAction.ActionSaySummary})
     End Sub
-    Private Sub OnPathRequest(sender As Object, e As System.EventArgs)
+    Private Sub OnPathRequest(sender As Object, e As System.EventArgs) Handles objectMenuItem7.Click
         ItemMarkingTasks.RunWorkerForRequest(New ItemMarkingTasks.MarkRequest With {.Action = ItemMarkingTasks.MarkAction.ActionSayPath, .ClearFirst = True})
     End Sub
 
     Private Sub OnNoAction(sender As Object, e As EventArgs)
     End Sub
 
-    Private Sub OnBrowseItemActivated(sender As Object, e As System.EventArgs)
+    Private Sub OnBrowseItemActivated(sender As Object, e As System.EventArgs) Handles GetBrowseListView.ItemActivate
         Try
             ' With nothing selected, SelectedItems(0) throws and the Catch shows the message.
             Dim s As String = GetBrowseListView().SelectedItems(0).Name
@@ -639,7 +639,7 @@ Partial Public NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub ExpandSelectedTreeNode(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ExpandSelectedTreeNode(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles treeView.MouseDoubleClick
         Try
             ' Any exception here, such as one raised with nothing selected, is ignored silently.
             GetTreeListViewSlot1().Expand(GetTreeListViewSlot1().SelectedObject)
@@ -648,7 +648,7 @@ Partial Public NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub OnTreeSelectionChanged(sender As Object, e As System.EventArgs)
+    Private Sub OnTreeSelectionChanged(sender As Object, e As System.EventArgs) Handles treeView.SelectedIndexChanged
         RefreshBrowseList()
     End Sub
     Public Sub RefreshBrowseList()

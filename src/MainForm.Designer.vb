@@ -1,67 +1,67 @@
 Partial Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Public WithEvents mainMenu As System.Windows.Forms.MenuStrip
-    Public WithEvents fileMenu2 As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents toolsMenu As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents helpMenu2 As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents fileMenuSeparator As System.Windows.Forms.ToolStripSeparator
-    Public WithEvents fileOpenItem As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents fileSaveItem As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents fileCloseItem As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents fileRecentItem As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents fileSettingsItem As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents toolsSeparator As System.Windows.Forms.ToolStripSeparator
-    Public WithEvents toolsScanItem As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents toolsExportItem As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents toolsImportItem As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents toolsRefreshItem As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents toolsOptionsItem As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents helpSeparator As System.Windows.Forms.ToolStripSeparator
-    Public WithEvents helpAboutItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents statusStrip As System.Windows.Forms.StatusStrip
-    Friend WithEvents statusLabel As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents folderBrowser As System.Windows.Forms.FolderBrowserDialog
-    Friend WithEvents listContextMenu As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents listMenuOpenItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents listMenuCopyItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents listMenuDeleteItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents startDatePicker As System.Windows.Forms.DateTimePicker
-    Friend WithEvents endDatePicker As System.Windows.Forms.DateTimePicker
-    Public WithEvents startDateLabel As System.Windows.Forms.Label
-    Public WithEvents endDateLabel As System.Windows.Forms.Label
-    Friend WithEvents startDateCheck As System.Windows.Forms.CheckBox
-    Public WithEvents filterLabel1 As System.Windows.Forms.Label
-    Public WithEvents filterLabel2 As System.Windows.Forms.Label
-    Public WithEvents filterCheck1 As System.Windows.Forms.CheckBox
-    Public WithEvents filterCheck2 As System.Windows.Forms.CheckBox
-    Public WithEvents filterCheck3 As System.Windows.Forms.CheckBox
-    Friend WithEvents sizeLabel As System.Windows.Forms.Label
-    Friend WithEvents sizeUnitLabel As System.Windows.Forms.Label
-    Public WithEvents sizeComboBox As System.Windows.Forms.ComboBox
-    Public WithEvents sizeApplyButton As System.Windows.Forms.Button
-    Public WithEvents unitComboBox As System.Windows.Forms.ComboBox
-    Public WithEvents unitApplyButton As System.Windows.Forms.Button
-    Public WithEvents browseButton As System.Windows.Forms.Button
-    Public WithEvents cancelButton As System.Windows.Forms.Button
-    Friend WithEvents toolTip As System.Windows.Forms.ToolTip
-    Friend WithEvents treeContextMenu As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents treeMenuExpandItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents treeMenuCollapseItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents treeMenuSeparator1 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents treeMenuSelectItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents treeMenuSeparator2 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents treeMenuSeparator3 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents treeMenuSeparator4 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents treeMenuRenameItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents treeMenuSeparator5 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents treeMenuPropertiesItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents treeMenuRefreshItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents treeMenuOpenItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents treeMenuCopyItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents treeMenuPasteItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents treeMenuSeparator6 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents treeMenuDeleteItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents statusInfoLabel As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents statusCountLabel As System.Windows.Forms.ToolStripStatusLabel
+    Public WithEvents mainMenu As New System.Windows.Forms.MenuStrip
+    Public WithEvents fileMenu2 As New System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents toolsMenu As New System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents helpMenu2 As New System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents fileMenuSeparator As New System.Windows.Forms.ToolStripSeparator
+    Public WithEvents fileOpenItem As New System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents fileSaveItem As New System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents fileCloseItem As New System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents fileRecentItem As New System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents fileSettingsItem As New System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents toolsSeparator As New System.Windows.Forms.ToolStripSeparator
+    Public WithEvents toolsScanItem As New System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents toolsExportItem As New System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents toolsImportItem As New System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents toolsRefreshItem As New System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents toolsOptionsItem As New System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents helpSeparator As New System.Windows.Forms.ToolStripSeparator
+    Public WithEvents helpAboutItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents statusStrip As New System.Windows.Forms.StatusStrip
+    Friend WithEvents statusLabel As New System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents folderBrowser As New System.Windows.Forms.FolderBrowserDialog
+    Friend WithEvents listContextMenu As New System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents listMenuOpenItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents listMenuCopyItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents listMenuDeleteItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents startDatePicker As New System.Windows.Forms.DateTimePicker
+    Friend WithEvents endDatePicker As New System.Windows.Forms.DateTimePicker
+    Public WithEvents startDateLabel As New System.Windows.Forms.Label
+    Public WithEvents endDateLabel As New System.Windows.Forms.Label
+    Friend WithEvents startDateCheck As New System.Windows.Forms.CheckBox
+    Public WithEvents filterLabel1 As New System.Windows.Forms.Label
+    Public WithEvents filterLabel2 As New System.Windows.Forms.Label
+    Public WithEvents filterCheck1 As New System.Windows.Forms.CheckBox
+    Public WithEvents filterCheck2 As New System.Windows.Forms.CheckBox
+    Public WithEvents filterCheck3 As New System.Windows.Forms.CheckBox
+    Friend WithEvents sizeLabel As New System.Windows.Forms.Label
+    Friend WithEvents sizeUnitLabel As New System.Windows.Forms.Label
+    Public WithEvents sizeComboBox As New System.Windows.Forms.ComboBox
+    Public WithEvents sizeApplyButton As New System.Windows.Forms.Button
+    Public WithEvents unitComboBox As New System.Windows.Forms.ComboBox
+    Public WithEvents unitApplyButton As New System.Windows.Forms.Button
+    Public WithEvents browseButton As New System.Windows.Forms.ComboBox
+    Public WithEvents cancelButton As New System.Windows.Forms.Button
+    Friend WithEvents toolTip As New System.Windows.Forms.ToolTip
+    Friend WithEvents treeContextMenu As New System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents treeMenuExpandItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents treeMenuCollapseItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents treeMenuSeparator1 As New System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents treeMenuSelectItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents treeMenuSeparator2 As New System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents treeMenuSeparator3 As New System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents treeMenuSeparator4 As New System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents treeMenuRenameItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents treeMenuSeparator5 As New System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents treeMenuPropertiesItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents treeMenuRefreshItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents treeMenuOpenItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents treeMenuCopyItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents treeMenuPasteItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents treeMenuSeparator6 As New System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents treeMenuDeleteItem As New System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents statusInfoLabel As New System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents statusCountLabel As New System.Windows.Forms.ToolStripStatusLabel
 End Class

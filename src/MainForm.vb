@@ -185,8 +185,8 @@ Partial Public NotInheritable Class MainForm
     Private _isBusy As Boolean
 
     ''' <summary>
-    ''' The control fields have no initializers and stay Nothing until InitializeComponent assigns
-    ''' them, so it has to remain the first call here.
+    ''' The control fields are created by their declarations; InitializeComponent lays them out and
+    ''' sets the other names they are reached by, so it has to remain the first call here.
     ''' </summary>
     Public Sub New()
         InitializeComponent() ' Required by Windows Form Designer.

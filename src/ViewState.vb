@@ -22,7 +22,7 @@ Module ViewState
                 .GetMenuItemSlot16.Visible = False
                 .GetSeparatorSlot4.Visible = False
                 .ViewControl6.Visible = False
-                .SetTitleLabel.Visible = False
+                .GetTitleLabel.Visible = False
                 .ViewControl7.Visible = False
                 .ViewControl8.Visible = False
                 .GetCheckBox57.Visible = False
@@ -57,13 +57,13 @@ Module ViewState
                 .GetLabel21.Visible = False
                 .FooterLayout.Visible = False
                 .ReportMenuItem.Visible = False
-                .SetPageLabel.Visible = False
+                .GetPageLabel.Visible = False
                 .ZoomOutMenuItem.Visible = False
                 .GetMenuItemSlot4.Visible = False
                 .GetMenuItemSlot3.Visible = False
-                .SetSizeLabel.Visible = False
-                .SetZoomLabel.Visible = False
-                .SetCaptionLabel.Visible = False
+                .GetSizeLabel.Visible = False
+                .GetZoomLabel.Visible = False
+                .GetCaptionLabel.Visible = False
                 .ViewControl17.Visible = False
                 .ViewControl18.Visible = False
                 .ViewControl19.Visible = False

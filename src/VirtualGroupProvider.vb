@@ -210,7 +210,7 @@ Friend NotInheritable Class VirtualGroupProvider
 
                     BuildGroups()
 
-                    DirectCast(AppContext.Current.MainForm.FileList, ObjectListView).BuildList()
+                    DirectCast(AppContext.Current.MainForm.objectListView, ObjectListView).BuildList()
 
                     _source.IsBuilding = False
 
