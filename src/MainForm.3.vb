@@ -29,7 +29,7 @@ Partial Public NotInheritable Class MainForm
             If Not createdNew Then
                 ' The splash is hidden first so it can't cover the message. End then stops the
                 ' process without running the rest of startup.
-                My.Forms.SplashForm.Visible = False
+                My.Forms.BannerForm.Visible = False
                 MsgBox(StringDecoder.Decode(-151130736), MsgBoxStyle.OkOnly, StringDecoder.Decode(-151130636))
                 End
             End If
@@ -222,7 +222,7 @@ Partial Public NotInheritable Class MainForm
             AppSettings.ErrorLog.AppendLine(StringDecoder.Decode(-151137478) & CStr(True))
             AppSettings.ErrorLog.AppendLine(StringDecoder.Decode(-151137481) & Environment.CommandLine)
             AppSettings.ErrorLog.AppendLine(StringDecoder.Decode(-151137536))
-            My.Forms.SplashForm.Visible = False
+            My.Forms.BannerForm.Visible = False
         Catch ex As Exception
         End Try
 

@@ -13,12 +13,12 @@ Namespace My
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
         Protected Overrides Sub OnCreateMainForm()
-            Me.MainForm = My.Forms.DCMainForm
+            Me.MainForm = My.Forms.MainForm
         End Sub
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
         Protected Overrides Sub OnCreateSplashScreen()
-            Me.SplashScreen = My.Forms.Splash
+            Me.SplashScreen = My.Forms.BannerForm
         End Sub
     End Class
 End Namespace
