@@ -83,54 +83,54 @@ Friend Module ImageHelpers
             If sourceImage Is Nothing Then Return False
 
             If sourceRes.IsEmpty Then
-                pHash.mk = sourceImage.Width
-                pHash.ml = sourceImage.Height
+                pHash.Width = sourceImage.Width
+                pHash.Height = sourceImage.Height
             Else
-                pHash.mk = sourceRes.Width
-                pHash.ml = sourceRes.Height
+                pHash.Width = sourceRes.Width
+                pHash.Height = sourceRes.Height
             End If
 
             ' Aspect ratios rounded to one decimal, e.g. 1920 × 1080 gives 1.8 and 0.6.
-            pHash.mm = Math.Round(CType(pHash.mk / pHash.ml, Double), 1)
-            pHash.mn = Math.Round(CType(pHash.ml / pHash.mk, Double), 1)
+            pHash.AspectRatio = Math.Round(CType(pHash.Width / pHash.Height, Double), 1)
+            pHash.RotatedAspectRatio = Math.Round(CType(pHash.Height / pHash.Width, Double), 1)
 
             Dim signatureBitmap = ResizeBitmap(sourceImage, 16, 16, UseGrayscale, True)
             ' 341 bytes = 1 + 4 + 16 + 64 + 256, the layout filled by ReadPixelBytes.
-            pHash.mo = New Byte(340) {}
-            ReadPixelBytes(signatureBitmap, pHash.mo)
-            pHash.mp = New Byte(340) {}
-            pHash.mq = New Byte(340) {}
-            pHash.mr = New Byte(340) {}
+            pHash.Hash = New Byte(340) {}
+            ReadPixelBytes(signatureBitmap, pHash.Hash)
+            pHash.RotatedHash90 = New Byte(340) {}
+            pHash.RotatedHash180 = New Byte(340) {}
+            pHash.RotatedHash270 = New Byte(340) {}
 
-            ' Each RotateFlip acts on the current state, so order matters: mo, mp, mq and mr hold
-            ' 0°, 90°, 180° and 270°.
+            ' Each RotateFlip acts on the current state, so order matters: Hash, RotatedHash90,
+            ' RotatedHash180 and RotatedHash270 hold 0°, 90°, 180° and 270°.
             signatureBitmap.RotateFlip(RotateFlipType.Rotate90FlipNone)
-            ReadPixelBytes(signatureBitmap, pHash.mp)
-
-            signatureBitmap.RotateFlip(RotateFlipType.Rotate90FlipNone)
-            ReadPixelBytes(signatureBitmap, pHash.mq)
+            ReadPixelBytes(signatureBitmap, pHash.RotatedHash90)
 
             signatureBitmap.RotateFlip(RotateFlipType.Rotate90FlipNone)
-            ReadPixelBytes(signatureBitmap, pHash.mr)
+            ReadPixelBytes(signatureBitmap, pHash.RotatedHash180)
 
-            pHash.mt = New Byte(340) {}
-            pHash.mu = New Byte(340) {}
-            pHash.mv = New Byte(340) {}
-            pHash.ms = New Byte(340) {}
+            signatureBitmap.RotateFlip(RotateFlipType.Rotate90FlipNone)
+            ReadPixelBytes(signatureBitmap, pHash.RotatedHash270)
 
-            ' After 270°, a further 90° returns to upright and FlipX mirrors it; ms, mt, mu and mv
-            ' are the mirror at 0°, 90°, 180° and 270°, giving all eight orientations.
+            pHash.FlippedHash90 = New Byte(340) {}
+            pHash.FlippedHash180 = New Byte(340) {}
+            pHash.FlippedHash270 = New Byte(340) {}
+            pHash.FlippedHash = New Byte(340) {}
+
+            ' After 270°, a further 90° returns to upright and FlipX mirrors it; the FlippedHash
+            ' fields are the mirror at 0°, 90°, 180° and 270°, giving all eight orientations.
             signatureBitmap.RotateFlip(RotateFlipType.Rotate90FlipX)
-            ReadPixelBytes(signatureBitmap, pHash.ms)
+            ReadPixelBytes(signatureBitmap, pHash.FlippedHash)
 
             signatureBitmap.RotateFlip(RotateFlipType.Rotate90FlipNone)
-            ReadPixelBytes(signatureBitmap, pHash.mt)
+            ReadPixelBytes(signatureBitmap, pHash.FlippedHash90)
 
             signatureBitmap.RotateFlip(RotateFlipType.Rotate90FlipNone)
-            ReadPixelBytes(signatureBitmap, pHash.mu)
+            ReadPixelBytes(signatureBitmap, pHash.FlippedHash180)
 
             signatureBitmap.RotateFlip(RotateFlipType.Rotate90FlipNone)
-            ReadPixelBytes(signatureBitmap, pHash.mv)
+            ReadPixelBytes(signatureBitmap, pHash.FlippedHash270)
             signatureBitmap.Dispose()
 
             Return True

@@ -682,6 +682,33 @@ Module ItemMarkingTasks
         Update = 7
         Compare = 8
         CompareCustomXML = 9
+        Apply = 10
+        MarkMatching = 11
+        UpdateByPath = 12
+        Clear = 13
+        DeleteByPath = 14
+        Insert = 15
+        Propagate = 16
+        PropagateAll = 17
+        MarkByName = 18
+        MarkDuplicatePrefixes = 19
+        CreateTable = 20
+        Reset = 21
+        MarkByColumn = 22
+        MarkByText = 23
+        MarkByFolder = 24
+        InvertMarks = 25
+        ApplyAssistant = 26
+        UnmarkAll = 27
+        SelectByLocation = 28
+        ScanFolderAndLoad = 29
+        ScanFolderSilent = 30
+        ByFolder = 31
+        Filter = 32
+        Settings = 33
+        ActionEndFolderProcessing = 34
+        ActionSaySummary = 35
+        ActionSayPath = 36
     End Enum
 
     Public Enum MarkScope
@@ -691,6 +718,20 @@ Module ItemMarkingTasks
         Drive = 3
         Subfolders = 4
         EndsWith = 5
+        All = 6
+        FolderAndSubfolders = 7
+        ParentFolder = 8
+        Extension = 9
+        StartHere = 10
+        PT_NONE = 11
+        PT_START_FOLDERS = 12
+        PT_EXCLUDE_FILES = 13
+        PT_EXCLUDE_WORDS = 14
+        PT_FILE_EXTNS = 15
+        PT_FLD_FILES = 16
+        ' FileTreeHelper's names for the CatalogCommands.UpdateFolderRecord scopes.
+        WithSubfolders = FolderAndSubfolders
+        FolderOnly = Folder
     End Enum
 
     Public Structure MarkRequest

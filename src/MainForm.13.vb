@@ -354,7 +354,7 @@ Partial Public NotInheritable Class MainForm
                 ' The items are sorted by the first column after the whole batch is added, so the
                 ' sort runs once.
                 ListViewSortHelper.SortListViewColumn(GetFolderListView(), 0, True, True)
-                GetFolderSizeLabel().Text = AppUtils.FormatByteSize(Convert.ToDouble(result.TotalSize)) & StringDecoder.Decode(-151145867) & AppSettings.Translate(25, String.Empty, String.Empty)
+                GetFolderSizeLabel().Text = AppUtils.FormatByteSize(Convert.ToDouble(result.DeleteSize)) & StringDecoder.Decode(-151145867) & AppSettings.Translate(25, String.Empty, String.Empty)
                 GetFolderListView().Enabled = True
                 GetFolderListView().BackColor = Color.FromKnownColor(KnownColor.Window)
             Else
