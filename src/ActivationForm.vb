@@ -27,7 +27,7 @@ Public NotInheritable Class ActivationForm
         Me.Icon = My.Forms.MainForm.Icon
         ' Default texts are set first so the branches below can override them.
         OpenUrl()
-        If AppSettings.RegistrationStatus = 500 Then
+        If AppSettings.LicenseLevel = 500 Then
             Me.MessageLabel.Text = AppSettings.Translate(437, String.Empty, String.Empty)
             ' Strings.Left returns the whole name when it is shorter than 6 characters.
             Dim namePrefix As String = Strings.Left(keyChecker.GetRegistrationName(), 6).ToUpper
@@ -42,7 +42,7 @@ Public NotInheritable Class ActivationForm
                 ErrorLabel.Text = AppSettings.Translate(438, String.Empty, String.Empty)
                 ErrorCloseButton.Visible = False
                 ErrorDetailLabel.Text = String.Empty
-            ElseIf (AppSettings.RegistrationStatus = 100) Then
+            ElseIf (AppSettings.LicenseLevel = 100) Then
                 ErrorLabel.Text = AppSettings.Translate(385, CStr(keyChecker.GetDaysRemaining()), String.Empty)
                 ErrorDetailLabel.Text = AppSettings.Translate(393, String.Empty, String.Empty)
                 ErrorCloseButton.Visible = True
@@ -86,14 +86,14 @@ Public NotInheritable Class ActivationForm
                 ' Status 100 marks an evaluation licence and 500 a full one. The Load handler
                 ' reads these same values.
                 If keyChecker.IsEvaluation() Then
-                    AppSettings.RegistrationStatus = 100
+                    AppSettings.LicenseLevel = 100
                 Else
-                    AppSettings.RegistrationStatus = 500
+                    AppSettings.LicenseLevel = 500
                 End If
                 Me.Close()
             Else
                 ' A rejected key leaves the status at 0, whichever message follows.
-                AppSettings.RegistrationStatus = 0
+                AppSettings.LicenseLevel = 0
                 Dim manager As LicenseManager = New LicenseManager
 
                 If manager.Validate(licenceKey, String.Empty, validationData, validFlag, Nothing) Then

@@ -21,7 +21,7 @@ Module AppUtils
             ' This must run before the first call into the native libraries so their search path
             ' includes this folder. The Boolean result is not checked.
             SetDllDirectory(strDirectory)
-            AppSettings.bta.AppendLine(StringDecoder.Decode(-151215660) & strDirectory)
+            AppSettings.ErrorLog.AppendLine(StringDecoder.Decode(-151215660) & strDirectory)
         Catch ex As Exception
             MsgBox(StringDecoder.Decode(-151215710) & ex.Message)
         End Try
@@ -75,13 +75,13 @@ Module AppUtils
 
                         If tmpString = String.Empty Then
                             MsgBox(StringDecoder.Decode(-151216055) & dataFolder)
-                            AppSettings.bta.AppendLine(StringDecoder.Decode(-151216055) & dataFolder)
+                            AppSettings.ErrorLog.AppendLine(StringDecoder.Decode(-151216055) & dataFolder)
                         End If
 
                     End If
                 Catch ex As Exception
                     MsgBox(StringDecoder.Decode(-151216075) & ex.Message)
-                    AppSettings.bta.AppendLine(StringDecoder.Decode(-151216075) & ex.Message)
+                    AppSettings.ErrorLog.AppendLine(StringDecoder.Decode(-151216075) & ex.Message)
                 End Try
 
             End If
@@ -95,13 +95,13 @@ Module AppUtils
                     MsgBox(StringDecoder.Decode(-151215891) & Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData))
                 End If
             End If
-            AppSettings.bta.AppendLine(StringDecoder.Decode(-151215911) & tmpString)
+            AppSettings.ErrorLog.AppendLine(StringDecoder.Decode(-151215911) & tmpString)
 
             Return tmpString
         Catch ex As Exception
             MsgBox(StringDecoder.Decode(-151215959) & ex.Message)
 
-            AppSettings.bta.AppendLine(StringDecoder.Decode(-151215959) & ex.Message)
+            AppSettings.ErrorLog.AppendLine(StringDecoder.Decode(-151215959) & ex.Message)
 
             Return String.Empty
         End Try

@@ -155,7 +155,7 @@ Friend Class BackupForm
         AppSettings.ReplaceFiles = ReplaceCheck.Checked
         AppSettings.SkipFolders = SkipFoldersCheck.Checked
         AppSettings.GeneralOption = GeneralOptionCheck.Checked
-        AppSettings.WriteBackupLog = LogCheck.Checked
+        AppSettings.LogResults = LogCheck.Checked
         AppSettings.BackupName = NameTextBox.Text
         AppSettings.BackupSuffix = SuffixTextBox.Text
     End Sub
@@ -229,9 +229,9 @@ Friend Class BackupForm
             Using thumbConnection As New SQLiteConnection(Database.ConnectionString)
                 thumbConnection.Open()
 
-                ' Outside SilentMode and below edition level 500, any row returned by this query
+                ' Outside SilentMode and below licence level 500, any row returned by this query
                 ' stops every action before it starts.
-                If (AppSettings.EditionLevel < 500) And Not SilentMode Then
+                If (AppSettings.LicenseLevel < 500) And Not SilentMode Then
                     Using thumbCommand As New SQLiteCommand(StringDecoder.Decode(-151139736), thumbConnection)
                         thumbReader = thumbCommand.ExecuteReader()
                         Dim hasRows As Boolean = thumbReader.Read()

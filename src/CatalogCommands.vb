@@ -511,7 +511,7 @@ Module CatalogCommands
             Exit Sub
         End If
         Dim working As New System.Text.StringBuilder
-        If AppSettings.nVirtualItemCount < 500 Then
+        If AppSettings.LicenseLevel < 500 Then
             MsgBox(StringDecoder.Decode(-151178252), MsgBoxStyle.Information, StringDecoder.Decode(-151178311)) : Exit Sub
         End If
 
@@ -857,7 +857,7 @@ Module CatalogCommands
     ''' </summary>
     Public Sub ExportFolderList(ByVal bIsSelectedOnly As Boolean, ByVal filename As String)
         Dim working As New System.Text.StringBuilder
-        If AppSettings.nVirtualItemCount < 500 Then
+        If AppSettings.LicenseLevel < 500 Then
             MsgBox(StringDecoder.Decode(-151178252), MsgBoxStyle.Information, StringDecoder.Decode(-151178311)) : Exit Sub
         End If
         'check if we are busy

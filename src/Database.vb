@@ -30,7 +30,7 @@ Module Database
             DatabasePath = folder & StringDecoder.Decode(-151187620) & fileName & StringDecoder.Decode(-151187673)
             builder.DataSource = DatabasePath
             ConnectionString = builder.ConnectionString
-            AppSettings.DebugLog.AppendLine(StringDecoder.Decode(-151187661) & builder.DataSource)
+            AppSettings.ErrorLog.AppendLine(StringDecoder.Decode(-151187661) & builder.DataSource)
         Catch ex As Exception
             MsgBox(StringDecoder.Decode(-151187699) & ex.Message)
         End Try

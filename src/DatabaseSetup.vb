@@ -76,7 +76,7 @@ Friend Module DatabaseSetup
             End Using
 
             ' This line is appended only after every statement above has succeeded.
-            AppSettings.StartupLog.AppendLine(StringDecoder.Decode(-151165209))
+            AppSettings.ErrorLog.AppendLine(StringDecoder.Decode(-151165209))
 
             CreateTablesIfMissing = True
             Return CreateTablesIfMissing
@@ -110,7 +110,7 @@ Friend Module DatabaseSetup
             ' Each row passes a key, a number and a text. Rows that need only one of these pass 0
             ' or Nothing for the other.
             Database.ExecuteStringDecimalString(StringDecoder.Decode(-151165297), 0, AppInfo.VersionText)
-            Database.ExecuteStringDecimalString(StringDecoder.Decode(-151165283), 0, AppSettings.DefaultLanguage)
+            Database.ExecuteStringDecimalString(StringDecoder.Decode(-151165283), 0, AppSettings.StoredPath)
 
             Database.ExecuteStringDecimalString(StringDecoder.Decode(-151165590), 0, Nothing)
             Database.ExecuteStringDecimalString(StringDecoder.Decode(-151165572), 0, Nothing)
@@ -128,7 +128,7 @@ Friend Module DatabaseSetup
             Database.ExecuteStringDecimalString(StringDecoder.Decode(-151165508), -1, Nothing)
 
             Database.ExecuteStringDecimalString(StringDecoder.Decode(-151165568), 0, Nothing)
-            Database.ExecuteStringDecimalString(StringDecoder.Decode(-151140575), 0, AppSettings.DefaultProfile)
+            Database.ExecuteStringDecimalString(StringDecoder.Decode(-151140575), 0, AppSettings.LanguageName)
             Database.ExecuteStringDecimalString(StringDecoder.Decode(-151165551), 1, Nothing)
 
             Database.ExecuteStringDecimalString(StringDecoder.Decode(-151165842), -1, Nothing)
@@ -245,15 +245,15 @@ Friend Module DatabaseSetup
             Database.ExecuteStringDecimalString(StringDecoder.Decode(-151163145), 0, Nothing)
             Database.ExecuteStringDecimalString(StringDecoder.Decode(-151163171), 0, Nothing)
             Database.ExecuteStringDecimalString(StringDecoder.Decode(-151163217), -1, Nothing)
-            ' Location and size are read from the live forms, so MainWindow and DetailWindow must
+            ' Location and size are read from the live forms, so MainForm and ResultsWindow must
             ' already be constructed when seeding runs. Both values are written as text, two
             ' numbers joined by the same separator string. Whatever reads them back must split on
             ' that separator.
-            Database.ExecuteStringDecimalString(StringDecoder.Decode(-151163214), 0, AppContext.Forms.MainWindow.Location.X & StringDecoder.Decode(-151150380) & AppContext.Forms.MainWindow.Location.Y)
-            Database.ExecuteStringDecimalString(StringDecoder.Decode(-151163258), 0, AppContext.Forms.MainWindow.Size.Width & StringDecoder.Decode(-151150380) & AppContext.Forms.MainWindow.Size.Height)
+            Database.ExecuteStringDecimalString(StringDecoder.Decode(-151163214), 0, AppContext.Forms.MainForm.Location.X & StringDecoder.Decode(-151150380) & AppContext.Forms.MainForm.Location.Y)
+            Database.ExecuteStringDecimalString(StringDecoder.Decode(-151163258), 0, AppContext.Forms.MainForm.Size.Width & StringDecoder.Decode(-151150380) & AppContext.Forms.MainForm.Size.Height)
             Database.ExecuteStringDecimalString(StringDecoder.Decode(-151163242), -1, Nothing)
-            Database.ExecuteStringDecimalString(StringDecoder.Decode(-151163522), 0, AppContext.Forms.DetailWindow.Location.X & StringDecoder.Decode(-151150380) & AppContext.Forms.DetailWindow.Location.Y)
-            Database.ExecuteStringDecimalString(StringDecoder.Decode(-151163577), 0, AppContext.Forms.DetailWindow.Size.Width & StringDecoder.Decode(-151150380) & AppContext.Forms.DetailWindow.Size.Height)
+            Database.ExecuteStringDecimalString(StringDecoder.Decode(-151163522), 0, AppContext.Forms.ResultsWindow.Location.X & StringDecoder.Decode(-151150380) & AppContext.Forms.ResultsWindow.Location.Y)
+            Database.ExecuteStringDecimalString(StringDecoder.Decode(-151163577), 0, AppContext.Forms.ResultsWindow.Size.Width & StringDecoder.Decode(-151150380) & AppContext.Forms.ResultsWindow.Size.Height)
             Database.ExecuteStringDecimalString(StringDecoder.Decode(-151163608), 0, StringDecoder.Decode(-151148896))
             Database.ExecuteStringDecimalString(StringDecoder.Decode(-151163597), 0, String.Empty)
             Database.ExecuteStringDecimalString(StringDecoder.Decode(-151163617), 0, Nothing)

@@ -562,7 +562,7 @@ Partial Public NotInheritable Class MainForm
             'clear arrays
             AppSettings.AllPaths = Nothing
             ' This leaves a one-element array, index 0 to 0, not an empty one.
-            AppSettings.ImportChunks = New Import.Chunk(0) {}
+            AppSettings.Chunks = New Import.Chunk(0) {}
 
             GetSubtitleLabel.Text = AppSettings.Translate(202, String.Empty, String.Empty)
             GetTitleLabel.Text = AppSettings.Translate(202, String.Empty, String.Empty)
@@ -711,9 +711,9 @@ Partial Public NotInheritable Class MainForm
                     Dim RowEntry As MediaEntry = CType(e.Model, MediaEntry)
                     If RowEntry.filename IsNot Nothing Then
                         If RowEntry.Selected Then
-                            e.Item.BackColor = AppSettings.SelectedRowColor
+                            e.Item.BackColor = AppSettings.HighlightColor
                         Else
-                            e.Item.BackColor = AppSettings.NormalRowColor
+                            e.Item.BackColor = AppSettings.AlternateColor
                         End If
                     End If
                 End If

@@ -395,15 +395,15 @@ Partial Public NotInheritable Class MainForm
                             filterText &= StringDecoder.Decode(-151136116)
                         End If
                         ' The loop has no exit, so the last preset matching both tag and keyword
-                        ' wins. FilterPresetKeywords and FilterPresetNames must be at least as
-                        ' long as FilterPresetTags.
-                        For i As Integer = 0 To AppSettings.FilterPresetTags.Length - 1
-                            If vlist1.TagFilter(vlist1.SortLevel) = AppSettings.FilterPresetTags(i) And vlist1.KeywordFilter(vlist1.SortLevel) = AppSettings.FilterPresetKeywords(i) Then
+                        ' wins. FilterKeywords and FilterNames must be at least as
+                        ' long as FilterTags.
+                        For i As Integer = 0 To AppSettings.FilterTags.Length - 1
+                            If vlist1.TagFilter(vlist1.SortLevel) = AppSettings.FilterTags(i) And vlist1.KeywordFilter(vlist1.SortLevel) = AppSettings.FilterKeywords(i) Then
                                 presetIndex = i
                             End If
                         Next
                         If presetIndex > -1 Then
-                            filterText = filterText & StringDecoder.Decode(-151136121) & AppSettings.FilterPresetNames(presetIndex) & StringDecoder.Decode(-151136097)
+                            filterText = filterText & StringDecoder.Decode(-151136121) & AppSettings.FilterNames(presetIndex) & StringDecoder.Decode(-151136097)
                         Else
                             filterText = filterText & StringDecoder.Decode(-151136121) & AppSettings.Translate(483, String.Empty, String.Empty) & StringDecoder.Decode(-151136097)
                         End If

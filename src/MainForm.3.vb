@@ -69,10 +69,10 @@ Partial Public NotInheritable Class MainForm
                 AppSettings.LoadLanguages()
                 ' An empty stored language means the user is asked. Otherwise the stored one is
                 ' applied.
-                If AppSettings.CurrentLanguage = String.Empty Then
+                If AppSettings.StoredPath = String.Empty Then
                     My.Forms.LanguageForm.ShowDialog(Me)
                 Else
-                    AppSettings.Translate(AppSettings.CurrentLanguage)
+                    AppSettings.Translate(AppSettings.StoredPath)
                 End If
                 ProfileStore.LoadProfile()
             End If
@@ -123,7 +123,7 @@ Partial Public NotInheritable Class MainForm
 
                 ' New DateTime(1) is one tick past DateTime.MinValue, so an unset save date
                 ' (MinValue) never triggers a reload.
-                If AppSettings.LastSaveDate > New DateTime(1) And Not AppSettings.IsCommandLineRun And AppSettings.ReloadLastResults Then LoadSavedState()
+                If AppSettings.LastScanDate > New DateTime(1) And Not AppSettings.IsCommandLineRun And AppSettings.ReloadLastResults Then LoadSavedState()
 
                 If AppSettings.ProfileToImport <> String.Empty Then
                     ProfileStore.ImportProfileFile(AppSettings.ProfileToImport)
@@ -395,7 +395,7 @@ Partial Public NotInheritable Class MainForm
                 PopulateTree2()
             End If
 
-            If AppSettings.CheckForUpdates And Not AppSettings.IsCommandLineRun Then
+            If AppSettings.CheckOnStart And Not AppSettings.IsCommandLineRun Then
                 GetWorkerSlot1.RunWorkerAsync()
             End If
 

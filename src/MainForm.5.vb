@@ -225,7 +225,7 @@ Partial Public NotInheritable Class MainForm
         Try
             If Not AppContext.Current.ResultsForm.Visible Then
                 AppContext.Current.ResultsForm.Show(Me)
-                AppContext.Current.ResultsForm.Location = AppSettings.ResultsFormLocation
+                AppContext.Current.ResultsForm.Location = AppSettings.ResultsLocation
                 If Not AppUtils.IsFormOnAnyScreenSafe(AppContext.Current.ResultsForm) Then
                     AppContext.Current.ResultsForm.Location = Location
                 End If
@@ -564,8 +564,8 @@ Partial Public NotInheritable Class MainForm
             If AppContext.Current.ResultsForm.Visible Then AppContext.Current.ResultsForm.BroughttoFront()
             StopPlayback(False)
             Using f As New BackupForm
-                AppContext.Current.BackupDialog.SilentMode = (CurrentMode = ViewMode.DuplicateFolders)
-                AppContext.Current.BackupDialog.ShowDialog(Me)
+                AppContext.Current.BackupForm.SilentMode = (CurrentMode = ViewMode.DuplicateFolders)
+                AppContext.Current.BackupForm.ShowDialog(Me)
             End Using
             ReloadResults()
         Catch ex As Exception
@@ -630,7 +630,7 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     Private Sub StatusHintsOption_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        AppSettings.ShowStatusHints = AboutMenuItem.Checked
+        AppSettings.ShowHints = AboutMenuItem.Checked
     End Sub
 
     ''' <summary>

@@ -62,7 +62,7 @@ Partial Public NotInheritable Class MainForm
                     End If
                     Dim cloud_path As Boolean = False
                     If AppSettings.IsCloudEnabled Then
-                        cloud_path = AppSettings.Translate(itemPath)
+                        cloud_path = AppSettings.IsCloudPath(itemPath)
                     End If
                     AddStartFolderEntry(itemPath, blAdd, cloud_path And blIsFolder, blIsFile, False, cloud_path, True, False, 0)
                 End If
@@ -441,7 +441,7 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     Public Sub ShowSettingsDialog()
-        AppContext.GetCurrent().GetSettingsDialog().ShowDialog(Me)
+        AppContext.GetCurrent().SettingsForm.ShowDialog(Me)
     End Sub
     Private Sub OnModeChanged(sender As Object, e As System.EventArgs)
         UpdateLimitControls()

@@ -90,7 +90,7 @@ Module ProfileStore
             AppSettings.UseProxy = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151165887)))
             AppSettings.ProxyAddress = configB(StringDecoder.Decode(-151165871))
 
-            AppSettings.ShowTips = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151165949)))
+            AppSettings.ShowToolTips = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151165949)))
             AppSettings.ShowSplash = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151165934)))
             AppSettings.AutoSave = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151165703)))
 
@@ -269,8 +269,8 @@ Module ProfileStore
 
             ' These are saved from ThemeCombo and StyleCombo, but they are restored into
             ' AppSettings rather than into the combos.
-            AppSettings.ThemeIndexes(1) = System.Convert.ToInt32(configA(StringDecoder.Decode(-151163131)))
-            AppSettings.ThemeIndexes(2) = System.Convert.ToInt32(configA(StringDecoder.Decode(-151162904)))
+            AppSettings.ComputedComboIndexes(1) = System.Convert.ToInt32(configA(StringDecoder.Decode(-151163131)))
+            AppSettings.ComputedComboIndexes(2) = System.Convert.ToInt32(configA(StringDecoder.Decode(-151162904)))
 
             AppContext.Forms.MainForm.ShowHiddenCheck.Checked = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151162881)))
 
@@ -295,9 +295,9 @@ Module ProfileStore
             AppContext.Forms.MainForm.OptionsMenuItem2.Checked = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151163334)))
 
             ' The three values come from SortCombo, GroupCombo and OrderCombo at save.
-            AppSettings.SortIndexes(1) = System.Convert.ToInt32(configA(StringDecoder.Decode(-151163365)))
-            AppSettings.SortIndexes(2) = System.Convert.ToInt32(configA(StringDecoder.Decode(-151163167)))
-            AppSettings.SortIndexes(3) = System.Convert.ToInt32(configA(StringDecoder.Decode(-151163145)))
+            AppSettings.TagComboIndexes(1) = System.Convert.ToInt32(configA(StringDecoder.Decode(-151163365)))
+            AppSettings.TagComboIndexes(2) = System.Convert.ToInt32(configA(StringDecoder.Decode(-151163167)))
+            AppSettings.TagComboIndexes(3) = System.Convert.ToInt32(configA(StringDecoder.Decode(-151163145)))
 
             If configA.ContainsKey(StringDecoder.Decode(-151211986)) Then
                 AppSettings.SelectionMode = System.Convert.ToInt32(configA(StringDecoder.Decode(-151211986)))
@@ -410,7 +410,7 @@ Module ProfileStore
             ' The array is indexed without a bounds check, so it must be at least as long as the
             ' number of saved columns.
             While configA.ContainsKey(StringDecoder.Decode(-151210179) & counter)
-                AppSettings.TargetColumnWidths(counter) = System.Convert.ToInt32(configA(StringDecoder.Decode(-151210179) & counter))
+                AppSettings.colsmode(counter) = System.Convert.ToInt32(configA(StringDecoder.Decode(-151210179) & counter))
                 counter += 1
             End While
 
@@ -495,11 +495,11 @@ Module ProfileStore
                 SchemaUpdater.UpgradeDatabase(storedVersion)
             End If
 
-            AppSettings.StartupLog.AppendLine(StringDecoder.Decode(-151210408) & storedVersion & StringDecoder.Decode(-151210448) & bugfix)
+            AppSettings.ErrorLog.AppendLine(StringDecoder.Decode(-151210408) & storedVersion & StringDecoder.Decode(-151210448) & bugfix)
 
         Catch ex As Exception
             MsgBox(StringDecoder.Decode(-151210491) & ex.Message)
-            AppSettings.StartupLog.AppendLine(StringDecoder.Decode(-151210302) & ex.Message)
+            AppSettings.ErrorLog.AppendLine(StringDecoder.Decode(-151210302) & ex.Message)
             ' This path is reached when any unguarded key is missing, a number is out of range for
             ' a control, or a split value is short. Settings applied before the failure stay
             ' applied. Defaults are reseeded, and False tells the caller the profile was not fully
@@ -570,7 +570,7 @@ Module ProfileStore
             SaveValue(StringDecoder.Decode(-151165840), AppContext.Forms.MainForm.MainTabs.SelectedIndex, Nothing)
             SaveValue(StringDecoder.Decode(-151165887), CInt(AppSettings.UseProxy), Nothing)
             SaveValue(StringDecoder.Decode(-151165871), 0, AppSettings.ProxyAddress)
-            SaveValue(StringDecoder.Decode(-151165949), CInt(AppSettings.ShowTips), Nothing)
+            SaveValue(StringDecoder.Decode(-151165949), CInt(AppSettings.ShowToolTips), Nothing)
             SaveValue(StringDecoder.Decode(-151165934), CInt(AppSettings.ShowSplash), Nothing)
             SaveValue(StringDecoder.Decode(-151165703), CInt(AppSettings.AutoSave), Nothing)
             SaveValue(StringDecoder.Decode(-151165745), AppSettings.AutoSaveInterval, Nothing)

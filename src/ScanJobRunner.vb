@@ -38,7 +38,7 @@ Module ScanJobRunner
             FileScanner.RunScan(pWorker, pSession, lObjListOfStringBuilders)
             ' In command-line mode, any text the scan collected is handed to a controlled exit
             ' before searching starts.
-            If AppSettings.myGlobalMemberVariableCommandlineMode AndAlso lObjListOfStringBuilders.Length > 0 Then AppSettings.DoControlledExitWithDetailedMessageToCommandLine(lObjListOfStringBuilders.ToString)
+            If AppSettings.IsCommandLineRun AndAlso lObjListOfStringBuilders.Length > 0 Then AppSettings.DoControlledExitWithDetailedMessageToCommandLine(lObjListOfStringBuilders.ToString)
 
             'Only if we are not canceling do we continue
             If pWorker.CancellationPending = False Then

@@ -21,7 +21,7 @@ Partial Friend NotInheritable Class SelectionDialog
                 Dim i As Integer
                 For i = 0 To UBound(AppSettings.Languages)
                     ItemComboBox.Items.Add(AppSettings.Languages(i))
-                    If AppSettings.Languages(i) = AppSettings.LangName Then
+                    If AppSettings.Languages(i) = AppSettings.LanguageName Then
                         ' Setting SelectedIndex raises SelectedIndexChanged, so the saved language
                         ' is translated and captions updated during load.
                         ItemComboBox.SelectedIndex = i
