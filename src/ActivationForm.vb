@@ -104,7 +104,7 @@ Public NotInheritable Class ActivationForm
                 End If
             End If
 
-            AppSettings.LogMessage(My.Application.Info.ProductName & " registration: " & message)
+            AppSettings.WriteLog(My.Application.Info.ProductName & " registration: " & message)
 
         Catch ex As Exception
             MsgBox(AppSettings.Translate(389, String.Empty, String.Empty) & ": " & ex.Message)

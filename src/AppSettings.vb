@@ -66,14 +66,6 @@ Module AppSettings
         End Try
     End Sub
 
-    Public Sub LogMessage(ByVal text As String)
-        WriteLog(text)
-    End Sub
-
-    Public Sub SaveLogEntry(ByVal text As String)
-        WriteLog(text)
-    End Sub
-
     ''' <summary>
     ''' Adds a line to the output window's text box without showing the window.
     ''' </summary>

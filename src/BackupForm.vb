@@ -703,7 +703,7 @@ Friend Class BackupForm
                 Dim tmpTimeStamp As String = AppUtils.FormatDuration(searchWatch.Elapsed, True)
                 tmpString.AppendLine(AppSettings.Translate(133, String.Empty, String.Empty) & StringDecoder.Decode(-151136075) & tmpTimeStamp)
 
-                AppSettings.SaveLogEntry(tmpString.ToString)
+                AppSettings.WriteLog(tmpString.ToString)
             End If
 
             ProgressMeter.SetProgress(0)
