@@ -21,6 +21,74 @@ Friend Module Audio
             End Try
         End Sub
 
+        ''' <summary>
+        ''' Closes any earlier file, then opens this one and starts playing it. False when the file
+        ''' cannot be decoded or played.
+        ''' </summary>
+        Public Function Open(path As String) As Boolean
+            Try
+                Close()
+                waudioFile = New Wave.MediaFoundationReader(path)
+                woutputDevice.Init(waudioFile)
+                woutputDevice.Play()
+                Return True
+            Catch
+                Close()
+                Return False
+            End Try
+        End Function
+
+        ''' <summary>
+        ''' Stops and releases the open file.
+        ''' </summary>
+        Public Sub Close()
+            [Stop]()
+            If waudioFile IsNot Nothing Then waudioFile.Dispose()
+            waudioFile = Nothing
+        End Sub
+
+        ''' <summary>
+        ''' The file stays open, so the position can still be read and set.
+        ''' </summary>
+        Public Sub [Stop]()
+            woutputDevice.Stop()
+        End Sub
+
+        ''' <summary>
+        ''' Pauses while playing and resumes while paused. A stopped player, also one that reached
+        ''' the end, stays stopped.
+        ''' </summary>
+        Public Sub TogglePause()
+            If IsPlaying() Then
+                woutputDevice.Pause()
+            ElseIf IsPaused() Then
+                woutputDevice.Play()
+            End If
+        End Sub
+
+        Public Function IsPlaying() As Boolean
+            Return woutputDevice.PlaybackState = Wave.PlaybackState.Playing
+        End Function
+
+        Public Function IsPaused() As Boolean
+            Return woutputDevice.PlaybackState = Wave.PlaybackState.Paused
+        End Function
+
+        ''' <summary>
+        ''' Zero when no file is open.
+        ''' </summary>
+        Public Function GetPosition() As TimeSpan
+            Return If(waudioFile Is Nothing, TimeSpan.Zero, waudioFile.CurrentTime)
+        End Function
+
+        Public Function GetLength() As TimeSpan
+            Return If(waudioFile Is Nothing, TimeSpan.Zero, waudioFile.TotalTime)
+        End Function
+
+        Public Sub SetPosition(seconds As Double)
+            If waudioFile IsNot Nothing Then waudioFile.CurrentTime = TimeSpan.FromSeconds(seconds)
+        End Sub
+
     End Class
 
 End Module

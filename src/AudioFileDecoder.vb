@@ -39,7 +39,7 @@ Public NotInheritable Class AudioFileDecoder
             Dim sampleBuffer(MaxSampleRate - 1) As Int16
             If Not readAllData Then
                 ' remainingLength counts 16-bit samples, since each pass subtracts n / 2.
-                remainingLength = p_requestedLength * GetDecodeState().GetRight() * SampleRate
+                remainingLength = p_requestedLength * DecodeState.GetRight() * SampleRate
                 readLength = 2 * Math.Min(remainingLength, MaxSampleRate)
             Else
                 readLength = 2 * MaxSampleRate

@@ -112,7 +112,7 @@ Partial Public Class DC_Main
                 Dim cmd As New SQLiteCommand
                 ' The same command object is reused for every query in the walk. Parameters are
                 ' cleared before each new query so @id is never added twice.
-                cmd = Database.Connection.CreateCommand
+                cmd = Database.MainConnection.CreateCommand
                 topParent = nItem.pick_Parent
                 cmd.CommandText = EncodedStrings.GetString(-1602234294) & "@id"
                 cmd.Parameters.AddWithValue("@id", nItem.id)

@@ -269,4 +269,12 @@ Friend NotInheritable Class EntryEditor
         End Try
         Me.Cursor = Cursors.Default
     End Sub
+
+    Public Function GetFirstFieldBox() As TextBox
+        Return FirstFieldBox
+    End Function
+
+    Public Function GetSecondFieldBox() As TextBox
+        Return SecondFieldBox
+    End Function
 End Class

@@ -104,7 +104,7 @@ Partial Module FileListColumns
                                          ' seen. Rows of one group drawn in sequence reuse the
                                          ' cached answer.
                                          If lastProcessedId <> vFile.GroupIndex Then
-                                             Using _cmd As SQLiteCommand = Database.Connection.CreateCommand()
+                                             Using _cmd As SQLiteCommand = Database.MainConnection.CreateCommand()
                                                  _cmd.CommandText = StringDecoder.Decode(-151170305) & CStr(vFile.GroupIndex) & StringDecoder.Decode(-151158820)
                                                  Using _reader As SQLiteDataReader = _cmd.ExecuteReader(CommandBehavior.SingleRow)
                                                      result = _reader.Read()
@@ -438,6 +438,14 @@ Partial Module FileListColumns
             End If
             View = listView
         End Sub
+
+        Public Function SmallImages() As ImageList.ImageCollection
+            Return View.SmallImageList.Images
+        End Function
+
+        Public Function LargeImages() As ImageList.ImageCollection
+            Return View.LargeImageList.Images
+        End Function
     End Class
 
 End Module

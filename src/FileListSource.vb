@@ -110,7 +110,7 @@ Friend NotInheritable Class FileListSource
             Dim dele As Integer = 0
             If bl Then dele = 1
 
-            Using dbcommand As SQLiteCommand = Database.Connection.CreateCommand()
+            Using dbcommand As SQLiteCommand = Database.MainConnection.CreateCommand()
                 ' Both values are integers, so only numbers are concatenated into the statement.
                 dbcommand.CommandText = "Update filecrchms SET DELETED = " & dele & " WHERE ID = " & idr
                 dbcommand.ExecuteNonQuery()
@@ -127,7 +127,7 @@ Friend NotInheritable Class FileListSource
         Table.Rows(r)(3) = notes
         Dim idr As Integer = CInt(Table.Rows(r).Item(2))
         ' Opens its own connection per call, unlike SetChecked, which uses the shared
-        ' Database.Connection.
+        ' Database.MainConnection.
         Using dbcommand As SQLiteConnection = New SQLiteConnection(Database.ConnectionString)
             dbcommand.Open()
             Using comm As SQLiteCommand = dbcommand.CreateCommand()

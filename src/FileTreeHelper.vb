@@ -89,6 +89,40 @@ Module FileTreeHelper
                 Me._protected = value
             End Set
         End Property
+
+        ''' <summary>
+        ''' ItemLine and cur are the group number, which Score holds: top entries match the score
+        ''' column against ItemLine, and the export runs the Kind 1 children query with cur.
+        ''' </summary>
+        Public ReadOnly Property ItemLine() As Integer
+            Get
+                Return Me.Score
+            End Get
+        End Property
+
+        Public ReadOnly Property cur() As Integer
+            Get
+                Return Me.Score
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' The node's own row id, which the folder listing queries by.
+        ''' </summary>
+        Public ReadOnly Property ScanId() As Integer
+            Get
+                Return Me.Id
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Position, the value passed in as pos. 0 marks an empty node, which is greyed.
+        ''' </summary>
+        Public ReadOnly Property FileCount() As Integer
+            Get
+                Return Me.Position
+            End Get
+        End Property
     End Class
 
     ''' <summary>

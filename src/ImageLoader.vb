@@ -8,6 +8,18 @@ Friend Module ImageLoader
 		End Function
 
 		Private Shared Init As Type = GetType(Bitmap)
+
+		''' <summary>
+		''' Both load through LoadBitmapFromFile, so the file is not held open and a failure gives
+		''' Nothing.
+		''' </summary>
+		Public Shared Function LoadImage(filename As String) As Image
+			Return LoadBitmapFromFile(filename)
+		End Function
+
+		Public Shared Function LoadImageFromFile(filename As String) As Image
+			Return LoadBitmapFromFile(filename)
+		End Function
 	End Class
 
 	''' <summary>

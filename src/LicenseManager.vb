@@ -14,7 +14,7 @@ Public NotInheritable Class LicenseManager
         Dim [mod] As String = "C155A267A2B" + "7B0"
         Dim exp As String = "0065537"
 
-        Lic.DefineProduct(3, VersionString, 3, 0, String.Empty, "PRODUCT_GUID_PLACEHOLDER")
+        Lic.DefineProduct(3, AppInfo.VersionText, 3, 0, String.Empty, "PRODUCT_GUID_PLACEHOLDER")
         Lic.PublicKey = pub & [mod] & exp & exp
         myIsExpired = False
         myIsOutOfUpdate = True

@@ -105,7 +105,7 @@ Partial Public NotInheritable Class MainForm
             Dim SelectedItemObject As FileTreeHelper.FileNode = CType(GetTreeListViewSlot1.SelectedObject, FileTreeHelper.FileNode) ' find item in listview
             If SelectedItemObject Is Nothing = False Then
                 dbCom = New SQLiteCommand()
-                dbCom = Database.Connection.CreateCommand()
+                dbCom = Database.MainConnection.CreateCommand()
                 Dim item1 As Integer = SelectedItemObject.ItemLine
                 dbCom.CommandText = StringDecoder.Decode(-151135532) & CStr(SelectedItemObject.Id)
                 dbRead = dbCom.ExecuteReader

@@ -23,7 +23,7 @@ Partial Public Class MainForm
             Dim resultReader As SQLiteDataReader
 
             'check to see what files to save/delete and keep track of the best items
-            command = Database.Connection.CreateCommand
+            command = Database.MainConnection.CreateCommand
             command.CommandText = "select filename from results where keeper = 1 and scanid = @scanid"
             command.Parameters.AddWithValue("@scanid", Request.Source.ScanId)
             resultReader = command.ExecuteReader
@@ -38,7 +38,7 @@ Partial Public Class MainForm
                 resultReader.Close()
             End Using
 
-            command = Database.Connection.CreateCommand
+            command = Database.MainConnection.CreateCommand
             command.CommandText = "select filenameid, bestitemid from scans where scanid = @scanid"
             command.Parameters.AddWithValue("@scanid", Request.Source.ScanId)
             Dim archivePathDepth As Integer

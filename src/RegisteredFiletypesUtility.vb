@@ -1,5 +1,12 @@
 Friend Class RegisteredFiletypesUtility
 
+    Private Const NO_MATCH As Integer = -1
+    Private Const DOT As Char = "."c
+    ''' <summary>
+    ''' File name patterns such as "*.mp3".
+    ''' </summary>
+    Public Shared LimitScanToFileType As New List(Of String)
+
 #Region "Methods"
 
     Public Shared Function Extension(ByVal HasDot As Boolean) As String
