@@ -37,7 +37,7 @@ Partial Class AboutForm
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New ComponentModel.Container()
-        Dim resources As ComponentModel.ComponentResourceManager = New ComponentModel.ComponentResourceManager(GetType(AboutForm))
+        Dim resources As ComponentModel.ComponentResourceManager = New PlaceholderComponentResourceManager(GetType(AboutForm))
         Me.HintToolTip = New ToolTip(Me.components)
         Me.UpdateButton = New Button()
         Me.CloseButton = New Button()

@@ -22,7 +22,7 @@ Partial Class AboutForm2
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(AboutForm2))
+        Dim resources As System.ComponentModel.ComponentResourceManager = New PlaceholderComponentResourceManager(GetType(AboutForm2))
         Me.SubtitleLabel = New System.Windows.Forms.Label()
         Me.FooterLabel = New System.Windows.Forms.Label()
         Me.LicenseLabel = New System.Windows.Forms.Label()

@@ -22,7 +22,7 @@ Partial Class ActivationForm
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ActivationForm))
+        Dim resources As System.ComponentModel.ComponentResourceManager = New PlaceholderComponentResourceManager(GetType(ActivationForm))
         Me.OkButton = New System.Windows.Forms.Button()
         Me.ActivateButton = New System.Windows.Forms.Button()
         Me.KeyTextBox = New System.Windows.Forms.TextBox()

@@ -17,7 +17,7 @@ Partial Class BackupForm
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(BackupForm))
+        Dim resources As System.ComponentModel.ComponentResourceManager = New PlaceholderComponentResourceManager(GetType(BackupForm))
         Me.HelpTips = New System.Windows.Forms.ToolTip(Me.components)
         Me.GeneralOptionCheck = New System.Windows.Forms.CheckBox()
         Me.CopyButton = New System.Windows.Forms.Button()

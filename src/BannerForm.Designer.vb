@@ -22,7 +22,7 @@ Partial Class BannerForm
 	'Do not modify it using the code editor.
 	<System.Diagnostics.DebuggerStepThrough()> _
 	Private Sub InitializeComponent()
-		Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(BannerForm))
+		Dim resources As System.ComponentModel.ComponentResourceManager = New PlaceholderComponentResourceManager(GetType(BannerForm))
 		Me.VersionLabel = New System.Windows.Forms.Label()
 		Me.LogoPicture = New System.Windows.Forms.PictureBox()
 		Me.ErrorLabel = New System.Windows.Forms.Label()

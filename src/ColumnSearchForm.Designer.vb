@@ -22,7 +22,7 @@ Partial Class ColumnSearchForm
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ColumnSearchForm))
+        Dim resources As System.ComponentModel.ComponentResourceManager = New PlaceholderComponentResourceManager(GetType(ColumnSearchForm))
         Me.ApplyButton = New System.Windows.Forms.Button()
         Me.RegexCheckBox = New System.Windows.Forms.CheckBox()
         Me.OptionCheckBox = New System.Windows.Forms.CheckBox()

@@ -22,7 +22,7 @@ Partial Class DC_ScanForm
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(DC_ScanForm))
+        Dim resources As System.ComponentModel.ComponentResourceManager = New PlaceholderComponentResourceManager(GetType(DC_ScanForm))
         Me.ProgressBar1 = New System.Windows.Forms.ProgressBar
         Me.InfoLbl = New System.Windows.Forms.Label
         Me.TimeLbl = New System.Windows.Forms.Label

@@ -23,7 +23,7 @@ Partial Class FolderPickerForm
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FolderPickerForm))
+        Dim resources As System.ComponentModel.ComponentResourceManager = New PlaceholderComponentResourceManager(GetType(FolderPickerForm))
         Me.ContentPanel = New System.Windows.Forms.Panel()
         Me.LayoutPanel = New System.Windows.Forms.TableLayoutPanel()
         Me.ApplyButton = New System.Windows.Forms.Button()

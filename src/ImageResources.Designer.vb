@@ -804,22 +804,3 @@ Friend Module ImageResources
 
 End Module
 
-''' <summary>
-''' The images are not in the repo: a missing image is handed back as a blank placeholder.
-''' </summary>
-Friend Class PlaceholderResourceManager
-    Inherits Global.System.Resources.ResourceManager
-
-    Public Sub New(baseName As String, assembly As Global.System.Reflection.Assembly)
-        MyBase.New(baseName, assembly)
-    End Sub
-
-    Public Overrides Function GetObject(name As String, culture As Global.System.Globalization.CultureInfo) As Object
-        Try
-            Dim obj As Object = MyBase.GetObject(name, culture)
-            If obj IsNot Nothing Then Return obj
-        Catch ex As Global.System.Resources.MissingManifestResourceException
-        End Try
-        Return New System.Drawing.Bitmap(16, 16)
-    End Function
-End Class

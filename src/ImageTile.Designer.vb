@@ -22,7 +22,7 @@ Partial Class ImageTile
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ImageTile))
+        Dim resources As System.ComponentModel.ComponentResourceManager = New PlaceholderComponentResourceManager(GetType(ImageTile))
         Me.ThumbnailBox = New System.Windows.Forms.PictureBox()
         Me.InfoLabel = New System.Windows.Forms.Label()
         Me.SelectBox = New System.Windows.Forms.CheckBox()

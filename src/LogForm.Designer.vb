@@ -22,7 +22,7 @@ Partial Class LogForm
 	'Do not modify it using the code editor.
 	<System.Diagnostics.DebuggerStepThrough()> _
 	Private Sub InitializeComponent()
-		Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(LogForm))
+		Dim resources As System.ComponentModel.ComponentResourceManager = New PlaceholderComponentResourceManager(GetType(LogForm))
 		Me.LogTextBox = New System.Windows.Forms.TextBox()
 		Me.SuspendLayout()
 		'

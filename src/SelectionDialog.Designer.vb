@@ -25,7 +25,7 @@ Partial Class SelectionDialog
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(SelectionDialog))
+        Dim resources As System.ComponentModel.ComponentResourceManager = New PlaceholderComponentResourceManager(GetType(SelectionDialog))
         Me.HelpToolTip = New System.Windows.Forms.ToolTip(Me.components)
         Me.OpenButton = New System.Windows.Forms.Button
         Me.ItemComboBox = New System.Windows.Forms.ComboBox

@@ -21,7 +21,7 @@
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(SideMenu))
+        Dim resources As System.ComponentModel.ComponentResourceManager = New PlaceholderComponentResourceManager(GetType(SideMenu))
         Me.MainToolStrip = New System.Windows.Forms.ToolStrip()
         Me.CloseButton = New System.Windows.Forms.ToolStripButton()
         Me.ItemButtonR = New System.Windows.Forms.ToolStripButton()

@@ -22,7 +22,7 @@ Partial Class Splash
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Splash))
+        Dim resources As System.ComponentModel.ComponentResourceManager = New PlaceholderComponentResourceManager(GetType(Splash))
         Me.VersionLbl = New System.Windows.Forms.Label()
         Me.FreePic = New System.Windows.Forms.PictureBox()
         Me.TypeLbl = New System.Windows.Forms.Label()

@@ -22,7 +22,7 @@ Partial Class Options
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Options))
+        Dim resources As System.ComponentModel.ComponentResourceManager = New PlaceholderComponentResourceManager(GetType(Options))
         Me.ViewLogBtn = New System.Windows.Forms.Button
         Me.LogFileSel = New System.Windows.Forms.Button
         Me.LogFileTxt = New System.Windows.Forms.Label
