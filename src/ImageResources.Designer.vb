@@ -803,4 +803,3 @@ Friend Module ImageResources
     End Function
 
 End Module
-
