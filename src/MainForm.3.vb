@@ -359,7 +359,7 @@ Partial Public NotInheritable Class MainForm
                 UpdateCounts(AppSettings.ScanInfo.ItemCount, AppSettings.ScanInfo.ErrorCount)
                 RefreshSummary(False, False)
                 GetTitleLabel.Text = String.Empty
-                ResultsView.RefreshResults()
+                AppContext.Current.ResultsForm.RefreshResults()
                 If CurrentView = ViewMode.FileList Then
                     ' The data source must be a FileListSource. Any other type fails the
                     ' DirectCast and returns False through the catch.
@@ -389,7 +389,7 @@ Partial Public NotInheritable Class MainForm
                 Me.Close()
             End If
 
-            WelcomePanel.Visible = Not ResultsView.Visible
+            WelcomePanel.Visible = Not AppContext.Current.ResultsForm.Visible
 
             If AutoRefresh Then
                 PopulateTree2()
