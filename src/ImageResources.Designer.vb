@@ -15,7 +15,7 @@ Friend Module ImageResources
     '''</summary>
     Friend Function ResourceManager() As Global.System.Resources.ResourceManager
         If Object.ReferenceEquals(resourceMan, Nothing) Then
-            resourceMan = New Global.System.Resources.ResourceManager(StringDecoder.Decode(-151180258), GetType(ImageResources).Assembly)
+            resourceMan = New PlaceholderResourceManager(StringDecoder.Decode(-151180258), GetType(ImageResources).Assembly)
         End If
         Return resourceMan
     End Function

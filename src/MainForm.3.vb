@@ -28,7 +28,7 @@ Partial Public NotInheritable Class MainForm
             If Not createdNew Then
                 ' The splash is hidden first so it can't cover the message. End then stops the
                 ' process without running the rest of startup.
-                My.Forms.SplashForm.Visible = False
+                My.Forms.BannerForm.Visible = False
                 MsgBox(StringDecoder.Decode(-151130736), MsgBoxStyle.OkOnly, StringDecoder.Decode(-151130636))
                 End
             End If
@@ -68,10 +68,10 @@ Partial Public NotInheritable Class MainForm
                 AppSettings.LoadLanguages()
                 ' An empty stored language means the user is asked. Otherwise the stored one is
                 ' applied.
-                If AppSettings.CurrentLanguage = String.Empty Then
+                If AppSettings.StoredPath = String.Empty Then
                     My.Forms.LanguageForm.ShowDialog(Me)
                 Else
-                    AppSettings.Translate(AppSettings.CurrentLanguage)
+                    AppSettings.Translate(AppSettings.StoredPath)
                 End If
                 ProfileStore.LoadProfile()
             End If
@@ -122,7 +122,7 @@ Partial Public NotInheritable Class MainForm
 
                 ' New DateTime(1) is one tick past DateTime.MinValue, so an unset save date
                 ' (MinValue) never triggers a reload.
-                If AppSettings.LastSaveDate > New DateTime(1) And Not AppSettings.IsCommandLineRun And AppSettings.ReloadLastResults Then LoadSavedState()
+                If AppSettings.LastScanDate > New DateTime(1) And Not AppSettings.IsCommandLineRun And AppSettings.ReloadLastResults Then LoadSavedState()
 
                 If AppSettings.ProfileToImport <> String.Empty Then
                     ProfileStore.ImportProfileFile(AppSettings.ProfileToImport)
@@ -221,7 +221,7 @@ Partial Public NotInheritable Class MainForm
             AppSettings.ErrorLog.AppendLine(StringDecoder.Decode(-151137478) & CStr(True))
             AppSettings.ErrorLog.AppendLine(StringDecoder.Decode(-151137481) & Environment.CommandLine)
             AppSettings.ErrorLog.AppendLine(StringDecoder.Decode(-151137536))
-            My.Forms.SplashForm.Visible = False
+            My.Forms.BannerForm.Visible = False
         Catch ex As Exception
         End Try
 
@@ -358,7 +358,7 @@ Partial Public NotInheritable Class MainForm
                 UpdateCounts(AppSettings.ScanInfo.ItemCount, AppSettings.ScanInfo.ErrorCount)
                 RefreshSummary(False, False)
                 GetTitleLabel.Text = String.Empty
-                ResultsView.RefreshResults()
+                AppContext.Current.ResultsForm.RefreshResults()
                 If CurrentView = ViewMode.FileList Then
                     ' The data source must be a FileListSource. Any other type fails the
                     ' DirectCast and returns False through the catch.
@@ -387,13 +387,13 @@ Partial Public NotInheritable Class MainForm
                 Me.Close()
             End If
 
-            WelcomePanel.Visible = Not ResultsView.Visible
+            WelcomePanel.Visible = Not AppContext.Current.ResultsForm.Visible
 
             If AutoRefresh Then
                 PopulateTree2()
             End If
 
-            If AppSettings.CheckForUpdates And Not AppSettings.IsCommandLineRun Then
+            If AppSettings.CheckOnStart And Not AppSettings.IsCommandLineRun Then
                 GetWorkerSlot1.RunWorkerAsync()
             End If
 
