@@ -53,7 +53,7 @@ Partial Class MainForm
     Friend WithEvents OptionCheck12, OptionCheck13, OptionCheck14, OptionCheck15, OptionCheck16 As New CheckBox
     Friend WithEvents OptionCheck17, OptionCheck18, OptionCheck19, OptionCheck20, OptionCheck21 As New CheckBox
     Friend WithEvents OptionCheck22, OptionCheck23, OptionCheck24, ReadOnlyCheckBox, SearchTitle As New CheckBox
-    Friend WithEvents ShowHiddenCheckBox, chkAutoFileSize, chk_view As New CheckBox
+    Friend WithEvents ShowHiddenCheckBox, chkAutoFileSize, chk_view, SubfoldersOption, ShowAllOption As New CheckBox
     Friend WithEvents CenterRadioButton, OptionRadio1 As New RadioButton
     Friend WithEvents ActionComboBox, ApplyButton, FilterComboBox, GetComboBoxSlot1, OrderCombo As New ComboBox
     Friend WithEvents SameReadOnly, Same_Type, ShortAudio, SortCombo3, SortComboBox, SortOrderCombo As New ComboBox
@@ -192,7 +192,7 @@ Partial Class MainForm
         FooterLayout.Controls.AddRange({GetPictureBoxSlot2, GetLabelSlot6, GetLabelSlot5})
         GetThumbnailLayout.Controls.AddRange({Button_ModeMultiManage, HintLabel3, GetTitleLabel})
         For Each pane As TableLayoutPanel In {Panel_Mode, MainLayout, GetToolbarLayout, PreviewLayout, FooterLayout, GetThumbnailLayout}
-            pane.AutoSize = True
+            pane.Size = New Size(120, 108) : pane.ColumnCount = 1 : pane.BorderStyle = BorderStyle.FixedSingle
         Next
         For Each picture As PictureBox In {Button_ModeStart, FooterPicture, Button_ModeFilesearchCards, PreviewBox, GetPictureBoxSlot2, Button_ModeMultiManage}
             picture.Size = New Size(48, 48) : picture.SizeMode = PictureBoxSizeMode.Zoom
@@ -201,7 +201,7 @@ Partial Class MainForm
 
         ' Start page
         Panel_Menu_Finish.Controls.Add(GetFlowPanelSlot1)
-        GetFlowPanelSlot1.Controls.AddRange({WelcomePanel, NoticePanel, TipsPanel, ProductVersionLabel, TitleLabel3, LogoBox, AvatarBox, GetThumbPicture, RunButton, CancelButton2, optionCheck1, optionCheck2, optionCheck3, optionCheck4, optionCheck5, optionCheck6, optionCheck7, optionCheck8, optionCheck9, optionCheck10, ActionButton1, ActionButton2, ActionButton3, ActionButton4, ActionButton5, ActionButton6, ActionButton7, ActionButton8, panel1, panel2, label1, picture1, picture2, picture3, check1, check2, button5, button6, button7, button8, button9, button10})
+        GetFlowPanelSlot1.Controls.AddRange({WelcomePanel, NoticePanel, TipsPanel, detailPanel, ProductVersionLabel, TitleLabel3, LogoBox, AvatarBox, GetThumbPicture, RunButton, CancelButton2, optionCheck1, optionCheck2, optionCheck3, optionCheck4, optionCheck5, optionCheck6, optionCheck7, optionCheck8, optionCheck9, optionCheck10, ActionButton1, ActionButton2, ActionButton3, ActionButton4, ActionButton5, ActionButton6, ActionButton7, ActionButton8, panel1, panel2, label1, picture1, picture2, picture3, check1, check2, button5, button6, button7, button8, button9, button10})
         WelcomePanel.Controls.Add(flowPanel10)
         flowPanel10.Controls.AddRange({TitleLabel, DetailLabel, TextLabel10, TextLabel1, TextLabel2, TextLabel3, TextLabel4, TitleLabel2})
         NoticePanel.Controls.Add(flowPanel11)
@@ -245,19 +245,19 @@ Partial Class MainForm
         txtCustomKeep.Dock = DockStyle.Top : GetPathTextBox.Dock = DockStyle.Top
 
         ' Results: menu and tool bars, filter row, side panels, player and the result list
-        Panel_Menu_Results.Controls.AddRange({Group_FolderSearch_Multi_Targets, detailPanel, pnlSelect, GetPlayerPanel, flowPanel6, SidePanel, secondToolStrip, MenuStrip_SingleList})
+        Panel_Menu_Results.Controls.AddRange({Group_FolderSearch_Multi_Targets, pnlSelect, GetPlayerPanel, flowPanel6, SidePanel, secondToolStrip, MenuStrip_SingleList})
         Group_FolderSearch_Multi_Targets.Controls.Add(objectListView)
         MenuStrip_SingleList.Items.AddRange({GetFileMenu, GetMenuItemSlot13, UpdateMenuItem, FullScreenMenuItem})
         secondToolStrip.Items.AddRange({secondToolLabel1, CommandMediatoolstripbutton, FolderMediatoolstripbutton, MarksSizeDateTakenToolStripButton, CustomMediatoolstripbutton, ToolItem1, ToolItem2, ToolItem3, ToolItem4, secondToolLabel2, GetPrintButton, GroupedViewButton, ToolSaveButton, secondToolButton1, secondToolButton2, GetOpenButton, GetSaveButton, _exitButton})
         SidePanel.Controls.Add(SideToolStrip)
         SideToolStrip.Items.AddRange({SideLabel, SideHintLabel, PrevButton, NextButton, NavSeparator, SearchButton})
-        flowPanel6.Controls.AddRange({GetLabelSlot2, GetButtonSlot5, GetComboBoxSlot1, GetButtonSlot6, Control_Multi_Source, CheckBox_ResultViews_MarkFiles, TimeLabel, ProgressLabel, GetLabelSlot4, NameLabel, NameImageLabel, GetZoomLabel, GetFlowLayoutPanel33, GetLabelSlot1, GetLabelSlot3, Buttons_Results_DeleteSuccessB, Buttons_Results_DeleteSucessAX, Buttons_Results_DeleteSucessAY, Buttons_Results_DeletePercentOptionsX, Buttons_Results_DeletePercentOptionsY, btnStart, objectLabel, objectLabel2, objectLabel3, objectPicture, objectPicture2, objectFlowPanel2})
+        flowPanel6.Controls.AddRange({GetLabelSlot2, GetButtonSlot5, GetComboBoxSlot1, GetButtonSlot6, Control_Multi_Source, CheckBox_ResultViews_MarkFiles, TimeLabel, ProgressLabel, Buttons_Results_DeleteSuccessB, Buttons_Results_DeleteSucessAX, Buttons_Results_DeleteSucessAY, Buttons_Results_DeletePercentOptionsX, Buttons_Results_DeletePercentOptionsY, btnStart})
         GetFlowLayoutPanel33.Controls.Add(GetPageLabel)
         GetFlowLayoutPanel33.Size = New Size(120, 26)
         Control_Multi_Source.Controls.Add(objectFlowPanel)
         objectFlowPanel.Controls.AddRange({chk_view, GroupCheckBox})
-        For Each panel As Control In {SidePanel, flowPanel6, Control_Multi_Source, objectFlowPanel}
-            panel.AutoSize = True
+        For Each panel As Panel In {SidePanel, flowPanel6, Control_Multi_Source, objectFlowPanel, pnlFindDupesFuncs}
+            panel.AutoSize = True : panel.AutoSizeMode = AutoSizeMode.GrowAndShrink
         Next
         SidePanel.Dock = DockStyle.Top : flowPanel6.Dock = DockStyle.Top
         GetPlayerPanel.Controls.Add(GetButtonLayout)
@@ -272,21 +272,21 @@ Partial Class MainForm
         pnlCustomMark.pnlCleanerInner.Dock = DockStyle.Fill : pnlCustomMark.btnStop.Dock = DockStyle.Bottom : pnlCustomMark.Visible = False
         GetFlowLayoutPanel9.FlowDirection = FlowDirection.TopDown : GetFlowLayoutPanel9.AutoScroll = True
         detailPanel.Controls.Add(layoutTable1)
-        layoutTable1.Controls.AddRange({previewCaptionLabel, detailPicture1, detailPicture2, detailPicture3, detailPicture4, detailLabel1, detailLabel2, detailLabel3, detailLabel4, detailLabel5, detailRadio, detailCheck1, detailCheck2, detailCheck3, detailCheck4, FooterLabel2, VersionLabel, AuthorLabel, DateLabel2, PathLabel, PathLabel2, TextLabel19, UserLabel, HostLabel, CountLabel2})
-        layoutTable1.ColumnCount = 2 : layoutTable1.AutoScroll = True
-        For Each panel As Control In {Group_FolderSearch_Multi_Targets, objectListView, GetFlowLayoutPanel9, pnlAutoFill, layoutTable1}
+        layoutTable1.Controls.AddRange({GetLabelSlot4, NameLabel, NameImageLabel, GetZoomLabel, GetFlowLayoutPanel33, GetLabelSlot1, GetLabelSlot3, objectLabel, objectLabel2, objectLabel3, objectPicture, objectPicture2, objectFlowPanel2, previewCaptionLabel, detailPicture1, detailPicture2, detailPicture3, detailPicture4, detailLabel1, detailLabel2, detailLabel3, detailLabel4, detailLabel5, detailRadio, detailCheck1, detailCheck2, detailCheck3, detailCheck4, FooterLabel2, VersionLabel, AuthorLabel, DateLabel2, PathLabel, PathLabel2, TextLabel19, UserLabel, HostLabel, CountLabel2})
+        layoutTable1.ColumnCount = 4 : layoutTable1.AutoSize = True : detailPanel.AutoSize = True
+        For Each panel As Control In {Group_FolderSearch_Multi_Targets, objectListView, GetFlowLayoutPanel9, pnlAutoFill}
             panel.Dock = DockStyle.Fill
         Next
-        pnlSelect.Dock = DockStyle.Left : detailPanel.Dock = DockStyle.Right
+        pnlSelect.Dock = DockStyle.Left
 
         ' Hash-cache tree beside the folder contents
         SecondPanel.Controls.AddRange({mainSplitContainer, flowPanel8})
         mainSplitContainer.Panel1.Controls.Add(treeView)
         mainSplitContainer.Panel2.Controls.AddRange({GetFolderListView, GetBrowseListView, listView})
-        flowPanel8.Controls.AddRange({pnlFindDupesFuncs, GetIconPicture, GetFolderPathLabel, GetFolderSizeLabel, listTitleLabel, listInfoLabel, listLabel, listPicture, listCheck1, listCheck2, listCheck3})
+        flowPanel8.Controls.AddRange({pnlFindDupesFuncs, SubfoldersOption, ShowAllOption, GetIconPicture, GetFolderPathLabel, GetFolderSizeLabel, listTitleLabel, listInfoLabel, listLabel, listPicture, listCheck1, listCheck2, listCheck3})
         pnlFindDupesFuncs.Controls.Add(layoutTable2)
         layoutTable2.Controls.AddRange({button1, button2, button3, button4})
-        layoutTable2.ColumnCount = 4 : layoutTable2.Dock = DockStyle.Fill
+        layoutTable2.ColumnCount = 4 : layoutTable2.AutoSize = True
         GetBrowseListView.Dock = DockStyle.Top : listView.Dock = DockStyle.Bottom : flowPanel8.Dock = DockStyle.Top : flowPanel8.AutoSize = True
 
         ' Window
