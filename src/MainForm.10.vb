@@ -191,11 +191,11 @@ Partial Public NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub OnPropertiesButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles button1.Click
+    Private Sub OnPropertiesButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ShowFileProperties()
     End Sub
 
-    Private Sub OnPropertiesMenuClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuEntry55.Click
+    Private Sub OnPropertiesMenuClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuEntry55.Click, button1.Click
         ShowFileProperties()
     End Sub
 
@@ -502,7 +502,7 @@ Partial Public NotInheritable Class MainForm
 
 #Region "Start Now"
     'start now button clicked
-    Private Sub OnRunClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RunButton.Click
+    Private Sub OnRunClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RunButton.Click, fileCloseItem.Click
         RunOperation()
     End Sub
 
@@ -575,12 +575,12 @@ Partial Public NotInheritable Class MainForm
 
 #End Region
 
-    Private Sub OpenLinkOne(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles button5.Click
+    Private Sub OpenLinkOne(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles button5.Click, fileOpenItem.Click
         ' An empty string is passed as the path for the import.
         ProfileStore.ImportProfileFile(String.Empty)
     End Sub
 
-    Private Sub OpenLinkTwo(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles button6.Click
+    Private Sub OpenLinkTwo(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles button6.Click, fileSaveItem.Click
         ProfileStore.ExportProfileFile()
     End Sub
 
@@ -619,11 +619,11 @@ Partial Public NotInheritable Class MainForm
         ShowSearchPanel()
     End Sub
 
-    Private Sub OpenLinkOneMenu(sender As Object, e As EventArgs) Handles fileOpenItem.Click
+    Private Sub OpenLinkOneMenu(sender As Object, e As EventArgs)
         ProfileStore.ImportProfileFile(String.Empty)
     End Sub
 
-    Private Sub OpenLinkTwoMenu(sender As Object, e As EventArgs) Handles fileSaveItem.Click
+    Private Sub OpenLinkTwoMenu(sender As Object, e As EventArgs)
         ProfileStore.ExportProfileFile()
     End Sub
 

@@ -289,7 +289,7 @@ Partial Public NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub OnSearchResetClicked(sender As Object, e As EventArgs) Handles GetButtonSlot5.Click
+    Private Sub OnSearchResetClicked(sender As Object, e As EventArgs) Handles GetButtonSlot5.Click, GetEditMenu.Click
         ResetFilters()
     End Sub
     Public Sub ResetFilters()
@@ -343,7 +343,7 @@ Partial Public NotInheritable Class MainForm
             ToggleFolderFilter(item.folder_name)
         End If
     End Sub
-    Private Sub ClearFilters(ByVal sender As Object, ByVal e As EventArgs) Handles GetEditMenu.Click
+    Private Sub ClearFilters(ByVal sender As Object, ByVal e As EventArgs)
         ResetFilters()
     End Sub
     Private Sub ToggleFolderFilter(e As String)

@@ -106,7 +106,7 @@ Partial Public NotInheritable Class MainForm
         AppUtils.OpenWithShell(WebsiteLink)
     End Sub
 
-    Private Sub OnSecondaryAction(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles fileCloseItem.Click
+    Private Sub OnSecondaryAction(ByVal sender As System.Object, ByVal e As System.EventArgs)
         RunOperation()
     End Sub
 

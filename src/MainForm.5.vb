@@ -277,14 +277,14 @@ Partial Public NotInheritable Class MainForm
         BrowseButton.Enabled = Not ModeRadioButton.Checked
     End Sub
 
-    Private Sub ContinueAfterCheckBox_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles EnableCheckBox.CheckedChanged
+    Private Sub ContinueAfterCheckBox_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles EnableCheckBox.CheckedChanged, ModeRadioButton.CheckedChanged
         EnableTimeCheck()
     End Sub
     Private Sub CustomRadioButton_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ModeCombo.SelectedIndexChanged
         ModeLabel.Text = ModeCombo.Text
     End Sub
 
-    Private Sub ContinueDetection_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ModeRadioButton.CheckedChanged
+    Private Sub ContinueDetection_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         EnableTimeCheck()
     End Sub
 
@@ -577,11 +577,11 @@ Partial Public NotInheritable Class MainForm
         ShowBackup()
     End Sub
 
-    Private Sub Language_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles optionMenuItem.Click
+    Private Sub Language_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles optionMenuItem.Click, button7.Click
         ShowLanguageForm()
     End Sub
 
-    Private Sub LanguageButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles button7.Click
+    Private Sub LanguageButton_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         ShowLanguageForm()
     End Sub
 

@@ -162,7 +162,7 @@ Partial Class MainForm
         ' Captions of the items no Translate call names
         fileMenu2.Text = "File" : toolsMenu.Text = "Tools" : helpMenu2.Text = "Help" : MarkOptionsMenu.Text = "Marking options"
         fileOpenItem.Text = "Import profile..." : fileSaveItem.Text = "Export profile..." : fileSettingsItem.Text = "Preview settings..."
-        fileCloseItem.Text = "Close" : ExitMenuItem2.Text = "Exit" : ExportMenuItem3.Text = "Export report..." : ExportMenuItem5.Text = "Export folder list..."
+        fileCloseItem.Text = "New" : ExitMenuItem2.Text = "Exit" : ExportMenuItem3.Text = "Export report..." : ExportMenuItem5.Text = "Export folder list..."
         toolsScanItem.Text = "Scan a folder..." : searchMenuItem.Text = "Column filter..." : toolsImportItem.Text = "Import..." : toolsExportItem.Text = "Export..."
         toolsRefreshItem.Text = "Refresh" : toolsOptionsItem.Text = "Options panel" : optionMenuItem.Text = "Language..." : optionMenuItem2.Text = "Backup..."
         optionMenuItem3.Text = "Presets..." : optionMenuItem4.Text = "Comparing speed" : optionMenuItem5.Text = "P1" : optionMenuItem6.Text = "P5" : optionMenuItem7.Text = "P11"

@@ -556,7 +556,7 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub OnRemoveClick(sender As Object, e As System.EventArgs) Handles OkButton.Click
+    Private Sub OnRemoveClick(sender As Object, e As System.EventArgs) Handles OkButton.Click, ImportMenuItem.Click
 
         RemoveSelectedObjects()
 
@@ -596,7 +596,7 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub ConfirmRebuildClick(sender As Object, e As System.EventArgs) Handles ReportMenuItem2.Click
+    Private Sub ConfirmRebuildClick(sender As Object, e As System.EventArgs)
 
         ConfirmRebuildList()
 
@@ -660,13 +660,13 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub OnAddPathClick(sender As Object, e As System.EventArgs) Handles ActionButton10.Click
+    Private Sub OnAddPathClick(sender As Object, e As System.EventArgs) Handles ActionButton10.Click, ClearMenuItem.Click
 
         PromptAndAddPath()
 
     End Sub
 
-    Private Sub OnInputPathClick(sender As Object, e As System.EventArgs) Handles ClearMenuItem.Click
+    Private Sub OnInputPathClick(sender As Object, e As System.EventArgs)
 
         PromptAndAddPath()
 
@@ -853,7 +853,7 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub RemoveSelectedClick(sender As Object, e As System.EventArgs) Handles ImportMenuItem.Click
+    Private Sub RemoveSelectedClick(sender As Object, e As System.EventArgs)
 
         RemoveSelectedObjects()
 
@@ -870,7 +870,7 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub ConfirmRebuildButtonClick(sender As Object, e As System.EventArgs) Handles ActionButton9.Click
+    Private Sub ConfirmRebuildButtonClick(sender As Object, e As System.EventArgs) Handles ActionButton9.Click, ReportMenuItem2.Click
 
         ConfirmRebuildList()
 

@@ -497,16 +497,16 @@ Partial Public NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub OnRangeOptionChanged1(sender As Object, e As System.EventArgs) Handles GetCheckBoxSlot4.CheckedChanged
+    Private Sub OnRangeOptionChanged1(sender As Object, e As System.EventArgs) Handles GetCheckBoxSlot4.CheckedChanged, GetCheckBox12.CheckedChanged, GetCheckBoxSlot2.CheckedChanged, GetCheckBox14.CheckedChanged
         UpdateRangeControls()
     End Sub
-    Private Sub OnRangeOptionChanged2(sender As Object, e As System.EventArgs) Handles GetCheckBox12.CheckedChanged
+    Private Sub OnRangeOptionChanged2(sender As Object, e As System.EventArgs)
         UpdateRangeControls()
     End Sub
-    Private Sub OnRangeOptionChanged3(sender As Object, e As System.EventArgs) Handles GetCheckBoxSlot2.CheckedChanged
+    Private Sub OnRangeOptionChanged3(sender As Object, e As System.EventArgs)
         UpdateRangeControls()
     End Sub
-    Private Sub OnRangeOptionChanged4(sender As Object, e As System.EventArgs) Handles GetCheckBox14.CheckedChanged
+    Private Sub OnRangeOptionChanged4(sender As Object, e As System.EventArgs)
         UpdateRangeControls()
     End Sub
 
