@@ -46,7 +46,7 @@ Friend NotInheritable Class AboutForm
     End Sub
 
     Private Sub ContactButton_Click(sender As Object, e As EventArgs) Handles ContactButton.Click
-        AppContext.dzt().dzx().ahf(String.Empty)
+        AppContext.dzt().dzx().ShowLicenseDialog(String.Empty)
     End Sub
 
     Private Sub WebsiteLink_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles WebsiteLink.LinkClicked

@@ -307,7 +307,7 @@ Module CatalogCommands
 
                 For Each c As MediaEntry In MainForm.GetVirtualListViewSlot1.SelectedObjects
                     Dim folder As String = c.folder_name
-                    info = MainForm.GetFolderInfo(folder, True)
+                    info = MainForm.AddStartFolder(folder, True)
                     ' Entries with empty info are skipped. Two selected files in the same folder
                     ' add the same info twice.
                     If info <> String.Empty Then
@@ -820,16 +820,16 @@ Module CatalogCommands
 
                 ' History mode is chosen when any row lacked a positive data(8).
                 If firstnohash Then
-                    MainForm.SetViewMode(MainForm.ViewMode.FileHashHistory, False)
+                    MainForm.ChangeFormMode(MainForm.ViewMode.FileHashHistory, False)
                 Else
-                    MainForm.SetViewMode(MainForm.ViewMode.FileHash, False)
+                    MainForm.ChangeFormMode(MainForm.ViewMode.FileHash, False)
                 End If
                 MainForm.LoadSavedState()
-                MainForm.RefreshTree(True, True)
+                MainForm.UpdateMarkedCounts(True, True)
 
                 MainForm.SortToolStripMenuItem.Enabled = False
                 MainForm.StatusLabel.Text = AppSettings.Translate(88, String.Empty, String.Empty)
-                MainForm.InitialEnable(True)
+                MainForm.UpdateActionControls(True)
                 MainForm.GetTitleLabel.Text = AppSettings.Translate(202, String.Empty, String.Empty)
                 If basicquit Then
                     MessageBox.Show(MainForm, AppSettings.Translate(90, String.Empty, String.Empty), StringDecoder.Decode(-151130636), MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -303,7 +303,7 @@ Partial Module FileListColumns
                             AppContext.Forms.MainForm.PrimaryCount -= 1
                             AppContext.Forms.MainForm.PrimarySize -= entry.SizeBytes
                         End If
-                        AppContext.Forms.MainForm.RefreshSelectionInfo(False, False)
+                        AppContext.Forms.MainForm.UpdateMarkedCounts(False, False)
                         newValue = isChecked
                     Else
                         newValue = Not isChecked

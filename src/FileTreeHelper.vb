@@ -143,8 +143,8 @@ Module FileTreeHelper
             End If
             AppContext.GetCurrent().GetMainForm().FileTreeView.Refresh()
             AppSettings.ListChanged = True
-            AppContext.GetCurrent().GetMainForm().RefreshStatus(True, False)
-            AppContext.GetCurrent().GetMainForm().UpdateControls()
+            AppContext.GetCurrent().GetMainForm().UpdateMarkedCounts(True, False)
+            AppContext.GetCurrent().GetMainForm().UpdateMenuEdit()
         End If
         Return as1
     End Function

@@ -403,7 +403,7 @@ Friend Module FormLocalizer
             ' Side-menu labels depend on the current state of CheckBoxB, so the summary suffix
             ' matches that toggle.
             ApplySummaryText(AppContext.Forms.MainForm.SideMenuPanel.CheckBoxB.Checked)
-            AppContext.Forms.MainForm.RefreshLayout()
+            AppContext.Forms.MainForm.ToggleSidebar()
             frm.ResumeLayout()
             AppContext.Forms.MainForm.ResizeButtons()
             frm = Nothing

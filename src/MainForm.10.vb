@@ -312,7 +312,7 @@ Partial Public NotInheritable Class MainForm
                             NewTab = ViewMode.Page1
                         End If
                 End Select
-                MoveTab(NewTab, False)
+                ChangeFormMode(NewTab, False)
             End If
         End If
     End Sub
@@ -447,7 +447,7 @@ Partial Public NotInheritable Class MainForm
 
     Private Sub OnTabChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         UpdateImageKeys()
-        UpdateTabContent()
+        UpdateLimitControls()
     End Sub
 
     Private Sub OnEditClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -516,7 +516,7 @@ Partial Public NotInheritable Class MainForm
                 ' results, optionally load, then rebuild the list and show progress.
                 Cursor = Cursors.WaitCursor
                 GetVirtualListViewSlot1.Visible = False
-                MoveTab(ViewMode.Page2, False)
+                ChangeFormMode(ViewMode.Page2, False)
                 Database.RunStartupScript()
                 ResetState()
                 ' BeginLoad is reached only when AutoRefresh is set, and RunByUser is raised just
@@ -587,18 +587,18 @@ Partial Public NotInheritable Class MainForm
     Public Sub ShowSearchPanel()
         ' A panel that is already open is focused instead of shown again. Show(Me) makes this form
         ' its owner.
-        If Not MainFileManagement.Visible Then
-            MainFileManagement.Show(Me)
+        If Not ColumnSearchForm.Visible Then
+            ColumnSearchForm.Show(Me)
         Else
-            MainFileManagement.Focus()
+            ColumnSearchForm.Focus()
         End If
     End Sub
 
     Public Sub ShowFilterPanel()
-        If Not ScanData.Visible Then
-            ScanData.Show(Me)
+        If Not FolderPickerForm.Visible Then
+            FolderPickerForm.Show(Me)
         Else
-            ScanData.Focus()
+            FolderPickerForm.Focus()
         End If
     End Sub
 
@@ -717,7 +717,7 @@ Partial Public NotInheritable Class MainForm
                         End If
                     End If
                 End If
-            ElseIf IsFullyExpanded AndAlso SearchText <> String.Empty AndAlso SearchOptions.SearchColumns.Contains(StringDecoder.Decode(-151144448)) AndAlso e.Item.Text.IndexOf(SearchText, StringComparison.OrdinalIgnoreCase) >= 0 Then
+            ElseIf IsFullyExpanded AndAlso SearchText <> String.Empty AndAlso ColumnSearchForm2.CheckedColumns.Contains(StringDecoder.Decode(-151144448)) AndAlso e.Item.Text.IndexOf(SearchText, StringComparison.OrdinalIgnoreCase) >= 0 Then
                 e.Item.BackColor = Color.Yellow
             End If
         Catch

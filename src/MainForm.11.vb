@@ -26,9 +26,9 @@ Partial Public NotInheritable Class MainForm
                     End If
                 End If
                 If SearchText <> String.Empty Then
-                    If FindTB.searchcolumns.Contains(t.Column.AspectName) Then
+                    If ColumnSearchForm2.CheckedColumns.Contains(t.Column.AspectName) Then
                         ' Highlighting is a case-insensitive ordinal substring match. It applies
-                        ' only to columns listed in searchcolumns.
+                        ' only to columns listed in CheckedColumns.
                         If t.CellValue.ToString.IndexOf(SearchText, StringComparison.OrdinalIgnoreCase) >= 0 Then
                             t.SubItem.BackColor = Color.Yellow
                         End If
@@ -160,11 +160,11 @@ Partial Public NotInheritable Class MainForm
         ' Ctrl or Alt does neither.
         If e.KeyCode = Keys.Enter And Not (e.Control Or e.Alt) Then
             e.SuppressKeyPress = True
-            Start_File()
+            OpenSelectedFiles()
         End If
         If e.KeyCode = Keys.Enter And e.Control And e.Alt Then
             e.SuppressKeyPress = True
-            Open_File_Folder()
+            OnRunSelectedFile(sender, e)
         End If
         If e.KeyCode = Keys.A And e.Control Then
             e.SuppressKeyPress = True
@@ -194,9 +194,9 @@ Partial Public NotInheritable Class MainForm
         End If
         ' Ctrl+N is left unhandled when the search box is hidden.
         If e.Control And e.KeyCode = Keys.N Then
-            If FindTB.Visible Then
+            If ColumnSearchForm2.Visible Then
                 e.SuppressKeyPress = True
-                FindTB.FindTB_Click(False)
+                ColumnSearchForm2.FindMatch(False)
             End If
         End If
         ' With Scroll Lock on, Up and Down scroll the view by one row without moving the
@@ -225,14 +225,14 @@ Partial Public NotInheritable Class MainForm
             ' In VB, And binds tighter than Or, so this reads as Apps, or Shift+F10, and only
             ' while AutoRefresh is set.
             If (e.KeyCode = Keys.Apps Or e.Shift And e.KeyCode = Keys.F10) AndAlso AutoRefresh Then
-                load_LVcbo()
+                UpdateMenuEdit()
                 lvcm.Show(GetVirtualListViewSlot1, 0, 0)
             End If
             ' _menuPending is set by MarkMenuPending. Whichever comes first, the next key or
-            ' mouse-down, clears it and runs Alt_KeyUp once.
+            ' mouse-down, clears it and runs SendForThumbnails once.
             If _menuPending Then
                 _menuPending = False
-                Alt_KeyUp()
+                SendForThumbnails()
                 ResumePreviewIfPlaying()
             End If
         End If
@@ -244,21 +244,21 @@ Partial Public NotInheritable Class MainForm
     Private Sub HandleMouseDownMenu(sender As Object, e As System.Windows.Forms.MouseEventArgs)
         If _menuPending Then
             _menuPending = False
-            Alt_KeyUp()
+            SendForThumbnails()
             ResumePreviewIfPlaying()
         End If
     End Sub
     Private Sub ShowSearchBox()
         ' The first call shows the box owned by this form. Later calls just bring it forward. In
         ' both cases the text is selected so typing replaces it.
-        If Not FindTB.Visible Then
-            FindTB.Show(Me)
-            FindTB.lvibox.Focus()
-            FindTB.lvibox.SelectAll()
+        If Not ColumnSearchForm2.Visible Then
+            ColumnSearchForm2.Show(Me)
+            ColumnSearchForm2.SearchBox.Focus()
+            ColumnSearchForm2.SearchBox.SelectAll()
         Else
-            FindTB.Focus()
-            FindTB.lvibox.Focus()
-            FindTB.lvibox.SelectAll()
+            ColumnSearchForm2.Focus()
+            ColumnSearchForm2.SearchBox.Focus()
+            ColumnSearchForm2.SearchBox.SelectAll()
         End If
     End Sub
 
@@ -418,7 +418,7 @@ Partial Public NotInheritable Class MainForm
                         Dim parts As String() = vlist1.RangeFilter(vlist1.SortLevel).Split("|"c)
                         Dim rangeStart As Integer = CInt(parts(0))
                         Dim rangeEnd As Integer = CInt(parts(1))
-                        filterText &= DescribeRange(rangeStart, rangeEnd)
+                        filterText &= FileSizeString(rangeStart, rangeEnd)
                     End If
                     GetLabelSlot2.Text = filterText
                     GetButtonSlot5.Visible = True
@@ -492,7 +492,7 @@ Partial Public NotInheritable Class MainForm
                 SaveSelectedIndex()
             End If
             ' Switches to the results view even when no tree node is selected.
-            SetViewMode(ViewMode.Results, False)
+            ChangeFormMode(ViewMode.Results, False)
         Catch ex As Exception
             MsgBox(StringDecoder.Decode(-151136105) & ex.Message)
         End Try
@@ -501,17 +501,17 @@ Partial Public NotInheritable Class MainForm
         GetLabelSlot4.Text = GetCheckBoxSlot6.Text
     End Sub
     Private Sub ShowTreeDialog(sender As Object, e As EventArgs)
-        If Not TreeDialog.Visible Then
-            TreeDialog.Show(Me)
+        If Not FindDuplicatesForm.Visible Then
+            FindDuplicatesForm.Show(Me)
         Else
-            TreeDialog.Focus()
+            FindDuplicatesForm.Focus()
         End If
     End Sub
     Private Sub ShowOtherDialog(sender As Object, e As EventArgs)
-        If Not OtherDialog.Visible Then
-            OtherDialog.Show(Me)
+        If Not AboutForm2.Visible Then
+            AboutForm2.Show(Me)
         Else
-            OtherDialog.Focus()
+            AboutForm2.Focus()
         End If
     End Sub
 #End Region

@@ -119,7 +119,7 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     Private Sub OnRefreshTree(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RefreshTree()
+        PopulateTree()
     End Sub
 
     Private Sub OnShowHelp(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -139,7 +139,7 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     Private Sub OnSetFlatView(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        SetFlatView(True)
+        ChangeSplitterMode(0)
     End Sub
 
     Private Sub OnSortByName(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -318,7 +318,7 @@ Partial Public NotInheritable Class MainForm
 
                 If SFRefreshTerms.RefreshTotals Then
                     UpdateCounts(Database.CountRows(False), Database.CountRows(True))
-                    UpdateTotals(Not myStaticObjectListStorage.ShowAll, myStaticObjectListStorage.ShowAll)
+                    UpdateMarkedCounts(Not myStaticObjectListStorage.ShowAll, myStaticObjectListStorage.ShowAll)
                 End If
 
                 myStaticObjectListStorage = Nothing
@@ -348,7 +348,7 @@ Partial Public NotInheritable Class MainForm
             ' retried after the next list load.
             If Not (SaveWorker.IsBusy Or ExportWorker.IsBusy Or LoadWorker.IsBusy) Then
                 pbScanStatus.Image = ImageResources.Image117
-                SelectNode(Nothing)
+                LoadFolderListing(Nothing)
                 GetTreeListViewSlot1.Enabled = False
                 SaveWorker.RunWorkerAsync()
 
@@ -518,7 +518,7 @@ Partial Public NotInheritable Class MainForm
                 SizeDecrease = SecondarySize
             End If
 
-            UpdateTotals(Not bpx.UseArchive, bpx.UseArchive)
+            UpdateMarkedCounts(Not bpx.UseArchive, bpx.UseArchive)
 
             ' The difference is new minus old. For example, 120 before and 115 after gives -5.
             If Not bpx.UseArchive Then

@@ -108,12 +108,12 @@ Partial Public NotInheritable Class MainForm
                 ProductVersionLabel.Text = StringDecoder.Decode(-151130926) & AppInfo.DisplayVersion
 
                 AssignButtonImages()
-                SetupToolTips()
+                SetTooltipEnabled(AppSettings.ShowToolTips)
                 ConfigureColumns()
                 PopulateTree()
-                SetupMenus()
-                LoadFilters()
-                LoadRecentLocations()
+                UpdateBookmarks()
+                RefreshFilterLabel()
+                InitializeColumns()
 
                 GetFlowPanelSlot1.SendToBack()
 
@@ -143,8 +143,8 @@ Partial Public NotInheritable Class MainForm
                     GetAutoPlayCheck.Enabled = False
                 End If
 
-                ShowView(CurrentView, False)
-                UpdateStatusBar(True)
+                ChangeFormMode(CurrentView, False)
+                UpdateActionControls(True)
                 ResizeButtons()
                 UpdateImageKeys()
 
@@ -263,7 +263,7 @@ Partial Public NotInheritable Class MainForm
                 Me.ErrorCount = newErrorCount
             End If
 
-            UpdateStatusBar(False)
+            UpdateActionControls(False)
 
         Catch ex As Exception
             MsgBox(StringDecoder.Decode(-151137353) & ex.Message)
@@ -357,7 +357,7 @@ Partial Public NotInheritable Class MainForm
                 AppSettings.ScanInfo.ErrorCount = ErrorCount
                 FileListColumns.ConfigureFileList(AppSettings.ScanInfo)
                 UpdateCounts(AppSettings.ScanInfo.ItemCount, AppSettings.ScanInfo.ErrorCount)
-                RefreshSummary(False, False)
+                UpdateMarkedCounts(False, False)
                 GetTitleLabel.Text = String.Empty
                 AppContext.Current.ResultsForm.RefreshResults()
                 If CurrentView = ViewMode.FileList Then
@@ -410,7 +410,7 @@ Partial Public NotInheritable Class MainForm
             AppSettings.IsStarting = False
 
             If AppSettings.IsCommandLineRun Then
-                StartCommandLineScan()
+                StartDetection()
             End If
 
         Catch ex As Exception
@@ -520,7 +520,7 @@ Partial Public NotInheritable Class MainForm
                 HintLabel2.Visible = False
                 HintLabel3.Visible = False
 
-                ShowView(CurrentMode, True)
+                ChangeFormMode(CurrentMode, True)
 
             ElseIf _retryCount < Me.Width And UseAltBackground Then
                 UseAltBackground = False
@@ -531,7 +531,7 @@ Partial Public NotInheritable Class MainForm
                 HintLabel2.Visible = True
                 HintLabel3.Visible = True
 
-                ShowView(CurrentMode, True)
+                ChangeFormMode(CurrentMode, True)
             End If
 
         Catch ex As Exception

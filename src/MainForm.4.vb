@@ -198,7 +198,7 @@ Partial Public NotInheritable Class MainForm
                                 GetVirtualListViewSlot1.TopItemIndex = AppSettings.listGroupsScrollY
                                 GetVirtualListViewSlot1.Focus()
                             End If
-                            Changefrom_Views(False, False)
+                            UpdateMarkedCounts(False, False)
                             control_multi_result.UpdateView()
                         End If
 
@@ -253,7 +253,7 @@ Partial Public NotInheritable Class MainForm
                                 StartScan()
                             End If
                             GetTreeListViewSlot1.Focus()
-                            Changefrom_Views(False, False)
+                            UpdateMarkedCounts(False, False)
                             control_multi_result.UpdateView()
                         End If
 
@@ -353,7 +353,7 @@ Partial Public NotInheritable Class MainForm
                                 GetVirtualListViewSlot1.TopItemIndex = AppSettings.listSourcesScrollY
                                 GetTreeListViewSlot1.Focus()
                             End If
-                            Changefrom_Views(False, False)
+                            UpdateMarkedCounts(False, False)
                             control_multi_result.UpdateView()
                         End If
                 End Select
@@ -615,15 +615,15 @@ Partial Public NotInheritable Class MainForm
     ''' The three entries pass 0, 1 and 2; the numbers in the handler names are not what is passed.
     ''' </summary>
     Private Sub ToolStripTextBox_ComparingSpeedP1_Click(sender As Object, e As EventArgs)
-        SetComparingSpeed(0)
+        ChangeSplitterMode(0)
     End Sub
 
     Private Sub ToolStripTextBox_ComparingSpeedP5_Click(sender As Object, e As EventArgs)
-        SetComparingSpeed(1)
+        ChangeSplitterMode(1)
     End Sub
 
     Private Sub ToolStripTextBox_ComparingSpeedP11_Click(sender As Object, e As EventArgs)
-        SetComparingSpeed(2)
+        ChangeSplitterMode(2)
     End Sub
 
 End Class

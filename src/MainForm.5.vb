@@ -43,7 +43,7 @@ Partial Public NotInheritable Class MainForm
                     BeginLoad(True, False, False, False)
                     _currentViewMode = 2
             End Select
-            RefreshSplitter(False)
+            UpdateActionControls(False)
         End If
     End Sub
 
@@ -238,7 +238,7 @@ Partial Public NotInheritable Class MainForm
                     End If
                 Catch
                 End Try
-                StackTabs()
+                AppContext.Current.ResultsForm.RefreshResults()
             ElseIf BringToFront Then
                 AppContext.Current.ResultsForm.BroughttoFront()
             Else
@@ -397,7 +397,7 @@ Partial Public NotInheritable Class MainForm
             End If
 
             If Not Regex.IsMatch(SortComboBox.Text, StringDecoder.Decode(-151136671)) Then
-                UpdateToolMenuStrip(ViewMode.SearchCriteria, False)
+                ChangeFormMode(ViewMode.SearchCriteria, False)
                 MsgBox(AppSettings.Translate(178, String.Empty, String.Empty), MsgBoxStyle.Information, Caption)
                 Exit Sub
             End If
@@ -405,13 +405,13 @@ Partial Public NotInheritable Class MainForm
             ' On the first tab, name detection needs at least one of its sub-options. Otherwise
             ' the scan would have no name rule to apply.
             If MainTabs.SelectedIndex = 0 AndAlso (Include_Name_Detect.Checked And Not (GetCheckBoxSlot6.Checked Or SearchTitle.Checked Or GetCheckBoxSlot4.Checked Or GetCheckBoxSlot2.Checked Or GetCheckBoxSlot5.Checked Or GetCheckBox3.Checked Or GetCheckBoxSlot7.Checked)) Then
-                UpdateToolMenuStrip(ViewMode.SearchCriteria, False)
+                ChangeFormMode(ViewMode.SearchCriteria, False)
                 MsgBox(AppSettings.Translate(177, String.Empty, String.Empty), MsgBoxStyle.Information, Caption)
                 Exit Sub
             End If
 
             If MainTabs.SelectedIndex = 1 And FilterCombo.SelectedIndex = 5 And ThemeCombo.SelectedIndex = 0 And ShortAudio.SelectedIndex = 0 And Not ShowHiddenCheck.Checked Then
-                UpdateToolMenuStrip(ViewMode.SearchCriteria, False)
+                ChangeFormMode(ViewMode.SearchCriteria, False)
                 MsgBox(AppSettings.Translate(177, String.Empty, String.Empty), MsgBoxStyle.Information, Caption)
                 Exit Sub
             End If
@@ -420,7 +420,7 @@ Partial Public NotInheritable Class MainForm
             ' counts as unset.
             If MainTabs.SelectedIndex = 2 Then
                 If Not (Same_Type.SelectedIndex > 0 Or ArchiveCheckBox.Checked Or ShowHiddenCheckBox.Checked Or ReadOnlyCheckBox.Checked Or RefreshMenuItem.Checked Or HelpMenuItem.Checked Or OptionsMenuItem2.Checked Or SortCombo.SelectedIndex > 0 Or GroupCombo.SelectedIndex > 0 Or SameReadOnly.SelectedIndex > 0) Then
-                    UpdateToolMenuStrip(ViewMode.SearchCriteria, False)
+                    ChangeFormMode(ViewMode.SearchCriteria, False)
                     MsgBox(AppSettings.Translate(177, String.Empty, String.Empty), MsgBoxStyle.Information, Caption)
                     Exit Sub
                 End If
@@ -430,7 +430,7 @@ Partial Public NotInheritable Class MainForm
             ' -1 means the user cancelled in CheckTestPaths, so no second message is shown. 0
             ' means nothing usable is left to scan.
             If paths <= 0 Then
-                UpdateToolMenuStrip(ViewMode.ScanLocation, False)
+                ChangeFormMode(ViewMode.ScanLocation, False)
                 If paths = 0 Then
                     MsgBox(AppSettings.Translate(81, String.Empty, String.Empty), MsgBoxStyle.Information, AppSettings.Translate(119, String.Empty, String.Empty))
                 End If
@@ -440,7 +440,7 @@ Partial Public NotInheritable Class MainForm
             Dim real_paths As String = CheckForDuplicatedPaths()
 
             If real_paths <> String.Empty Then
-                UpdateToolMenuStrip(ViewMode.ScanLocation, False)
+                ChangeFormMode(ViewMode.ScanLocation, False)
                 ' Only Ignore starts the scan despite overlapping folders. Abort and Retry both
                 ' return to the location view.
                 If MsgBox(AppSettings.Translate(420, String.Empty, String.Empty) & StringDecoder.Decode(-151137323) & real_paths, MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, AppSettings.Translate(119, String.Empty, String.Empty)) <> MsgBoxResult.Ignore Then Exit Sub
@@ -481,7 +481,7 @@ Partial Public NotInheritable Class MainForm
 
             Temp = FilterComboBox.Text
             AppUtils.AddToComboHistory(Temp, FilterComboBox)
-            DuplicateSelection.CreateList()
+            SideMenuPanel.ApplyVisibility()
             ProfileStore.SaveProfile()
 
             ' The automatic export and close run after the scan, and only when configured. Close
@@ -546,7 +546,7 @@ Partial Public NotInheritable Class MainForm
         ' Switches to the duplicate files view unless a duplicate files or folders view is already
         ' showing.
         If Not (CurrentMode = ViewMode.DuplicateFiles Or CurrentMode = ViewMode.DuplicateFolders) Then
-            UpdateToolMenuStrip(ViewMode.DuplicateFiles, False)
+            ChangeFormMode(ViewMode.DuplicateFiles, False)
         End If
     End Sub
 
@@ -665,12 +665,12 @@ Partial Public NotInheritable Class MainForm
     ''' unless a duplicate view is already showing.
     ''' </summary>
     Private Sub ShowDuplicateSelection_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        DuplicateSelection.Visible = True
+        SideMenuPanel.Visible = True
         AppSettings.SelectionAssistantShown = True
         If Not (CurrentMode = ViewMode.DuplicateFiles) And Not (CurrentMode = ViewMode.DuplicateFolders) Then
-            UpdateToolMenuStrip(ViewMode.DuplicateFiles, False)
+            ChangeFormMode(ViewMode.DuplicateFiles, False)
         End If
-        DuplicateSelection.Focus()
+        SideMenuPanel.Focus()
     End Sub
 
     Private Sub OpenSupport_Click(ByVal sender As Object, ByVal e As System.EventArgs)

@@ -1,7 +1,7 @@
 Partial Public NotInheritable Class MainForm
   Inherits Form
 
-  Private Sub UpdateMenuEdit()
+  Public Sub UpdateMenuEdit()
     Try
 
       Dim listSource As FileListSource

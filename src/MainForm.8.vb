@@ -199,7 +199,7 @@ Partial Public NotInheritable Class MainForm
             ' Redrawing the row reruns the cell and row formatting, so the bold fonts and colours
             ' follow the new flag value.
             GetObjectListView53().RefreshObject(info)
-            GroupCountLabel()
+            RecalculateIgnoredFolders()
 
         Catch ex As Exception
             MsgBox(StringDecoder.Decode(-151135456) & ex.Message)
@@ -377,7 +377,7 @@ Partial Public NotInheritable Class MainForm
                     GetObjectListView53().RemoveObject(info)
                 Next
 
-                GroupCountLabel()
+                RecalculateIgnoredFolders()
 
             End If
 
@@ -418,9 +418,9 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     ''' <summary>
-    ''' Tree items with an empty FullName are skipped without any message. AddScanPath returns an
-    ''' empty string on success and a reason on failure. All the reasons are joined and shown in one
-    ''' box, not one box per item.
+    ''' Tree items with an empty FullName are skipped without any message. AddStartFolder returns
+    ''' an empty string on success and a reason on failure. All the reasons are joined and shown in
+    ''' one box, not one box per item.
     ''' </summary>
     Private Sub ReportDroppedNames(sender As Object, e As ModelDropEventArgs)
 
@@ -445,7 +445,7 @@ Partial Public NotInheritable Class MainForm
 
                     If info.FullName <> String.Empty Then
 
-                        ReasonFailed = AddScanPath(info.FullName, False)
+                        ReasonFailed = AddStartFolder(info.FullName, False)
 
                     End If
 
@@ -507,11 +507,11 @@ Partial Public NotInheritable Class MainForm
                 ' without a message.
                 If Directory.Exists(File) Then
 
-                    ReasonFailed = AddScanPath(File, False)
+                    ReasonFailed = AddStartFolder(File, False)
 
                 ElseIf IO.File.Exists(File) And AppUtils.GetExtension(File).ToLower = StringDecoder.Decode(-151148870) Then
 
-                    ReasonFailed = AddScanPath(File, False)
+                    ReasonFailed = AddStartFolder(File, False)
 
                 End If
 
@@ -564,7 +564,7 @@ Partial Public NotInheritable Class MainForm
 
     ''' <summary>
     ''' Adds every selected tree item. Unlike the drop handler, this does not skip empty names.
-    ''' AddScanPath receives Not recursive, so the recursive handler passes False.
+    ''' AddStartFolder receives Not recursive, so the recursive handler passes False.
     ''' </summary>
     Private Sub ReportSelectedPaths(recursive As Boolean)
 
@@ -577,7 +577,7 @@ Partial Public NotInheritable Class MainForm
             For i = 0 To GetTreeListView52().SelectedObjects.Count - 1
 
                 info = GetTreeListView52().SelectedObjects(i)
-                ReasonFailed = AddScanPath(info.FullName, Not recursive)
+                ReasonFailed = AddStartFolder(info.FullName, Not recursive)
 
                 If ReasonFailed <> String.Empty Then
                     If FilesNotAdded <> String.Empty Then
@@ -646,7 +646,7 @@ Partial Public NotInheritable Class MainForm
 
             If NewFolder <> String.Empty Then
 
-                ReasonFailed = AddScanPath(NewFolder, False)
+                ReasonFailed = AddStartFolder(NewFolder, False)
 
                 If ReasonFailed <> String.Empty Then
                     MsgBox(ReasonFailed, MsgBoxStyle.OkOnly)
@@ -684,7 +684,7 @@ Partial Public NotInheritable Class MainForm
         Try
 
             ' This checks only that the list is not empty. If nothing is selected, the loop does
-            ' nothing, but GroupCountLabel still runs.
+            ' nothing, but RecalculateIgnoredFolders still runs.
             If GetObjectListView53().Items.Count > 0 Then
 
                 For i = 0 To GetObjectListView53().SelectedObjects.Count - 1
@@ -739,7 +739,7 @@ Partial Public NotInheritable Class MainForm
 
                 Next
 
-                GroupCountLabel()
+                RecalculateIgnoredFolders()
 
             End If
 
@@ -866,7 +866,7 @@ Partial Public NotInheritable Class MainForm
 
         GetObjectListView53().RemoveObjects(GetObjectListView53().SelectedObjects)
 
-        GroupCountLabel()
+        RecalculateIgnoredFolders()
 
     End Sub
 
@@ -905,7 +905,7 @@ Partial Public NotInheritable Class MainForm
             ' Guards against an empty SelectedPath even after OK.
             If NewFolder <> String.Empty Then
 
-                ReasonFailed = AddScanPath(NewFolder, False)
+                ReasonFailed = AddStartFolder(NewFolder, False)
 
                 If ReasonFailed <> String.Empty Then
 

@@ -660,13 +660,13 @@ Partial Public NotInheritable Class MainForm
             If selectedItem IsNot Nothing Then
                 ' A negative Id is treated like no selection, and the top level is loaded instead.
                 If selectedItem.Id >= 0 Then
-                    LoadChildItems(selectedItem)
+                    LoadFolderListing(selectedItem)
                 Else
-                    LoadChildItems(Nothing)
+                    LoadFolderListing(Nothing)
                 End If
                 selectedItem = Nothing
             Else
-                LoadChildItems(Nothing)
+                LoadFolderListing(Nothing)
             End If
 
         Catch ex As Exception

@@ -351,16 +351,18 @@ Module ProfileStore
             While configB.ContainsKey(StringDecoder.Decode(-151211861) & counter)
                 Dim targetstr() As String = Split(configB(StringDecoder.Decode(-151211811) & counter), StringDecoder.Decode(-151187792))
                 ' Flags are written by SaveProfile in the order included, IsZipped, scan_self,
-                ' IsSeed, protect, scan_subs, find_uniques, testpath. AddTarget takes them
-                ' reordered, with field 2 before field 1, and field 2 is compared with a different
-                ' literal than the rest, so it arrives as the skip-self argument. Field 7 is not
-                ' read. A row with fewer than seven separators throws and aborts the whole load.
-                AppContext.Forms.MainForm.AddTarget(configB(StringDecoder.Decode(-151211861) & counter), targetstr(0) = StringDecoder.Decode(-151144330), targetstr(2) = StringDecoder.Decode(-151144256), targetstr(1) = StringDecoder.Decode(-151144330), targetstr(3) = StringDecoder.Decode(-151144330), targetstr(4) = StringDecoder.Decode(-151144330), targetstr(5) = StringDecoder.Decode(-151144330), targetstr(6) = StringDecoder.Decode(-151144330), 0)
+                ' IsSeed, protect, scan_subs, find_uniques, testpath. AddStartFolderEntry takes
+                ' them reordered, with field 2 before field 1, and field 2 is compared with a
+                ' different literal than the rest, so it arrives as the skip-self argument. Field 7
+                ' is not read. A row with fewer than seven separators throws and aborts the whole
+                ' load.
+                AppContext.Forms.MainForm.AddStartFolderEntry(configB(StringDecoder.Decode(-151211861) & counter), targetstr(0) = StringDecoder.Decode(-151144330), targetstr(2) = StringDecoder.Decode(-151144256), targetstr(1) = StringDecoder.Decode(-151144330), targetstr(3) = StringDecoder.Decode(-151144330), targetstr(4) = StringDecoder.Decode(-151144330), targetstr(5) = StringDecoder.Decode(-151144330), targetstr(6) = StringDecoder.Decode(-151144330), 0)
                 counter += 1
             End While
 
-            ' The list is redrawn once after all targets have been added.
-            AppContext.Forms.MainForm.RefreshTargetList()
+            ' Ignore flags and seed paths are worked out, and the list redrawn, once after all
+            ' targets have been added.
+            AppContext.Forms.MainForm.RecalculateIgnoredFolders()
 
             '---- EXCLUDES
             counter = 0
@@ -1114,7 +1116,7 @@ Module ProfileStore
                     If Bugfix Then
                         scanSubs = buggy(StringDecoder.Decode(-151209039))
 
-                        AppContext.Forms.MainForm.AddTarget(nodeSave.InnerText, included, skipSelf, zipped, False, False, scanSubs, False, 0)
+                        AppContext.Forms.MainForm.AddStartFolderEntry(nodeSave.InnerText, included, skipSelf, zipped, False, False, scanSubs, False, 0)
                     Else
                         If nodeSave.Attributes(StringDecoder.Decode(-151209073)).Value = StringDecoder.Decode(-151209064) Then
                             scanSubs = True
@@ -1140,7 +1142,7 @@ Module ProfileStore
                             seed = False
                         End If
 
-                        AppContext.Forms.MainForm.AddTarget(nodeSave.InnerText, included, skipSelf, zipped, seed, protect, scanSubs, findUniques, 0)
+                        AppContext.Forms.MainForm.AddStartFolderEntry(nodeSave.InnerText, included, skipSelf, zipped, seed, protect, scanSubs, findUniques, 0)
 
                     End If
                 Next
@@ -1197,11 +1199,11 @@ Module ProfileStore
                 AppContext.Forms.MainForm.FilterCombo.SelectedIndex = matchLevel
             End If
 
-            ' Option states are refreshed after all controls are set, and the target list is
-            ' redrawn once after all AddTarget calls.
+            ' Option states are refreshed after all controls are set, and the target list's ignore
+            ' flags and seed paths are worked out once after all AddStartFolderEntry calls.
             AppContext.Forms.MainForm.UpdateOptionStates()
-            AppContext.Forms.MainForm.RefreshTargetList()
-            AppContext.Forms.MainForm.ShowView(MainForm.ViewMode.sync, False)
+            AppContext.Forms.MainForm.RecalculateIgnoredFolders()
+            AppContext.Forms.MainForm.ChangeFormMode(MainForm.ViewMode.sync, False)
 
             ' The window title becomes the form's Tag text plus the profile file name.
             AppSettings.ProfileName = System.IO.Path.GetFileName(fileName)

@@ -196,10 +196,10 @@ Public NotInheritable Class ScanEntry
     Public ReadOnly Property scan_uniques_col() As String
         Get
             ' Not binds tighter than And, which binds tighter than Or, so this blanks the column
-            ' when excluded, when ignored, or when agp is set and the entry is not a seed. And and
-            ' Or do not short-circuit, so the AppContext lookup runs on every read, even for
-            ' excluded entries.
-            If Me._included And Not (Me._ignore Or AppContext.dzt().dzx().agp And Not Me._seed) Then
+            ' when excluded, when ignored, or when HasSeedPaths is set and the entry is not a seed.
+            ' And and Or do not short-circuit, so the AppContext lookup runs on every read, even
+            ' for excluded entries.
+            If Me._included And Not (Me._ignore Or AppContext.dzt().dzx().HasSeedPaths And Not Me._seed) Then
                 If Not Me._findUniques Then
                     Return AppSettings.Translate(302, String.Empty, String.Empty)
                 End If
