@@ -694,18 +694,20 @@ Module ItemMarkingTasks
         MarkDuplicatePrefixes = 19
         CreateTable = 20
         Reset = 21
+        ' The senders' names. A request that BeginMarkRequest, PropagateMarks or ProcessRequest test
+        ' under another name takes that name's value.
         MarkByColumn = 22
         MarkByText = 23
         MarkByFolder = 24
         InvertMarks = 25
         ApplyAssistant = 26
-        UnmarkAll = 27
+        UnmarkAll = Clear
         SelectByLocation = 28
-        ScanFolderAndLoad = 29
-        ScanFolderSilent = 30
+        ScanFolderAndLoad = CompareCustomXML
+        ScanFolderSilent = Compare
         ByFolder = 31
         Filter = 32
-        Settings = 33
+        Settings = Reset
         ActionEndFolderProcessing = 34
         ActionSaySummary = 35
         ActionSayPath = 36

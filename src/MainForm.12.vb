@@ -457,27 +457,32 @@ Partial Public NotInheritable Class MainForm
                 End If
             End If
 
+            ' UnmarkAll shares Clear's value and Settings shares Reset's (ItemMarkingTasks.MarkAction).
             Select Case bpx.Action
-                Case ItemMarkingTasks.MarkAction.Apply
+                Case ItemMarkingTasks.MarkAction.Apply, ItemMarkingTasks.MarkAction.MarkByColumn
                     ItemMarkingTasks.ApplyMarkRequest(bpx)
-                Case ItemMarkingTasks.MarkAction.MarkMatching
+                Case ItemMarkingTasks.MarkAction.MarkMatching, ItemMarkingTasks.MarkAction.MarkByText
                     ItemMarkingTasks.MarkMatchingRows(bpx)
-                Case ItemMarkingTasks.MarkAction.UpdateByPath
+                Case ItemMarkingTasks.MarkAction.UpdateByPath, ItemMarkingTasks.MarkAction.MarkByFolder
                     ItemMarkingTasks.UpdateMarkByPath(bpx)
                 Case ItemMarkingTasks.MarkAction.Clear
                     ItemMarkingTasks.ClearTableRows(bpx)
-                Case ItemMarkingTasks.MarkAction.DeleteByPath
+                Case ItemMarkingTasks.MarkAction.DeleteByPath, ItemMarkingTasks.MarkAction.InvertMarks
                     ItemMarkingTasks.DeleteMarkByPath(bpx)
                 Case ItemMarkingTasks.MarkAction.Insert
                     ItemMarkingTasks.InsertMarkRecord(bpx)
-                Case ItemMarkingTasks.MarkAction.Propagate, ItemMarkingTasks.MarkAction.PropagateAll
+                Case ItemMarkingTasks.MarkAction.Propagate, ItemMarkingTasks.MarkAction.PropagateAll, ItemMarkingTasks.MarkAction.ScanFolderAndLoad, ItemMarkingTasks.MarkAction.ScanFolderSilent
                     ItemMarkingTasks.PropagateMarks(bpx)
-                Case ItemMarkingTasks.MarkAction.MarkByName
+                Case ItemMarkingTasks.MarkAction.MarkByName, ItemMarkingTasks.MarkAction.Filter
                     ItemMarkingTasks.MarkByName(bpx)
-                Case ItemMarkingTasks.MarkAction.MarkDuplicatePrefixes
+                Case ItemMarkingTasks.MarkAction.MarkDuplicatePrefixes, ItemMarkingTasks.MarkAction.ApplyAssistant, ItemMarkingTasks.MarkAction.ActionSayPath
                     ItemMarkingTasks.MarkDuplicatePrefixes(bpx)
-                Case ItemMarkingTasks.MarkAction.CreateTable
+                Case ItemMarkingTasks.MarkAction.CreateTable, ItemMarkingTasks.MarkAction.ActionSaySummary
                     ItemMarkingTasks.CreateMarkTable()
+                Case ItemMarkingTasks.MarkAction.ByFolder, ItemMarkingTasks.MarkAction.SelectByLocation
+                    CatalogCommands.UpdateFolderRecord(bpx.MarkValue, bpx.Target, bpx.BasePath, bpx.UseArchive)
+                Case ItemMarkingTasks.MarkAction.ActionEndFolderProcessing
+                    ' The scan starts in OnRequestCompleted, on the form's thread.
             End Select
 
             ' If anything above throws, e.Result stays Nothing and OnRequestCompleted fails in its
@@ -546,6 +551,8 @@ Partial Public NotInheritable Class MainForm
             StatusLabel.Text = AppSettings.Translate(5, String.Empty, String.Empty)
 
             pnlCustomMark.Enabled = True
+
+            If bpx.Action = ItemMarkingTasks.MarkAction.ActionEndFolderProcessing Then StartDetection()
         Catch ex As Exception
             MsgBox(StringDecoder.Decode(-151134255) & ex.Message)
         End Try
