@@ -198,7 +198,7 @@ Partial Public NotInheritable Class MainForm
                                 GetVirtualListViewSlot1.TopItemIndex = AppSettings.listGroupsScrollY
                                 GetVirtualListViewSlot1.Focus()
                             End If
-                            Changefrom_Views(False, False)
+                            UpdateMarkedCounts(False, False)
                             SideMenuPanel.ApplyVisibility()
                         End If
 
@@ -253,7 +253,7 @@ Partial Public NotInheritable Class MainForm
                                 StartScan()
                             End If
                             GetTreeListViewSlot1.Focus()
-                            Changefrom_Views(False, False)
+                            UpdateMarkedCounts(False, False)
                             SideMenuPanel.ApplyVisibility()
                         End If
 
@@ -353,7 +353,7 @@ Partial Public NotInheritable Class MainForm
                                 GetVirtualListViewSlot1.TopItemIndex = AppSettings.listSourcesScrollY
                                 GetTreeListViewSlot1.Focus()
                             End If
-                            Changefrom_Views(False, False)
+                            UpdateMarkedCounts(False, False)
                             SideMenuPanel.ApplyVisibility()
                         End If
                 End Select
@@ -614,16 +614,16 @@ Partial Public NotInheritable Class MainForm
     ''' <summary>
     ''' The three entries pass 0, 1 and 2; the numbers in the handler names are not what is passed.
     ''' </summary>
-    Private Sub ToolStripTextBox_ComparingSpeedP1_Click(sender As Object, e As EventArgs) Handles optionMenuItem5.Click
-        SetComparingSpeed(0)
+    Private Sub ToolStripTextBox_ComparingSpeedP1_Click(sender As Object, e As EventArgs) Handles GetPrintButton.Click, optionMenuItem5.Click
+        ChangeSplitterMode(0)
     End Sub
 
-    Private Sub ToolStripTextBox_ComparingSpeedP5_Click(sender As Object, e As EventArgs) Handles optionMenuItem6.Click
-        SetComparingSpeed(1)
+    Private Sub ToolStripTextBox_ComparingSpeedP5_Click(sender As Object, e As EventArgs) Handles GroupedViewButton.Click, optionMenuItem6.Click
+        ChangeSplitterMode(1)
     End Sub
 
-    Private Sub ToolStripTextBox_ComparingSpeedP11_Click(sender As Object, e As EventArgs) Handles optionMenuItem7.Click
-        SetComparingSpeed(2)
+    Private Sub ToolStripTextBox_ComparingSpeedP11_Click(sender As Object, e As EventArgs) Handles ToolSaveButton.Click, optionMenuItem7.Click
+        ChangeSplitterMode(2)
     End Sub
 
 End Class
