@@ -201,7 +201,7 @@ Partial Class MainForm
 
         ' Start page
         Panel_Menu_Finish.Controls.Add(GetFlowPanelSlot1)
-        GetFlowPanelSlot1.Controls.AddRange({WelcomePanel, NoticePanel, TipsPanel, detailPanel, ProductVersionLabel, TitleLabel3, LogoBox, AvatarBox, GetThumbPicture, RunButton, CancelButton2, optionCheck1, optionCheck2, optionCheck3, optionCheck4, optionCheck5, optionCheck6, optionCheck7, optionCheck8, optionCheck9, optionCheck10, ActionButton1, ActionButton2, ActionButton3, ActionButton4, ActionButton5, ActionButton6, ActionButton7, ActionButton8, panel1, panel2, label1, picture1, picture2, picture3, check1, check2, button5, button6, button7, button8, button9, button10})
+        GetFlowPanelSlot1.Controls.AddRange({WelcomePanel, NoticePanel, TipsPanel, detailPanel, ProductVersionLabel, TitleLabel3, LogoBox, AvatarBox, GetThumbPicture, RunButton, CancelButton2, optionCheck1, optionCheck2, optionCheck3, optionCheck4, optionCheck5, optionCheck6, optionCheck7, optionCheck8, optionCheck9, optionCheck10, ActionButton1, ActionButton2, ActionButton3, ActionButton4, ActionButton5, ActionButton6, ActionButton7, ActionButton8, panel1, panel2, label1, picture1, picture2, picture3, check1, check2, button5, button6, button7, button8, button9, button10, listTitleLabel, listInfoLabel, listLabel, listPicture, listCheck1, listCheck2, listCheck3})
         WelcomePanel.Controls.Add(flowPanel10)
         flowPanel10.Controls.AddRange({TitleLabel, DetailLabel, TextLabel10, TextLabel1, TextLabel2, TextLabel3, TextLabel4, TitleLabel2})
         NoticePanel.Controls.Add(flowPanel11)
@@ -283,7 +283,7 @@ Partial Class MainForm
         SecondPanel.Controls.AddRange({mainSplitContainer, flowPanel8})
         mainSplitContainer.Panel1.Controls.Add(treeView)
         mainSplitContainer.Panel2.Controls.AddRange({GetFolderListView, GetBrowseListView, listView})
-        flowPanel8.Controls.AddRange({pnlFindDupesFuncs, SubfoldersOption, ShowAllOption, GetIconPicture, GetFolderPathLabel, GetFolderSizeLabel, listTitleLabel, listInfoLabel, listLabel, listPicture, listCheck1, listCheck2, listCheck3})
+        flowPanel8.Controls.AddRange({pnlFindDupesFuncs, SubfoldersOption, ShowAllOption, GetIconPicture, GetFolderPathLabel, GetFolderSizeLabel})
         pnlFindDupesFuncs.Controls.Add(layoutTable2)
         layoutTable2.Controls.AddRange({button1, button2, button3, button4})
         layoutTable2.ColumnCount = 4 : layoutTable2.AutoSize = True
