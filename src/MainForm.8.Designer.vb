@@ -243,6 +243,7 @@ Partial Class MainForm
         flowPanel5.Controls.AddRange({ActionButton9, ActionButton10, ActionButton11, OkButton, GetLoopCheck})
         flowPanel5.Dock = DockStyle.Top : flowPanel5.AutoSize = True
         txtCustomKeep.Dock = DockStyle.Top : GetPathTextBox.Dock = DockStyle.Top
+        secondListView.SmallImageList = TypeImagesSmall
 
         ' Results: menu and tool bars, filter row, side panels, player and the result list
         Panel_Menu_Results.Controls.AddRange({Group_FolderSearch_Multi_Targets, pnlSelect, GetPlayerPanel, flowPanel6, SidePanel, secondToolStrip, MenuStrip_SingleList})
