@@ -35,4 +35,9 @@ Friend Class PlaceholderComponentResourceManager
             Return Nothing
         End Try
     End Function
+
+    ' Mono's GetObject(name) does not go through the overload above.
+    Public Overrides Function GetObject(name As String) As Object
+        Return GetObject(name, Nothing)
+    End Function
 End Class

@@ -566,5 +566,9 @@
     Friend WithEvents ItemButtonS As System.Windows.Forms.ToolStripButton
     Friend WithEvents ItemButtonT As System.Windows.Forms.ToolStripButton
     Friend WithEvents ItemButtonU As System.Windows.Forms.ToolStripButton
+    ' Captioned by FormLocalizer; their place in the strip is not in the designer.
+    Friend WithEvents SectionLabelC As New System.Windows.Forms.ToolStripLabel
+    Friend WithEvents SectionLabelD As New System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ItemButtonV As New System.Windows.Forms.ToolStripButton
     Friend WithEvents CheckBoxC As System.Windows.Forms.ToolStripButton
 End Class
