@@ -1,7 +1,7 @@
 Partial Public NotInheritable Class MainForm
   Inherits Form
 
-  Public Sub UpdateMenuEdit()
+  Public Sub UpdateMenuEdit() Handles listContextMenu.Opening
     Try
 
       Dim listSource As FileListSource
