@@ -15,7 +15,7 @@ Friend Module ImageHasher
         Try
             If AppUtils.GetExtension(FileName) = ".jpg" Then Return "0"
 
-            Using bmp As Bitmap = CType(ImageLoader.GdiPlusNative.LoadImage(FileName), Bitmap)
+            Using bmp As Bitmap = ImageLoader.LoadBitmapFromFile(FileName)
 
                 If bmp Is Nothing Then Return "0"
 

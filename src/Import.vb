@@ -41,7 +41,18 @@ Namespace Import
 
         ' Counts and results written back during the job
         Public DuplicatesFound, FileCount, FolderCount, FullHashCount, PartialHashCount, LastItemCount, ProcessedCount, ResumePosition As Integer
-        Public RowCount, TotalFiles, TotalItemsToManageInTheTable, UnconfirmedCount, ItemCount, ErrorCount As Integer
+        Public RowCount, UnconfirmedCount, ItemCount, ErrorCount As Integer
+        ' The rows FileScanner stored: the total of the first search and of fingerprint matching.
+        Public ReadOnly Property TotalItemsToManageInTheTable As Integer
+            Get
+                Return FileCount
+            End Get
+        End Property
+        Public ReadOnly Property TotalFiles As Integer
+            Get
+                Return FileCount
+            End Get
+        End Property
         Public DuplicateSize As Decimal
         Public SearchDescription, TotalSizeText As String
 

@@ -388,7 +388,7 @@ Module PageSearch
 
                             pageBitmap.Dispose()
                         Else
-                            Dim pageBitmap As Bitmap = CType(ImageLoader.GdiPlusNative.LoadImage(imagePath), Bitmap)
+                            Dim pageBitmap As Bitmap = ImageLoader.LoadBitmapFromFile(imagePath)
                             Try
                                 If ImageHelpers.FillSignature(pageBitmap, AppSettings.Chunks(chunkIndex), New Size()) Then
                                     AppSettings.Chunks(chunkIndex).Status = 1
