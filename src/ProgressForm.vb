@@ -101,6 +101,7 @@ Public NotInheritable Class ProgressForm
                 item.ArchiveLevel = If(entry.IsZipped, 0, -1)
                 item.ParentIndex = -1
                 item.GroupId = AppSettings.ScanFolders.Count
+                ' scan_self is what AddStartFolder clears for a cloud folder.
                 item.IsChecked = entry.scan_self
                 item.IsProtected = entry.protect
                 item.IsReference = entry.IsSeed
