@@ -119,7 +119,7 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     Private Sub OnRefreshTree(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RefreshTree()
+        PopulateTree()
     End Sub
 
     Private Sub OnShowHelp(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -139,7 +139,7 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     Private Sub OnSetFlatView(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        SetFlatView(True)
+        ChangeSplitterMode(0)
     End Sub
 
     Private Sub OnSortByName(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -318,7 +318,7 @@ Partial Public NotInheritable Class MainForm
 
                 If SFRefreshTerms.RefreshTotals Then
                     UpdateCounts(Database.CountRows(False), Database.CountRows(True))
-                    UpdateTotals(Not myStaticObjectListStorage.ShowAll, myStaticObjectListStorage.ShowAll)
+                    UpdateMarkedCounts(Not myStaticObjectListStorage.ShowAll, myStaticObjectListStorage.ShowAll)
                 End If
 
                 myStaticObjectListStorage = Nothing
@@ -348,7 +348,7 @@ Partial Public NotInheritable Class MainForm
             ' retried after the next list load.
             If Not (SaveWorker.IsBusy Or ExportWorker.IsBusy Or LoadWorker.IsBusy) Then
                 pbScanStatus.Image = ImageResources.Image117
-                SelectNode(Nothing)
+                LoadFolderListing(Nothing)
                 GetTreeListViewSlot1.Enabled = False
                 SaveWorker.RunWorkerAsync()
 
@@ -457,27 +457,32 @@ Partial Public NotInheritable Class MainForm
                 End If
             End If
 
+            ' UnmarkAll shares Clear's value and Settings shares Reset's (ItemMarkingTasks.MarkAction).
             Select Case bpx.Action
-                Case ItemMarkingTasks.MarkAction.Apply
+                Case ItemMarkingTasks.MarkAction.Apply, ItemMarkingTasks.MarkAction.MarkByColumn
                     ItemMarkingTasks.ApplyMarkRequest(bpx)
-                Case ItemMarkingTasks.MarkAction.MarkMatching
+                Case ItemMarkingTasks.MarkAction.MarkMatching, ItemMarkingTasks.MarkAction.MarkByText
                     ItemMarkingTasks.MarkMatchingRows(bpx)
-                Case ItemMarkingTasks.MarkAction.UpdateByPath
+                Case ItemMarkingTasks.MarkAction.UpdateByPath, ItemMarkingTasks.MarkAction.MarkByFolder
                     ItemMarkingTasks.UpdateMarkByPath(bpx)
                 Case ItemMarkingTasks.MarkAction.Clear
                     ItemMarkingTasks.ClearTableRows(bpx)
-                Case ItemMarkingTasks.MarkAction.DeleteByPath
+                Case ItemMarkingTasks.MarkAction.DeleteByPath, ItemMarkingTasks.MarkAction.InvertMarks
                     ItemMarkingTasks.DeleteMarkByPath(bpx)
                 Case ItemMarkingTasks.MarkAction.Insert
                     ItemMarkingTasks.InsertMarkRecord(bpx)
-                Case ItemMarkingTasks.MarkAction.Propagate, ItemMarkingTasks.MarkAction.PropagateAll
+                Case ItemMarkingTasks.MarkAction.Propagate, ItemMarkingTasks.MarkAction.PropagateAll, ItemMarkingTasks.MarkAction.ScanFolderAndLoad, ItemMarkingTasks.MarkAction.ScanFolderSilent
                     ItemMarkingTasks.PropagateMarks(bpx)
-                Case ItemMarkingTasks.MarkAction.MarkByName
+                Case ItemMarkingTasks.MarkAction.MarkByName, ItemMarkingTasks.MarkAction.Filter
                     ItemMarkingTasks.MarkByName(bpx)
-                Case ItemMarkingTasks.MarkAction.MarkDuplicatePrefixes
+                Case ItemMarkingTasks.MarkAction.MarkDuplicatePrefixes, ItemMarkingTasks.MarkAction.ApplyAssistant, ItemMarkingTasks.MarkAction.ActionSayPath
                     ItemMarkingTasks.MarkDuplicatePrefixes(bpx)
-                Case ItemMarkingTasks.MarkAction.CreateTable
+                Case ItemMarkingTasks.MarkAction.CreateTable, ItemMarkingTasks.MarkAction.ActionSaySummary
                     ItemMarkingTasks.CreateMarkTable()
+                Case ItemMarkingTasks.MarkAction.ByFolder, ItemMarkingTasks.MarkAction.SelectByLocation
+                    CatalogCommands.UpdateFolderRecord(bpx.MarkValue, bpx.Target, bpx.BasePath, bpx.UseArchive)
+                Case ItemMarkingTasks.MarkAction.ActionEndFolderProcessing
+                    ' The scan starts in OnRequestCompleted, on the form's thread.
             End Select
 
             ' If anything above throws, e.Result stays Nothing and OnRequestCompleted fails in its
@@ -518,7 +523,7 @@ Partial Public NotInheritable Class MainForm
                 SizeDecrease = SecondarySize
             End If
 
-            UpdateTotals(Not bpx.UseArchive, bpx.UseArchive)
+            UpdateMarkedCounts(Not bpx.UseArchive, bpx.UseArchive)
 
             ' The difference is new minus old. For example, 120 before and 115 after gives -5.
             If Not bpx.UseArchive Then
@@ -546,6 +551,8 @@ Partial Public NotInheritable Class MainForm
             StatusLabel.Text = AppSettings.Translate(5, String.Empty, String.Empty)
 
             pnlCustomMark.Enabled = True
+
+            If bpx.Action = ItemMarkingTasks.MarkAction.ActionEndFolderProcessing Then StartDetection()
         Catch ex As Exception
             MsgBox(StringDecoder.Decode(-151134255) & ex.Message)
         End Try
