@@ -72,17 +72,18 @@ Public NotInheritable Class ProgressForm
                 options.PagesToCompare = frm.PageSizeUpDown.Value
                 options.SimilarityThreshold = frm.MatchPercentUpDown.Value
                 options.CustomField1 = If(frm.ThemeCombo.SelectedIndex > 0, frm.ThemeCombo.Text, String.Empty)
-                options.CustomField2 = If(frm.StyleCombo.SelectedIndex > 0, frm.StyleCombo.Text, String.Empty)
+                options.CustomField2 = If(frm.ThemeCombo2.SelectedIndex > 0, frm.ThemeCombo2.Text, String.Empty)
             Case 2
                 options.IncludeAudio = True
                 options.CompareAudio = True
                 options.UseAudioTags = True
                 options.cbMatchArtist = frm.ArchiveCheckBox.Checked And frm.ArchiveCheckBox.Enabled
                 options.MatchArtist = options.cbMatchArtist
-                ' Item 0 of the tag combos is "none"; a chosen field is stored and matched.
+                ' Item 0 of the field combos FormLocalizer fills is "none"; a chosen field is stored
+                ' and matched.
                 options.CustomField1 = If(frm.SortCombo.SelectedIndex > 0, frm.SortCombo.Text, String.Empty)
                 options.CustomField2 = If(frm.GroupCombo.SelectedIndex > 0, frm.GroupCombo.Text, String.Empty)
-                options.CustomField3 = If(frm.OrderCombo.SelectedIndex > 0, frm.OrderCombo.Text, String.Empty)
+                options.CustomField3 = If(frm.SortCombo3.SelectedIndex > 0, frm.SortCombo3.Text, String.Empty)
         End Select
         options.CustomColumn1 = options.CustomField1
         options.CustomColumn2 = options.CustomField2
