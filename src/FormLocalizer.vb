@@ -72,6 +72,7 @@ Friend Module FormLocalizer
             frm.MenuEntry10.Text = AppSettings.Translate(416, "", "")
             frm.GetLabel62.Text = AppSettings.Translate(216, "", "")
             frm.GetLabel60.Text = AppSettings.Translate(119, "", "")
+            frm.scanStartButton.Text = AppSettings.Translate(119, "", "")
             frm.GetLabel36.Text = AppSettings.Translate(362, "", "")
             frm.TextLabel5.Text = AppSettings.Translate(111, "", "")
             frm.TextLabel6.Text = AppSettings.Translate(112, "", "")

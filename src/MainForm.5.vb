@@ -379,6 +379,10 @@ Partial Public NotInheritable Class MainForm
         End Try
     End Function
 
+    Private Sub ScanStartButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles scanStartButton.Click
+        StartDetection()
+    End Sub
+
     ''' <summary>
     ''' Every check below runs before anything is saved or shown, and each failed check returns
     ''' without starting the scan. The order is: busy export, search criteria for the selected tab,
