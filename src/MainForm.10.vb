@@ -575,12 +575,12 @@ Partial Public NotInheritable Class MainForm
 
 #End Region
 
-    Private Sub OpenLinkOne(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles button5.Click, fileOpenItem.Click
+    Private Sub OpenLinkOne(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles button5.Click, fileOpenItem.Click, optionCheck2.Click
         ' An empty string is passed as the path for the import.
         ProfileStore.ImportProfileFile(String.Empty)
     End Sub
 
-    Private Sub OpenLinkTwo(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles button6.Click, fileSaveItem.Click
+    Private Sub OpenLinkTwo(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles button6.Click, fileSaveItem.Click, optionCheck3.Click
         ProfileStore.ExportProfileFile()
     End Sub
 
@@ -619,18 +619,18 @@ Partial Public NotInheritable Class MainForm
         ShowSearchPanel()
     End Sub
 
-    Private Sub OpenLinkOneMenu(sender As Object, e As EventArgs)
+    Private Sub OpenLinkOneMenu(sender As Object, e As EventArgs) Handles MenuEntry13.Click
         ProfileStore.ImportProfileFile(String.Empty)
     End Sub
 
-    Private Sub OpenLinkTwoMenu(sender As Object, e As EventArgs)
+    Private Sub OpenLinkTwoMenu(sender As Object, e As EventArgs) Handles MenuEntry14.Click
         ProfileStore.ExportProfileFile()
     End Sub
 
     ''' <summary>
     ''' Both search events open the same license dialog instead of searching.
     ''' </summary>
-    Private Sub OnSearchTextChanged(sender As Object, e As EventArgs)
+    Private Sub OnSearchTextChanged(sender As Object, e As EventArgs) Handles optionCheck9.Click
         ShowLicenseDialog(String.Empty)
     End Sub
 

@@ -122,7 +122,7 @@ Partial Public NotInheritable Class MainForm
         PopulateTree()
     End Sub
 
-    Private Sub OnShowHelp(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnShowHelp(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optionCheck4.Click, DeleteButton.Click, MenuEntry7.Click, MenuEntry8.Click, MenuEntry9.Click
         Help.ShowHelp(Me, AppInfo.ReleaseTag)
     End Sub
 

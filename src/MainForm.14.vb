@@ -24,7 +24,7 @@ Partial Public Class MainForm
 
             'check to see what files to save/delete and keep track of the best items
             command = Database.MainConnection.CreateCommand
-            command.CommandText = "select filename from results where keeper = 1 and scanid = @scanid"
+            command.CommandText = "select filename, keeper from results where scanid = @scanid"
             command.Parameters.AddWithValue("@scanid", Request.Source.ScanId)
             resultReader = command.ExecuteReader
             Using resultReader

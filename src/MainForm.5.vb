@@ -504,7 +504,7 @@ Partial Public NotInheritable Class MainForm
         GetMenuItemSlot11.Enabled = AppSettings.ExternalToolPath <> String.Empty
     End Sub
 
-    Private Sub RunExternalTool_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles GetMenuItemSlot11.Click
+    Private Sub RunExternalTool_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles GetMenuItemSlot11.Click, optionCheck10.Click
         RunExternalTool()
     End Sub
 
@@ -521,11 +521,11 @@ Partial Public NotInheritable Class MainForm
 
 #Region "Menu Actions"
 
-    Private Sub ImportCatalog_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles toolsImportItem.Click
+    Private Sub ImportCatalog_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles toolsImportItem.Click, MenuEntry15.Click
         CatalogCommands.ImportCatalog()
     End Sub
 
-    Private Sub ExportCatalog_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles toolsExportItem.Click
+    Private Sub ExportCatalog_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles toolsExportItem.Click, MenuEntry16.Click
         CatalogCommands.ExportCatalog(False, String.Empty, False)
     End Sub
 
@@ -537,7 +537,7 @@ Partial Public NotInheritable Class MainForm
         CatalogCommands.ExportCatalog(False, String.Empty, True)
     End Sub
 
-    Private Sub ExportFolderList_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExportMenuItem5.Click
+    Private Sub ExportFolderList_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExportMenuItem5.Click, GetMenuItemSlot16.Click
         CatalogCommands.ExportFolderList(True, String.Empty)
     End Sub
 
@@ -613,7 +613,7 @@ Partial Public NotInheritable Class MainForm
         AppUtils.OpenWithShell(link)
     End Sub
 
-    Private Sub CheckUpdates_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SortMenuItem3.Click
+    Private Sub CheckUpdates_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SortMenuItem3.Click, optionCheck7.Click
         CheckUpdates()
     End Sub
 
@@ -692,7 +692,7 @@ Partial Public NotInheritable Class MainForm
     ''' <summary>
     ''' Settings cannot be opened while an export runs.
     ''' </summary>
-    Private Sub SetOptions()
+    Private Sub SetOptions() Handles HelpMenuItem2.Click, RefreshButton.Click, MenuEntry19.Click, optionCheck5.Click
         If ExportWorker.IsBusy Then
             MsgBox(AppSettings.Translate(468, String.Empty, String.Empty))
             Exit Sub

@@ -96,7 +96,7 @@ Partial Class MainForm
     Friend WithEvents GetTableLayoutPanel40, GetTableLayoutPanel56, GetTableLayoutPanel58 As New TableLayoutPanel
     Friend WithEvents Group_FolderSearch_Multi_Targets As New GroupBox
     Friend WithEvents DeletedFilesPage As New TabPage
-    Friend WithEvents ColumnsListView, GetBrowseListView, GetFolderListView As New ListView
+    Friend WithEvents ColumnsListView, GetFolderListView As New ListView
     Friend WithEvents GetPathTextBox, txtCustomKeep, txtSearchPathInclude As New TextBox
     Friend WithEvents GetZoomTrack As New TrackBar
     Friend WithEvents FileTypeImages, GetImageListSlot1, GetThumbnailImages, TypeImagesSmall As New ImageList
@@ -110,6 +110,7 @@ Partial Class MainForm
     Friend WithEvents GetTreeListViewSlot1, FileTreeView, GetTreeListView52 As BrightIdeasSoftware.TreeListView
     Friend WithEvents GetMainLayout, GetFooterLayout, FirstPaneButton As TableLayoutPanel, GetSubtitleLabel, GetSizeLabel As Label
     Friend WithEvents pbScanStatus As PictureBox, ActionCombo As ComboBox, HintToolTip As ToolTip, BasicProgressBar As ToolStripProgressBar
+    Friend WithEvents GetBrowseListView As ListView
 
     ''' <summary>
     ''' The marking options menu: its three check items are read when a marking request starts.
@@ -132,7 +133,7 @@ Partial Class MainForm
         GetTreeListViewSlot1 = treeView : FileTreeView = treeView : GetTreeListView52 = secondTreeView
         GetMainLayout = MainLayout : GetFooterLayout = FooterLayout : FirstPaneButton = Panel_Mode
         GetSubtitleLabel = SubtitleLabel : GetSizeLabel = sizeLabel : pbScanStatus = Button_ModeMultiManage
-        ActionCombo = ActionComboBox : HintToolTip = toolTip : BasicProgressBar = ProgressBar
+        ActionCombo = ActionComboBox : HintToolTip = toolTip : BasicProgressBar = ProgressBar : GetBrowseListView = GetFolderListView
 
         ' Menu bar, tool bar and status bar
         mainMenu.Items.AddRange({fileMenu2, ViewMenuItem2, toolsMenu, helpMenu2})
@@ -283,12 +284,13 @@ Partial Class MainForm
         ' Hash-cache tree beside the folder contents
         SecondPanel.Controls.AddRange({mainSplitContainer, flowPanel8})
         mainSplitContainer.Panel1.Controls.Add(treeView)
-        mainSplitContainer.Panel2.Controls.AddRange({GetFolderListView, GetBrowseListView, listView})
+        mainSplitContainer.Panel2.Controls.AddRange({GetFolderListView, listView})
         flowPanel8.Controls.AddRange({pnlFindDupesFuncs, SubfoldersOption, ShowAllOption, GetIconPicture, GetFolderPathLabel, GetFolderSizeLabel})
         pnlFindDupesFuncs.Controls.Add(layoutTable2)
         layoutTable2.Controls.AddRange({button1, button2, button3, button4})
         layoutTable2.ColumnCount = 4 : layoutTable2.AutoSize = True
-        GetBrowseListView.Dock = DockStyle.Top : listView.Dock = DockStyle.Bottom : flowPanel8.Dock = DockStyle.Top : flowPanel8.AutoSize = True
+        GetFolderListView.View = View.Details : GetFolderListView.Columns.Add("Name", 320) : GetFolderListView.Columns.Add("Size", 100)
+        listView.Dock = DockStyle.Bottom : flowPanel8.Dock = DockStyle.Top : flowPanel8.AutoSize = True
 
         ' Window
         Controls.AddRange({Panel_Menu_Finish, MainPanel, Panel_Menu_Filesearch, Panel_Menu_Results, SecondPanel, SideMenuPanel, _controlsPanel, mainToolStrip, mainMenu, statusStrip})

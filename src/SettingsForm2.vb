@@ -112,8 +112,8 @@ Public NotInheritable Class SettingsForm2
     End Sub
 
     ''' <summary>
-    ''' Copies every control into AppSettings, then pushes the first font and the best-quality
-    ''' option to the already open main form.
+    ''' Copies every control into AppSettings, then pushes the first font to the already open main
+    ''' form.
     ''' </summary>
     Private Sub UpdateOptions()
         AppSettings.g_CheckAddKatchy = CheckBox9.Checked
@@ -137,7 +137,6 @@ Public NotInheritable Class SettingsForm2
         AppContext.Forms.frmMain.Button6.Font = AppSettings.g_FontChoice1
         AppContext.Forms.frmMain.Button6.Refresh()
         AppSettings.g_checkBestQuality = CheckBox1.Checked
-        AppContext.Forms.frmMain.ShowBestQualityOption(AppSettings.g_checkBestQuality)
     End Sub
 
     Private Sub GetSaveFile()
