@@ -317,7 +317,7 @@ Partial Class FolderPickerForm
         Me.CloseButton.Anchor = System.Windows.Forms.AnchorStyles.Bottom
         Me.CloseButton.AutoSize = True
         Me.CloseButton.BackColor = System.Drawing.SystemColors.Control
-        Me.LayoutPanel.SetColumnSpan(Me.CloseButton, 6)
+        Me.LayoutPanel.SetColumnSpan(Me.CloseButton, 3)
         Me.CloseButton.Cursor = System.Windows.Forms.Cursors.Default
         Me.CloseButton.Font = New System.Drawing.Font(StringDecoder.Decode(-151145641), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.CloseButton.ForeColor = System.Drawing.SystemColors.ControlText
