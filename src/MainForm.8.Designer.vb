@@ -96,7 +96,7 @@ Partial Class MainForm
     Friend WithEvents GetTableLayoutPanel40, GetTableLayoutPanel56, GetTableLayoutPanel58 As New TableLayoutPanel
     Friend WithEvents Group_FolderSearch_Multi_Targets As New GroupBox
     Friend WithEvents DeletedFilesPage As New TabPage
-    Friend WithEvents ColumnsListView, GetFolderListView As New ListView
+    Friend WithEvents GetFolderListView As New ListView
     Friend WithEvents GetPathTextBox, txtCustomKeep, txtSearchPathInclude As New TextBox
     Friend WithEvents GetZoomTrack As New TrackBar
     Friend WithEvents FileTypeImages, GetImageListSlot1, GetThumbnailImages, TypeImagesSmall As New ImageList
@@ -110,7 +110,7 @@ Partial Class MainForm
     Friend WithEvents GetTreeListViewSlot1, FileTreeView, GetTreeListView52 As BrightIdeasSoftware.TreeListView
     Friend WithEvents GetMainLayout, GetFooterLayout, FirstPaneButton As TableLayoutPanel, GetSubtitleLabel, GetSizeLabel As Label
     Friend WithEvents pbScanStatus As PictureBox, ActionCombo As ComboBox, HintToolTip As ToolTip, BasicProgressBar As ToolStripProgressBar
-    Friend WithEvents GetBrowseListView As ListView
+    Friend WithEvents GetBrowseListView, ColumnsListView As ListView
 
     ''' <summary>
     ''' The marking options menu: its three check items are read when a marking request starts.
@@ -133,7 +133,7 @@ Partial Class MainForm
         GetTreeListViewSlot1 = treeView : FileTreeView = treeView : GetTreeListView52 = secondTreeView
         GetMainLayout = MainLayout : GetFooterLayout = FooterLayout : FirstPaneButton = Panel_Mode
         GetSubtitleLabel = SubtitleLabel : GetSizeLabel = sizeLabel : pbScanStatus = Button_ModeMultiManage
-        ActionCombo = ActionComboBox : HintToolTip = toolTip : BasicProgressBar = ProgressBar : GetBrowseListView = GetFolderListView
+        ActionCombo = ActionComboBox : HintToolTip = toolTip : BasicProgressBar = ProgressBar : GetBrowseListView = GetFolderListView : ColumnsListView = GetFolderListView
 
         ' Menu bar, tool bar and status bar
         mainMenu.Items.AddRange({fileMenu2, ViewMenuItem2, toolsMenu, helpMenu2})
@@ -229,7 +229,7 @@ Partial Class MainForm
         layoutTable3.Controls.AddRange({limitLabel, limitNoneRadio, limitCustomRadio, limitNumeric, limitUnitLabel, ageLabel, recursiveCheck, hiddenCheck, systemCheck, optionCheck11, optionButton, optionNumeric1, optionNumeric2, optionNumeric3, optionNumeric4, optionNumeric5, optionNumeric6, optionNumeric7, optionNumeric8, optionNumeric9, optionNumeric10, optionLabel1, optionLabel2, optionLabel3, optionLabel4, optionLabel5, optionLabel6, optionLabel7, optionLabel8, optionLabel9, optionLabel10, optionLabel11, optionLabel12, optionLabel13, optionLabel14, optionPicture1, optionPicture2, optionPicture3, optionPicture4, optionPicture5, optionPicture6})
         layoutTable3.ColumnCount = 6 : optionsPanel.Dock = DockStyle.Bottom : optionsPanel.AutoScroll = True
         DeletedFilesPage.Controls.Add(flowPanel4)
-        flowPanel4.Controls.AddRange({ColumnsListView, _layoutTable13, _layoutTable14, _layoutTable15, _panel4, _flowPanel21, layoutTable4, layoutTable5, layoutTable6, layoutTable7, layoutTable8, layoutTable9, flowPanel14, flowPanel15, flowPanel16, flowPanel17, flowPanel18, flowPanel19, flowPanel20, flowPanel9})
+        flowPanel4.Controls.AddRange({_layoutTable13, _layoutTable14, _layoutTable15, _panel4, _flowPanel21, layoutTable4, layoutTable5, layoutTable6, layoutTable7, layoutTable8, layoutTable9, flowPanel14, flowPanel15, flowPanel16, flowPanel17, flowPanel18, flowPanel19, flowPanel20, flowPanel9})
         ButtonPanel.Controls.AddRange({GetPrevButton, GetRefreshButton, scanStartButton, scanStopButton, scanPauseButton, scanResetButton, scanSettingsButton, scanHelpButton, databaseButton, sizeApplyButton, unitApplyButton, cancelButton})
         flowPanel7.Controls.AddRange({chkAutoFileSize, autoScanCheck, scanModeLabel, scanModeComboBox, scanInfoLabel, scanStatusLabel, AutoSaveCheck, ShowGridCheck, ReadOnlyCheck, StatusLabel2, _check7, _check8, _check9, _combo8, searchLabel, searchTextBox})
         For Each flow As FlowLayoutPanel In {flowPanel1, flowPanel2, flowPanel3, flowPanel4}
@@ -289,8 +289,7 @@ Partial Class MainForm
         pnlFindDupesFuncs.Controls.Add(layoutTable2)
         layoutTable2.Controls.AddRange({button1, button2, button3, button4})
         layoutTable2.ColumnCount = 4 : layoutTable2.AutoSize = True
-        GetFolderListView.View = View.Details : GetFolderListView.Columns.Add("Name", 320) : GetFolderListView.Columns.Add("Size", 100)
-        listView.Dock = DockStyle.Bottom : flowPanel8.Dock = DockStyle.Top : flowPanel8.AutoSize = True
+        GetFolderListView.View = View.Details : listView.Dock = DockStyle.Bottom : flowPanel8.Dock = DockStyle.Top : flowPanel8.AutoSize = True
 
         ' Window
         Controls.AddRange({Panel_Menu_Finish, MainPanel, Panel_Menu_Filesearch, Panel_Menu_Results, SecondPanel, SideMenuPanel, _controlsPanel, mainToolStrip, mainMenu, statusStrip})
