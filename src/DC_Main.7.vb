@@ -60,7 +60,7 @@ Partial Public Class DC_Main
             For Each pnode As String In PathCode.Split("\"c)
                 If Not String.IsNullOrEmpty(pnode) Then
                     searchpath = searchpath + (pnode + "\").Trim.ToUpper
-                    For Each tnode In FolderTreeView.Nodes
+                    For Each tnode In FoldersView.Nodes
                         ' Replace collapses "\\" so that a UNC tag such as "\\SERVER\" matches the
                         ' single leading "\" that searchpath is given above.
                         If CStr(tnode.Tag).Trim.ToUpper.Replace("\\", "\") = searchpath Then
@@ -71,13 +71,13 @@ Partial Public Class DC_Main
                                 tnode.Expand()
                             End If
                             tnode.EnsureVisible()
-                            FolderTreeView.SelectedNode = tnode
+                            FoldersView.SelectedNode = tnode
                             Exit For
                         Else
                             ttnode = SelectPathCycle(tnode, searchpath)
                             If ttnode IsNot Nothing Then
                                 ttnode.EnsureVisible()
-                                FolderTreeView.SelectedNode = ttnode
+                                FoldersView.SelectedNode = ttnode
                                 If CStr(ttnode.Tag).Trim.ToUpper.Replace("\\", "\") = PathCode.ToUpper Then
                                 Else
                                     ttnode.Expand()
@@ -119,7 +119,7 @@ Partial Public Class DC_Main
 
     Private Sub AddTreeFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Only a node with no child nodes can be added from the tree.
-        If FolderTreeView.SelectedNode IsNot Nothing AndAlso FolderTreeView.SelectedNode.Nodes.Count = 0 Then AddPath(String.Empty)
+        If FoldersView.SelectedNode IsNot Nothing AndAlso FoldersView.SelectedNode.Nodes.Count = 0 Then AddPath(String.Empty)
     End Sub
 
     Private Sub FileListView_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
@@ -138,7 +138,7 @@ Partial Public Class DC_Main
     Private Sub PathListView_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles PathListView.ColumnClick
         Try
             Cursor = Cursors.WaitCursor
-            Apply_ListviewHeader_Sort(PathListView, e.Column, False, True)
+            ListViewSortHelper.SortListViewColumn(PathListView, e.Column, False, True)
             Cursor = Cursors.Default
         Catch ex As Exception
             MsgBox("Problem sorting listview - this would be a bug")
@@ -302,7 +302,7 @@ Partial Public Class DC_Main
     Private Sub OpenFolderMenuStrip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If PathListView.FocusedItem IsNot Nothing Then
             Dim FolderPath As String = PathListView.FocusedItem.Text
-            LoadExplorer(FolderPath, False)
+            AppUtils.StartProcess(FolderPath, False)
         End If
     End Sub
 
@@ -329,11 +329,11 @@ Partial Public Class DC_Main
 
     Private Sub SelFolderBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SelFolderBtn.Click
         Dim path As String
-        With FolderBrowserBox
+        With FolderBrowserDialog1
             .ShowNewFolderButton = False
             .ShowDialog()
         End With
-        path = FolderBrowserBox.SelectedPath
+        path = FolderBrowserDialog1.SelectedPath
         ' An empty SelectedPath adds nothing.
         If path <> String.Empty Then AddPath(path)
     End Sub
@@ -343,10 +343,10 @@ Partial Public Class DC_Main
             Dim strPath As String = String.Empty
             Dim path As String
             ' In VB a string compared with Nothing is equal when it is empty, so both Nothing and
-            ' String.Empty fall back to the path of the node selected in FolderTreeView.
+            ' String.Empty fall back to the path of the node selected in FoldersView.
             If AddPathName = Nothing Then
-                If FolderTreeView.SelectedNode Is Nothing Then Exit Sub
-                path = CStr(FolderTreeView.SelectedNode.Tag)
+                If FoldersView.SelectedNode Is Nothing Then Exit Sub
+                path = CStr(FoldersView.SelectedNode.Tag)
                 If path = String.Empty Then Exit Sub
             Else
                 path = AddPathName
@@ -516,6 +516,30 @@ Partial Public Class DC_Main
             MsgBox("Problem checking Scan list: " + ex.Message)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Drops the rows tagged REMOVED and draws the others again from their tags, as AddPathLine
+    ''' draws them.
+    ''' </summary>
+    Private Sub CheckPathList_Options()
+        Dim rows As New List(Of ListViewItem)(PathListView.Items.Cast(Of ListViewItem)())
+        PathListView.Items.Clear()
+        For Each row As ListViewItem In rows
+            If CStr(row.Tag) <> "REMOVED" Then AddPathLine(row.Text, CStr(row.Tag) = "INCLUDE", CStr(row.SubItems(2).Tag) = "Yes", CStr(row.SubItems(1).Tag) <> String.Empty)
+        Next
+    End Sub
+
+    ' Each path has its own subfolder option only while subfolders are scanned.
+    Private ReadOnly Property IsEnabledSubDirScan As Boolean
+        Get
+            Return ScanSubChk.Checked
+        End Get
+    End Property
+
+    ' This version's texts have the numbers of AppSettings.Translate; the fourth argument is always empty.
+    Private Function Modal_MsgHand(ByVal id As Integer, ByVal arg1 As String, ByVal arg2 As String, ByVal arg3 As String) As String
+        Return AppSettings.Translate(id, arg1, arg2)
+    End Function
 
 #End Region
 

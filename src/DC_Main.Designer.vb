@@ -72,4 +72,63 @@ Partial Class DC_Main
     Friend WithEvents cSkipFile As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem20 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents cOpenFolder As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PathListMenuStrip As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents IncludeFolderMenuStrip As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExcludeFolderMenuStrip As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ScanSubFolderMenuStrip As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NoScanSubFolderMenuStrip As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SelfScanToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BrowsePathMenuStrip As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpenFolderMenuStrip As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ScanResults As System.Windows.Forms.ListView
+
+    ' Creates only the menu and the option boxes that have handlers in DC_Main.2.vb.
+    <DebuggerStepThrough()>
+    Private Sub InitializeComponent()
+        Me.MainMenu1 = New System.Windows.Forms.MenuStrip()
+        Me.menuFileMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mImport = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mExport = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mExportMarked = New System.Windows.Forms.ToolStripMenuItem()
+        Me.div0 = New System.Windows.Forms.ToolStripSeparator()
+        Me.mExit = New System.Windows.Forms.ToolStripMenuItem()
+        Me.menuOptionsMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mWinSys = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mProgfiles = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mExeDll = New System.Windows.Forms.ToolStripMenuItem()
+        Me.div1 = New System.Windows.Forms.ToolStripSeparator()
+        Me.mSelLang = New System.Windows.Forms.ToolStripMenuItem()
+        Me.menuHelp = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mInstruct = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mVisitWeb = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mUpdates = New System.Windows.Forms.ToolStripMenuItem()
+        Me.div3 = New System.Windows.Forms.ToolStripSeparator()
+        Me.mAbout = New System.Windows.Forms.ToolStripMenuItem()
+        Me.IgnoreZeroChk = New System.Windows.Forms.CheckBox()
+        Me.IgnoreSysChk = New System.Windows.Forms.CheckBox()
+        Me.IgnoreHLChk = New System.Windows.Forms.CheckBox()
+        Me.CountHLChk = New System.Windows.Forms.CheckBox()
+        Me.IgnoreMountChk = New System.Windows.Forms.CheckBox()
+        Me.SimilarFileNameChk = New System.Windows.Forms.CheckBox()
+        Me.SimilarFileName_Im = New System.Windows.Forms.CheckBox()
+        Me.SimilarFileName_Aud = New System.Windows.Forms.CheckBox()
+        Me.SimilarArtistMP3 = New System.Windows.Forms.CheckBox()
+        Me.SimilarTitleMP3 = New System.Windows.Forms.CheckBox()
+        Me.SimilarAlbumMP3 = New System.Windows.Forms.CheckBox()
+        Me.SameName = New System.Windows.Forms.CheckBox()
+        Me.SameName_Im = New System.Windows.Forms.CheckBox()
+        Me.SameName_Aud = New System.Windows.Forms.CheckBox()
+        Me.SameArtistMP3 = New System.Windows.Forms.CheckBox()
+        Me.SameTitleMP3 = New System.Windows.Forms.CheckBox()
+        Me.SameAlbumMP3 = New System.Windows.Forms.CheckBox()
+        Me.MainMenu1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.menuFileMenu, Me.menuOptionsMenu, Me.menuHelp})
+        Me.menuFileMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mImport, Me.mExport, Me.mExportMarked, Me.div0, Me.mExit})
+        Me.menuOptionsMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mWinSys, Me.mProgfiles, Me.mExeDll, Me.div1, Me.mSelLang})
+        Me.menuHelp.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mInstruct, Me.mVisitWeb, Me.mUpdates, Me.div3, Me.mAbout})
+        Me.mWinSys.CheckOnClick = True
+        Me.mProgfiles.CheckOnClick = True
+        Me.mExeDll.CheckOnClick = True
+        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.IgnoreZeroChk, Me.IgnoreSysChk, Me.IgnoreHLChk, Me.CountHLChk, Me.IgnoreMountChk, Me.SimilarFileNameChk, Me.SimilarFileName_Im, Me.SimilarFileName_Aud, Me.SimilarArtistMP3, Me.SimilarTitleMP3, Me.SimilarAlbumMP3, Me.SameName, Me.SameName_Im, Me.SameName_Aud, Me.SameArtistMP3, Me.SameTitleMP3, Me.SameAlbumMP3, Me.MainMenu1})
+        Me.MainMenuStrip = Me.MainMenu1
+    End Sub
 End Class

@@ -4,9 +4,9 @@ Partial Public NotInheritable Class DateColumnComparer
     ''' A list column sorted by date. Every compared cell must parse with CDate, or the sort throws.
     ''' </summary>
     Private col As Integer
-    Private Direction As SortDirection
+    Private Direction As SortOrder
 
-    Public Sub New(ByVal column As Integer, ByVal Direct As SortDirection)
+    Public Sub New(ByVal column As Integer, ByVal Direct As SortOrder)
         col = column
         Direction = Direct
     End Sub
@@ -25,7 +25,7 @@ Partial Public NotInheritable Class DateColumnComparer
                                      CDate(listviewY.SubItems(col).Text))
         End If
 
-        If Direction = SortDirection.Descending Then
+        If Direction = SortOrder.Descending Then
             returnVal *= -1
         End If
 

@@ -91,4 +91,15 @@ Module FileHasher
 			Return lstrModule_Strings.cstrHashError
 		End Try
 	End Function
+	''' <summary>
+	''' This version's string module. Only the format of a hash byte is known (two hex digits); the
+	''' texts are not in this repository, so they are placeholders made from their names.
+	''' </summary>
+	Private NotInheritable Class lstrModule_Strings
+		Friend Const cstrByteXStr As String = "{0:x2}"
+		Friend Const cstrHashError As String = "cstrHashError"
+		Friend Const cstrgsGetSHA1_Fail As String = "cstrgsGetSHA1_Fail"
+		Friend Const cstrgsGetSHA256_Fail As String = "cstrgsGetSHA256_Fail"
+		Friend Const cstrgsGetMD5_Fail As String = "cstrgsGetMD5_Fail"
+	End Class
 End Module

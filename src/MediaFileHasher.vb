@@ -11,6 +11,12 @@ Friend Module MediaFileHasher
     Private ReadOnly MD5_BYTES_TO_MEASURE As Integer = 384000
 
     ''' <summary>
+    ''' Returned instead of a hash when the file cannot be decoded. Its text is not in this
+    ''' repository, so it is a placeholder made from its name.
+    ''' </summary>
+    Private Const NO_TITLE_ERRONEOUS_TAGS As String = "NO_TITLE_ERRONEOUS_TAGS"
+
+    ''' <summary>
     ''' Calculates the MD5 of the given file.
     ''' </summary>
     ''' <param name="FilePath">Absolute path of the file.</param>
@@ -58,7 +64,7 @@ Friend Module MediaFileHasher
         ' An MD5 hash is 16 bytes, so the Byte loop index 0 to 15 fits.
         Dim loopTo As Byte = CByte(data.Length - 1)
         For i As Byte = 0 To loopTo
-            sb &= String.Format((New Formatting.ParseToHex()).Value, data(i))
+            sb &= String.Format("{0:x2}", data(i))
         Next
         Return sb
     End Function

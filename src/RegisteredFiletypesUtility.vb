@@ -1,5 +1,13 @@
 Friend Class RegisteredFiletypesUtility
 
+    Private Const NO_MATCH As Integer = -1
+    Private Const DOT As Char = "."c
+
+    ''' <summary>
+    ''' The file-type patterns the scan is limited to, such as "*.mp3".
+    ''' </summary>
+    Public Shared LimitScanToFileType As New List(Of String)
+
 #Region "Methods"
 
     Public Shared Function Extension(ByVal HasDot As Boolean) As String

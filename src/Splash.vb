@@ -8,7 +8,7 @@ Public NotInheritable Class Splash
       ' Badge stays hidden in both editions.
       FreePic.Visible = False
       VersionLbl.Text = "Version       " & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Revision
-      If isFreeVersion = False Then
+      If AppSettings.LicenseLevel = 500 Then
         TypeLbl.Text = "PR"
       Else
         TypeLbl.Text = "FR"

@@ -15,14 +15,14 @@ Public Class UpgradeAd
 
     Private Sub UpgradeAd_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Replaces the designer captions with localized text on every load.
-        CloseBtn.Text = Lang.GetString(4, String.Empty, String.Empty, String.Empty)
-        PurchaseBtn.Text = Lang.GetString(388, String.Empty, String.Empty, String.Empty)
+        CloseBtn.Text = AppSettings.Translate(4, String.Empty, String.Empty)
+        PurchaseBtn.Text = AppSettings.Translate(388, String.Empty, String.Empty)
     End Sub
 
     Private Sub OpenPurchasePage()
         _OkClick = True
         Dim value As String = StringCipher.Decrypt(-1602266403)
-        WebHelper.OpenUrl(value)
+        AppUtils.OpenWithShell(value)
     End Sub
 
     Private Sub CloseBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseBtn.Click
@@ -38,12 +38,12 @@ Public Class UpgradeAd
 
     Private Sub Panel1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Panel1.Click
         Dim value As String = StringCipher.Decrypt(-1602238746)
-        WebHelper.OpenUrl(value)
+        AppUtils.OpenWithShell(value)
     End Sub
 
     Private Sub Label6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label6.Click
         Dim value As String = StringCipher.Decrypt(-1602266636)
-        WebHelper.OpenUrl(value)
+        AppUtils.OpenWithShell(value)
     End Sub
 
     ''' <summary>
@@ -51,22 +51,22 @@ Public Class UpgradeAd
     ''' </summary>
     Private Sub Label5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label5.Click
         Dim value As String = StringCipher.Decrypt(-1602266636)
-        WebHelper.OpenUrl(value)
+        AppUtils.OpenWithShell(value)
     End Sub
 
     Private Sub Label4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label4.Click
         Dim value As String = StringCipher.Decrypt(-1602267080)
-        WebHelper.OpenUrl(value)
+        AppUtils.OpenWithShell(value)
     End Sub
 
     Private Sub Label3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label3.Click
         Dim value As String = StringCipher.Decrypt(-1602266636)
-        WebHelper.OpenUrl(value)
+        AppUtils.OpenWithShell(value)
     End Sub
 
     Private Sub Label7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label7.Click
         Dim value As String = StringCipher.Decrypt(-1602267124)
-        WebHelper.OpenUrl(value)
+        AppUtils.OpenWithShell(value)
     End Sub
 
     Private Sub PurchaseBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PurchaseBtn.Click

@@ -314,7 +314,8 @@ Public Class Options
 
     Private Sub ClearCacheBtn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ClearCacheBtn.Click
         If MsgBox(Options1.Tips(354, String.Empty, String.Empty, String.Empty) & "?", MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
-            Funct1.ClearThumbnailCacheBuckets()
+            Database.RunCleanupScript()
+            Database.RunArchiveScript()
         End If
     End Sub
 
