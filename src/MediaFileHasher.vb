@@ -11,10 +11,9 @@ Friend Module MediaFileHasher
     Private ReadOnly MD5_BYTES_TO_MEASURE As Integer = 384000
 
     ''' <summary>
-    ''' Returned instead of a hash when the file cannot be decoded. Its text is not in this
-    ''' repository, so it is a placeholder made from its name.
+    ''' The failure marker the other hashes store, which the search leaves out of matching.
     ''' </summary>
-    Private Const NO_TITLE_ERRONEOUS_TAGS As String = "NO_TITLE_ERRONEOUS_TAGS"
+    Private ReadOnly NO_TITLE_ERRONEOUS_TAGS As String = StringDecoder.Decode(-151144330)
 
     ''' <summary>
     ''' Calculates the MD5 of the given file.
