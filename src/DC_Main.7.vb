@@ -536,7 +536,8 @@ Partial Public Class DC_Main
         End Get
     End Property
 
-    ' This version's texts have the numbers of AppSettings.Translate; the fourth argument is always empty.
+    ' This version's texts have the numbers of AppSettings.Translate; the fourth argument is always
+    ' empty.
     Private Function Modal_MsgHand(ByVal id As Integer, ByVal arg1 As String, ByVal arg2 As String, ByVal arg3 As String) As String
         Return AppSettings.Translate(id, arg1, arg2)
     End Function
