@@ -1,0 +1,121 @@
+Imports System.Windows.Forms
+
+''' <summary>
+''' F1 to F5: BackupForm's actions on the checked rows of the result list, on files written here.
+''' BackupForm runs in SilentMode (its pre-check queries are hidden SQL there otherwise), with
+''' replace on, delete-source off and skip-folders on, so each action runs on the UI thread.
+''' </summary>
+Public Class FileActionTests
+
+    Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+
+    ''' <summary>
+    ''' Lists the files of dir as result rows (name, group, checked) in the main window, a row per
+    ''' file; the files named in write get their name as content. Returns a fresh, shown BackupForm.
+    ''' </summary>
+    Private Function Prepare(write As String(), ParamArray rows As (Name As String, Group As Integer, Marked As Boolean)()) As BackupForm
+        Directory.CreateDirectory(dir)
+        For Each name In write
+            File.WriteAllText(dir & name, name)
+        Next
+        Dim main = Driver.OpenMain()
+        Dim source As New FileListSource(main.GetVirtualListViewSlot1, False, False, False, False, False)
+        main.GetVirtualListViewSlot1.VirtualListDataSource = source
+        source.Table = New DataTable
+        For Each type In {GetType(Boolean), GetType(Boolean), GetType(Integer), GetType(String), GetType(String), GetType(Integer), GetType(Decimal), GetType(Date), GetType(Date), GetType(Integer)}
+            source.Table.Columns.Add("c" & source.Table.Columns.Count, type)
+        Next
+        ' The columns MediaEntry reads by name: protected, seed, then hard links and three custom ones.
+        source.Table.Columns.Add(StringDecoder.Decode(-151139893), GetType(Boolean))
+        source.Table.Columns.Add(StringDecoder.Decode(-151139879), GetType(Boolean))
+        For Each key In {-151143024, -151140258, -151140310, -151140314}
+            source.Table.Columns.Add(StringDecoder.Decode(key))
+        Next
+        For Each row In rows
+            source.Table.Rows.Add(False, row.Marked, 0, row.Name, dir, row.Group, 0D, Date.Now, Date.Now, -1, False, False)
+        Next
+        source.RowCount = rows.Length
+        source.IsFullyLoaded = True
+        main.SecondaryCount = rows.Count(Function(r) r.Marked)
+        Database.ConnectionString = New Data.SQLite.SQLiteConnectionStringBuilder With {.DataSource = dir & "results.db"}.ConnectionString
+        AppSettings.ReplaceFiles = True
+        AppSettings.DeleteSource = False
+        AppSettings.SkipFolders = True
+        AppSettings.ConfirmOption = False
+        AppContext.Current.BackupForm = Nothing
+        Dim dialog = AppContext.Current.BackupForm
+        dialog.SilentMode = True
+        dialog.Show()
+        Return dialog
+    End Function
+
+    ' F1: the marked file is deleted, the unmarked one of its group stays.
+    <Fact>
+    Public Sub Delete_RemovesMarkedFilesOnly()
+        Dim dialog = Prepare({"a.txt", "b.txt"}, ("a.txt", 1, True), ("b.txt", 1, False))
+        Driver.Run(Sub() dialog.StartButton.PerformClick())
+        dialog.Close()
+        Assert.False(File.Exists(dir & "a.txt"))
+        Assert.True(File.Exists(dir & "b.txt"))
+    End Sub
+
+    ' F2: the marked file moves into the target folder; a marked file no longer on disk is
+    ' passed over, not counted as an error.
+    <Fact>
+    Public Sub Move_MovesMarkedFiles_PassesOverMissingOne()
+        Dim dialog = Prepare({"a.txt", "b.txt"}, ("a.txt", 1, True), ("b.txt", 1, False), ("gone.txt", 2, True))
+        dialog.PathTextBox.Text = dir & "moved"
+        Directory.CreateDirectory(dialog.PathTextBox.Text)
+        Driver.Run(Sub() dialog.ArchiveButton.PerformClick(), 1)
+        dialog.Close()
+        Assert.False(File.Exists(dir & "a.txt"))
+        Assert.Equal("a.txt", File.ReadAllText(Path.Combine(dir & "moved", "a.txt")))
+        Assert.False(File.Exists(Path.Combine(dir & "moved", "b.txt")))
+        Assert.Equal(0, FileActions.ErrorCount)
+    End Sub
+
+    ' F3: the marked files are copied; one whose name is taken in the target is left as it is.
+    <Fact>
+    Public Sub Copy_CopiesMarkedFiles_SkipsTakenName()
+        Dim dialog = Prepare({"a.txt", "c.txt"}, ("a.txt", 1, True), ("c.txt", 2, True))
+        dialog.PathTextBox.Text = dir & "copies"
+        Directory.CreateDirectory(dialog.PathTextBox.Text)
+        File.WriteAllText(Path.Combine(dir & "copies", "c.txt"), "taken")
+        Driver.Run(Sub() dialog.CopyButton.PerformClick(), 1)
+        dialog.Close()
+        Assert.Equal("a.txt", File.ReadAllText(Path.Combine(dir & "copies", "a.txt")))
+        Assert.True(File.Exists(dir & "a.txt"))
+        Assert.Equal("taken", File.ReadAllText(Path.Combine(dir & "copies", "c.txt")))
+    End Sub
+
+    ' F5: a name with a character no file name may hold is refused; then the marked file takes
+    ' the new name before and the suffix after its own name.
+    <Fact>
+    Public Sub Rename_RefusesInvalidName_ThenRenamesMarkedFile()
+        Dim dialog = Prepare({"a.txt", "b.txt"}, ("a.txt", 1, True), ("b.txt", 1, False))
+        dialog.NameTextBox.Text = "new/"
+        Driver.Run(Sub() dialog.BackupNewButton.PerformClick(), 1)
+        Assert.True(File.Exists(dir & "a.txt"))
+        dialog.NameTextBox.Text = "new_"
+        dialog.SuffixTextBox.Text = "_x"
+        Driver.Run(Sub() dialog.BackupNewButton.PerformClick(), 1)
+        dialog.Close()
+        Assert.Equal("a.txt", File.ReadAllText(dir & "new_a_x.txt"))
+        Assert.False(File.Exists(dir & "a.txt"))
+        Assert.True(File.Exists(dir & "b.txt"))
+    End Sub
+
+    ' F4: the merge button is hidden in SilentMode, so merge runs through FileActions.MergeMarked:
+    ' a marked file takes the content of its group's unmarked file; a group with no unmarked file
+    ' is left as it is.
+    <Fact>
+    Public Sub Merge_MarkedFileTakesContentOfUnmarkedOne()
+        Prepare({"a.txt", "b.txt", "c.txt"}, ("a.txt", 1, True), ("b.txt", 1, False), ("c.txt", 2, True)).Close()
+        Dim current, skipped As Integer
+        Assert.Equal(1, FileActions.MergeMarked(current, skipped, False))
+        Assert.Equal("b.txt", File.ReadAllText(dir & "a.txt"))
+        Assert.Equal("c.txt", File.ReadAllText(dir & "c.txt"))
+        Assert.Equal(1, skipped)
+    End Sub
+
+End Class
