@@ -727,11 +727,11 @@ Partial Public NotInheritable Class MainForm
 #Region "Form Actions"
 
     ''' <summary>
-    ''' Closing goes ahead only when AutoRefresh is set. Otherwise every close request is cancelled,
-    ''' including the Close() calls after a scan and from the menu.
+    ''' Closing goes ahead when AutoRefresh is set or the program is shutting down (a failed start or
+    ''' a refused licence, before the result list is set up). Otherwise the close is cancelled.
     ''' </summary>
     Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.FormClosing
-        If AutoRefresh Then
+        If AutoRefresh Or AppSettings.ShuttingDown Then
             Termination()
         Else
             e.Cancel = True

@@ -33,13 +33,15 @@ Friend Module Driver
     End Function
 
     ''' <summary>
-    ''' The main window, shown, as the file actions find it among the open forms. Its start-up
-    ''' (InitializeForm, on Load) is left out: it ends the process where the hidden table SQL fails.
+    ''' The main window, shown, as the file actions find it among the open forms. The tests begin
+    ''' behind its start: InitializeForm (on Load) ends the process where the hidden table SQL
+    ''' fails, and OnFormShown closes the window while no licence is held.
     ''' </summary>
     Friend Function OpenMain() As MainForm
         Dim main = AppContext.Forms.MainForm
         If Not main.Visible Then
             GetType(Form).GetEvent("Load").RemoveEventHandler(main, [Delegate].CreateDelegate(GetType(EventHandler), main, "InitializeForm"))
+            GetType(Form).GetEvent("Shown").RemoveEventHandler(main, [Delegate].CreateDelegate(GetType(EventHandler), main, "OnFormShown"))
             Run(Sub() main.Show())
         End If
         Return main
@@ -65,12 +67,17 @@ Public Class StartTests
     End Sub
 
     ' K3: the licence library refuses, the activation dialog is closed, LicenseLevel stays 0, so
-    ' ShowLicenseDialog marks the program as shutting down and asks the main window to close.
+    ' ShowLicenseDialog marks the program as shutting down and closes the main window.
     <Fact>
     Public Sub ShowLicenseDialog_Refused_ShutsDown()
         Dim main = AppContext.Forms.MainForm
-        Dim closeRequested = False
-        Dim onClosing As FormClosingEventHandler = Sub(s, e) closeRequested = True
+        Dim closeRequested = False, closeCancelled = True
+        ' The program's own closing handlers run first; the test then keeps the shared window.
+        Dim onClosing As FormClosingEventHandler = Sub(s, e)
+                                                       closeRequested = True
+                                                       closeCancelled = e.Cancel
+                                                       e.Cancel = True
+                                                   End Sub
         AddHandler main.FormClosing, onClosing
         AppSettings.LicenseLevel = 0
         AppSettings.ShuttingDown = False
@@ -80,6 +87,8 @@ Public Class StartTests
         Assert.Equal(0, AppSettings.LicenseLevel)
         Assert.True(AppSettings.ShuttingDown)
         Assert.True(closeRequested)
+        Assert.False(closeCancelled)
+        AppSettings.ShuttingDown = False
     End Sub
 
     ' K3: a key typed into the activation dialog is refused: the evaluation level drops to 0, a
