@@ -1,0 +1,87 @@
+Imports System.Windows.Forms
+
+Public Class ScanListTests
+
+    Private Shared Function NewFolder() As String
+        Dim p = Path.Combine(Path.GetTempPath(), "dc-scan-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(p)
+        Return p
+    End Function
+
+    ' B1: a found folder is added once, included and scanning its subfolders; given again with the
+    ' other flag it is toggled, with the same flag refused; a missing path is refused, an empty one
+    ' ignored.
+    <Fact>
+    Public Sub AddStartFolder_AddsTogglesAndRefuses()
+        Using f As New MainForm
+            Dim folder = NewFolder(), given = folder
+            Assert.Equal("", f.AddStartFolder(given, False))
+            Dim entry = f.GetObjectListView53.Objects.Cast(Of ScanEntry).Single()
+            Assert.True(entry.included And entry.scan_subs And Not entry.ignore)
+            Assert.Equal(given, entry.pathname)
+            Assert.NotEqual("", f.AddStartFolder((folder), False))
+            Assert.True(entry.included)
+            Assert.Equal("", f.AddStartFolder((folder), True))
+            Assert.False(entry.included)
+            Assert.NotEqual("", f.AddStartFolder(folder & "-missing", False))
+            Assert.Equal("", f.AddStartFolder("", False))
+            Assert.Single(f.GetObjectListView53.Objects.Cast(Of ScanEntry))
+        End Using
+    End Sub
+
+    ' B1: at 10,000 rows a new path is refused while a listed one can still be toggled. The rows are
+    ' padded directly, as adding 10,000 entries one by one rebuilds the list each time.
+    <Fact>
+    Public Sub AddStartFolder_CapAt10000()
+        Using f As New MainForm
+            Dim list = f.GetObjectListView53, listed = NewFolder()
+            Dim pad = Sub() list.Items.AddRange(Enumerable.Range(0, 10000 - list.Items.Count).Select(Function(i) New ListViewItem(CStr(i))).ToArray())
+            f.AddStartFolder((listed), False)
+            pad()
+            Assert.Equal("", f.AddStartFolder((listed), True))
+            Assert.False(list.Objects.Cast(Of ScanEntry).Single().included)
+            pad()
+            Assert.NotEqual("", f.AddStartFolder(NewFolder(), False))
+            Assert.Single(list.Objects.Cast(Of ScanEntry))
+        End Using
+    End Sub
+
+    ' B3: a listed folder inside an included folder that scans its subfolders is ignored, a sibling
+    ' with a longer name is not; the list menu's flags (exclude, include, subfolders, seed, protect)
+    ' change the selected entry and the ignore flags and seed state are worked out again.
+    <Fact>
+    Public Sub ScanFlags_FromMenuAndIgnoreRules()
+        Using f As New MainForm
+            Dim list = f.GetObjectListView53
+            For Each p In {"/a/b/", "/a/", "/ab/"}
+                f.AddStartFolderEntry(p, True, False, False, False, False, True, False, 0)
+            Next
+            Assert.Empty(Driver.Run(AddressOf f.RecalculateIgnoredFolders))
+            Dim e = list.Objects.Cast(Of ScanEntry).ToDictionary(Function(x) x.pathname)
+            Dim child = e("/a/b/"), parent = e("/a/")
+            Assert.True(child.ignore)
+            Assert.False(parent.ignore Or e("/ab/").ignore)
+            Dim click = Sub(entry As ScanEntry, item As ToolStripMenuItem)
+                            For Each i As BrightIdeasSoftware.OLVListItem In list.Items
+                                i.Selected = i.RowObject Is entry
+                            Next
+                            Assert.Empty(Driver.Run(AddressOf item.PerformClick))
+                        End Sub
+            click(parent, f.ToolStripMenuItem13)
+            Assert.False(parent.included Or child.ignore)
+            click(parent, f.ToolStripMenuItem12)
+            Assert.True(parent.included And child.ignore)
+            click(parent, f.ToolStripMenuItem35)
+            Assert.False(parent.scan_subs Or child.ignore)
+            click(child, f.GetToolStripMenuItem64)
+            Assert.True(child.IsSeed And f.HasSeedPaths)
+            click(parent, f.ToolStripMenuItem34)
+            Assert.True(child.ignore)
+            Assert.False(f.HasSeedPaths)
+            click(child, f.GetToolStripMenuItem65)
+            Assert.True(child.protect)
+            Assert.False(parent.protect)
+        End Using
+    End Sub
+
+End Class

@@ -1,0 +1,116 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+
+Public Class SettingsTests
+
+    Private Shared Function Temp() As String
+        Dim p = Path.Combine(Path.GetTempPath(), "dc-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(p)
+        Return p
+    End Function
+
+    ' K1: one language per file, named by its culture; the language form falls back to English
+    ' (United Kingdom) and takes its captions from the file, and follows a new choice; Translate
+    ' fills %1 and %2 and shows the id where the language lacks a text; no files, no languages.
+    <Fact>
+    Public Sub Languages_ListedAndTranslated()
+        Dim folder = GetType(AppSettings).GetField("LanguageFolder", BindingFlags.NonPublic Or BindingFlags.Static)
+        Dim saved = folder.GetValue(Nothing), dir = Temp()
+        File.WriteAllLines(Path.Combine(dir, "en-GB.lng"), {"LangTip0=Choose", "LangTip1=Open", "71=%1 of %2"})
+        File.WriteAllLines(Path.Combine(dir, "de-DE.lng"), {"LangTip0=Wählen", "LangTip1=Öffnen", "71=%1 von %2"})
+        Try
+            folder.SetValue(Nothing, dir)
+            AppSettings.LoadLanguages()
+            Assert.Equal({"de-DE", "en-GB"}, AppSettings.LangAbbreviation)
+            Assert.Equal({"German (Germany)", "English (United Kingdom)"}, AppSettings.Languages)
+            AppSettings.LanguageName = ""
+            Using d As New SelectionDialog
+                Assert.Empty(Driver.Run(AddressOf d.Show))
+                Assert.Equal("en-GB", AppSettings.StoredPath)
+                Assert.Equal("Open", d.OpenButton.Text)
+                Assert.Equal("1 of 2", AppSettings.Translate(71, "1", "2"))
+                Assert.Empty(Driver.Run(Sub() d.ItemComboBox.SelectedIndex = 0))
+                Assert.Equal({"de-DE", "Öffnen", "Wählen"}, {AppSettings.StoredPath, d.OpenButton.Text, d.PromptLabel.Text})
+                Assert.Equal("1 von 2", AppSettings.Translate(71, "1", "2"))
+            End Using
+            Assert.Equal("[72] a", AppSettings.Translate(72, "a", ""))
+            AppSettings.Translate("xx")
+            Assert.Equal("[71] 1 2", AppSettings.Translate(71, "1", "2"))
+            folder.SetValue(Nothing, Path.Combine(dir, "none"))
+            AppSettings.LoadLanguages()
+            Assert.Equal({""}, AppSettings.Languages)
+        Finally
+            folder.SetValue(Nothing, saved)
+        End Try
+    End Sub
+
+    ' K4: the fetched version is compared as a version with the program's own: a newer one asks to
+    ' update, an equal or older one says so only when not silent, an unreadable one reports an error
+    ' even when silent, and none fetched shows nothing.
+    <Fact>
+    Public Sub CheckForUpdate_ComparesVersions()
+        Dim latest = GetType(UpdateChecker).GetField("latestVersion", BindingFlags.NonPublic Or BindingFlags.Static)
+        Dim own = AppInfo.VersionText, main = AppContext.Forms.MainForm, title = main.Tag
+        Dim check = Function(fetched As String, silent As Boolean)
+                        latest.SetValue(Nothing, fetched)
+                        Return Driver.Run(Sub() UpdateChecker.CheckForUpdate(silent)).Select(Function(f) f.Text & "|" & f.Controls.OfType(Of Button).Count())
+                    End Function
+        Try
+            AppInfo.VersionText = "4.2.0"
+            main.Tag = "DC"
+            Assert.Equal({"DC|2"}, check("4.10", True))
+            Assert.Empty(check("4.2.0", True))
+            Assert.Equal({"DC|1"}, check("4.1.9", False))
+            Assert.Empty(check("", False))
+            Assert.Single(check("4.x", True))
+        Finally
+            AppInfo.VersionText = own
+            main.Tag = title
+        End Try
+    End Sub
+
+    ' I5: adding through the preset editor grows the three preset lists together, or overwrites the
+    ' entry with the same name (any case) or the same category and custom pair; removing takes the
+    ' same place out of each; the calling form's fields preselect their entry.
+    <Fact>
+    Public Sub PresetEditor_KeepsListsInStep()
+        AppSettings.TypeDescription = Nothing : AppSettings.TypeCategory = Nothing : AppSettings.TypeCustom = Nothing
+        Dim lists = Function() String.Join("|", {AppSettings.TypeDescription, AppSettings.TypeCategory, AppSettings.TypeCustom}.Select(Function(a) String.Join(",", a)))
+        Using e As New EntryEditor
+            e.Show()
+            e.RefreshList(False)
+            Dim add = Sub(title As String, first As String, second As String)
+                          e.TitleBox.Text = title : e.FirstFieldBox.Text = first : e.SecondFieldBox.Text = second
+                          Assert.Empty(Driver.Run(AddressOf e.AddButton.PerformClick))
+                      End Sub
+            add("Pics", "img", "")
+            add("Docs", "doc", "pdf")
+            Assert.Equal("Pics,Docs|img,doc|,pdf", lists())
+            add("PICS", "jpg", "raw")
+            add("Papers", "doc", "pdf")
+            Assert.Equal("PICS,Papers|jpg,doc|raw,pdf", lists())
+            Assert.Equal(2, e.EntryList.Items.Count)
+            For Each i As ListViewItem In e.EntryList.Items
+                i.Selected = i.Text = "PICS"
+            Next
+            Assert.Empty(Driver.Run(AddressOf e.RemoveButton.PerformClick))
+            Assert.Equal("Papers|doc|pdf", lists())
+            e.FirstSource = New ComboBox With {.Text = "doc"}
+            e.SecondSource = New ComboBox With {.Text = "pdf"}
+            e.RefreshList(True)
+            Assert.Equal(0, e.SelectedRow)
+        End Using
+    End Sub
+
+    ' H5: a profile file that cannot be read is reported, and the scan list stays as it was.
+    <Fact>
+    Public Sub ImportProfile_UnreadableFileReported()
+        Dim list = AppContext.Forms.MainForm.GetObjectListView53
+        list.ClearObjects()
+        AppContext.Forms.MainForm.AddStartFolderEntry("/a/", True, False, False, False, False, True, False, 0)
+        Assert.Single(Driver.Run(Sub() ProfileStore.ImportProfileFile(Path.Combine(Temp(), "missing.xml"))))
+        Assert.Equal("/a/", list.Objects.Cast(Of ScanEntry).Single().pathname)
+        list.ClearObjects()
+    End Sub
+
+End Class
