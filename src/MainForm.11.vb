@@ -268,7 +268,7 @@ Partial Public NotInheritable Class MainForm
     Private Sub ToggleFilterFromMenu(sender As Object, e As EventArgs) Handles GetMenuItemSlot3.Click
         Try
             ' A missing focused item throws here, and the error is shown by the catch.
-            Dim gname = "gname" & AppUtils.GetExtension(GetVirtualListViewSlot1.FocusedItem.Text)
+            Dim gname = AppUtils.GetExtension(GetVirtualListViewSlot1.FocusedItem.Text)
             If gname <> String.Empty Then
                 Dim vlist1 = CType(GetVirtualListViewSlot1.VirtualListDataSource, FileListSource)
                 ' Choosing the active extension again clears it. Tag and keyword filters are
