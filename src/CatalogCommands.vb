@@ -307,7 +307,7 @@ Module CatalogCommands
 
                 For Each c As MediaEntry In MainForm.GetVirtualListViewSlot1.SelectedObjects
                     Dim folder As String = c.folder_name
-                    info = MainForm.AddStartFolder(folder, True)
+                    info = MainForm.GetFolderInfo(folder, True)
                     ' Entries with empty info are skipped. Two selected files in the same folder
                     ' add the same info twice.
                     If info <> String.Empty Then

@@ -71,6 +71,16 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     ''' <summary>
+    ''' The folder with the size of its files (and of its subfolders' when asked), for the names
+    ''' box of the selected entries; empty when the folder is gone.
+    ''' </summary>
+    Public Function GetFolderInfo(ByVal folder As String, ByVal withSubfolders As Boolean) As String
+        If Not IO.Directory.Exists(folder) Then Return String.Empty
+        Dim files = New IO.DirectoryInfo(folder).GetFiles("*", If(withSubfolders, IO.SearchOption.AllDirectories, IO.SearchOption.TopDirectoryOnly))
+        Return folder & " " & AppSettings.FormatSize(files.Sum(Function(f) f.Length))
+    End Function
+
+    ''' <summary>
     ''' A close that goes ahead marks the program as shutting down.
     ''' </summary>
     Private Sub Termination()
