@@ -129,11 +129,22 @@ Partial Class MainForm
     End Class
 
     Private Sub InitializeComponent()
-        GetVirtualListViewSlot1 = objectListView : GetObjectListView53 = secondListView
-        GetTreeListViewSlot1 = treeView : FileTreeView = treeView : GetTreeListView52 = secondTreeView
-        GetMainLayout = MainLayout : GetFooterLayout = FooterLayout : FirstPaneButton = Panel_Mode
-        GetSubtitleLabel = SubtitleLabel : GetSizeLabel = sizeLabel : pbScanStatus = Button_ModeMultiManage
-        ActionCombo = ActionComboBox : HintToolTip = toolTip : BasicProgressBar = ProgressBar : GetBrowseListView = GetFolderListView : ColumnsListView = GetFolderListView
+        GetVirtualListViewSlot1 = objectListView
+        GetObjectListView53 = secondListView
+        GetTreeListViewSlot1 = treeView
+        FileTreeView = treeView
+        GetTreeListView52 = secondTreeView
+        GetMainLayout = MainLayout
+        GetFooterLayout = FooterLayout
+        FirstPaneButton = Panel_Mode
+        GetSubtitleLabel = SubtitleLabel
+        GetSizeLabel = sizeLabel
+        pbScanStatus = Button_ModeMultiManage
+        ActionCombo = ActionComboBox
+        HintToolTip = toolTip
+        BasicProgressBar = ProgressBar
+        GetBrowseListView = GetFolderListView
+        ColumnsListView = GetFolderListView
 
         ' Menu bar, tool bar and status bar
         mainMenu.Items.AddRange({fileMenu2, ViewMenuItem2, toolsMenu, helpMenu2})
@@ -154,35 +165,107 @@ Partial Class MainForm
         searchContextMenu.Items.AddRange({ToolStripMenuItem12, ToolStripMenuItem13, ReportMenuItem, ToolStripMenuItem19, GetToolStripMenuItem65, ToolStripMenuItem21, GetToolStripMenuItem64, ToolStripMenuItem23, ToolStripMenuItem34, ToolStripMenuItem35, OpenMenuItem2, SaveMenuItem2, searchMenuSeparator, ImportMenuItem, ExportPdfMenuItem, ToolStripMenuItem32, searchMenuSeparator2, ClearMenuItem, ReportMenuItem2, RebuildMenuItem, searchMenuSeparator3, searchMenuItem1, searchMenuItem2, searchMenuItem3, searchMenuItem4, searchMenuItem5, MenuEntry24, MenuEntry25, MenuEntry26, MenuEntry27, MenuEntry28})
         treeContextMenu.Items.AddRange({MenuEntry56, MenuEntry57, treeMenuExpandItem, treeMenuCollapseItem, treeMenuSeparator1, mnuOpenFileScanner, treeMenuSelectItem, treeMenuSeparator2, mnuOpenFileLocation, treeMenuOpenItem, treeMenuPropertiesItem, treeMenuSeparator3, mnuIgnoreFile, mnuUnignoreFile, mnuIgnoreFolder, mnuUnignoreFolder, treeMenuSeparator4, mnuShowGroups, treeMenuPasteItem, treeMenuDeleteItem, treeMenuRenameItem, treeMenuSeparator5, treeMenuRefreshItem, treeMenuCopyItem, treeMenuSeparator6, MenuEntry58, MenuEntry59, MenuEntry60})
         ContextMenu.Items.AddRange({ContextCopyMenuItem, ContextPasteMenuItem, objectMenuItem8, objectMenuItem9, ContextSeparator2, ContextRenameMenuItem, ContextClipboardMenuItem, MenuEntry55, GetMenuItemSlot14, ContextAddFolderMenuItem, ContextPreviewMenuItem, ContextRemoveMenuItem, ContextDeleteMenuItem, ContextCaptionItem, GridMenuItem6, GetMenuItemSlot16, objectMenuItem5, objectMenuItem6, objectMenuItem7, MenuEntry47, MenuEntry48, MenuEntry49, MenuEntry50, MenuEntry51, MenuEntry52, MenuEntry53})
-        objectListView.ContextMenuStrip = listContextMenu : secondListView.ContextMenuStrip = searchContextMenu
-        secondTreeView.ContextMenuStrip = treeContextMenu : treeView.ContextMenuStrip = ContextMenu
+        objectListView.ContextMenuStrip = listContextMenu
+        secondListView.ContextMenuStrip = searchContextMenu
+        secondTreeView.ContextMenuStrip = treeContextMenu
+        treeView.ContextMenuStrip = ContextMenu
         For Each item As ToolStripMenuItem In {AboutMenuItem, AssistantToolStripMenuItem, DirectoryChangerToolStripMenuItem, UndoMenuItem, LanguageMenuItem, PasteMenuItem2, AutoSelectMenuItem, GroupsmediaToolStripMenuItem, ZoomMenuItem, mnuShowGroups, MarkOptionsMenu.IncludeChildrenItem, MarkOptionsMenu.SkipExistingItem, MarkOptionsMenu.MarkSelectionItem}
             item.CheckOnClick = True
         Next
 
         ' Captions of the items no Translate call names
-        fileMenu2.Text = "File" : toolsMenu.Text = "Tools" : helpMenu2.Text = "Help" : MarkOptionsMenu.Text = "Marking options"
-        fileOpenItem.Text = "Import profile..." : fileSaveItem.Text = "Export profile..." : fileSettingsItem.Text = "Preview settings..."
-        fileCloseItem.Text = "New" : ExitMenuItem2.Text = "Exit" : ExportMenuItem3.Text = "Export report..." : ExportMenuItem5.Text = "Export folder list..."
-        toolsScanItem.Text = "Scan a folder..." : searchMenuItem.Text = "Column filter..." : toolsImportItem.Text = "Import..." : toolsExportItem.Text = "Export..."
-        toolsRefreshItem.Text = "Refresh" : toolsOptionsItem.Text = "Options panel" : optionMenuItem.Text = "Language..." : optionMenuItem2.Text = "Backup..."
-        optionMenuItem3.Text = "Presets..." : optionMenuItem4.Text = "List view" : optionMenuItem5.Text = "Flat" : optionMenuItem6.Text = "Groups" : optionMenuItem7.Text = "Expanded groups"
-        detailMenuItem.Text = "Progress..." : toolMenuItem.Text = "Selection assistant..." : treeMenuItemA.Text = "Tree..." : treeMenuItemB.Text = "Other..."
-        MarkOptionsMenu.IncludeChildrenItem.Text = "Include children" : MarkOptionsMenu.SkipExistingItem.Text = "Skip existing" : MarkOptionsMenu.MarkSelectionItem.Text = "Mark selection"
-        menuItem1.Text = "Help" : menuItem2.Text = "Index" : menuItem3.Text = "Search" : menuItem4.Text = "Contents" : secondMenuItem1.Text = "Troubleshooting"
-        secondMenuItem2.Text = "FAQ" : secondMenuItem3.Text = "Glossary" : scanMenuItem.Text = "Shortcuts" : scanMenuItem2.Text = "About" : _menuItem15.Text = "Updates"
-        SortMenuItem11.Text = "Website" : SortMenuItem12.Text = "Link" : SortMenuItem3.Text = "Check for updates" : helpAboutItem.Text = "About..."
-        objectMenuItem.Text = "More" : objectMenuItem1.Text = "Lock list" : objectMenuItem2.Text = "Set flag" : objectMenuItem3.Text = "Delete from list" : objectMenuItem4.Text = "Show names"
-        objectMenuItem5.Text = "Lock and scan" : objectMenuItem6.Text = "Summary" : objectMenuItem7.Text = "Path" : objectMenuItem8.Text = "Expand all" : objectMenuItem9.Text = "Collapse all"
-        listMenuOpenItem.Text = "Profile lists" : listMenuItem1.Text = "Start folders: on" : listMenuItem2.Text = "Start folders: off" : listMenuItem3.Text = "Exclude files: on"
-        listMenuItem4.Text = "Exclude files: off" : listMenuItem5.Text = "Exclude words: on" : listMenuItem6.Text = "Exclude words: off" : listMenuItem7.Text = "File extensions: on"
-        listMenuItem8.Text = "File extensions: off" : listMenuItem9.Text = "Folder files: on" : listMenuItem10.Text = "Folder files: off"
-        treeMenuExpandItem.Text = "Expand all" : treeMenuCollapseItem.Text = "Collapse all" : treeMenuSelectItem.Text = "Add this folder only" : mnuOpenFileScanner.Text = "Add to scan list"
-        mnuOpenFileLocation.Text = "Open" : treeMenuPropertiesItem.Text = "Properties" : treeMenuRefreshItem.Text = "Refresh" : mnuShowGroups.Text = "Show groups"
-        listMenuCopyItem.Text = "Sort by name" : listMenuDeleteItem.Text = "Sort by size" : GroupedViewButton.Text = "Groups" : RebuildMenuItem.Text = "Rebuild"
-        CommandMediatoolstripbutton.Text = "All" : FolderMediatoolstripbutton.Text = "Folder" : MarksSizeDateTakenToolStripButton.Text = "Size and date" : CustomMediatoolstripbutton.Text = "Detail"
-        secondToolButton1.Text = "Results window" : toolStripButton1.Text = "Custom marking" : RunButton.Text = "New" : scanHelpButton.Text = "Help" : btnStart.Text = "Go"
-        OkButton.Text = "Remove" : button1.Text = "Properties" : button5.Text = "Import profile" : button6.Text = "Export profile" : button7.Text = "Language"
+        fileMenu2.Text = "File"
+        toolsMenu.Text = "Tools"
+        helpMenu2.Text = "Help"
+        MarkOptionsMenu.Text = "Marking options"
+        fileOpenItem.Text = "Import profile..."
+        fileSaveItem.Text = "Export profile..."
+        fileSettingsItem.Text = "Preview settings..."
+        fileCloseItem.Text = "New"
+        ExitMenuItem2.Text = "Exit"
+        ExportMenuItem3.Text = "Export report..."
+        ExportMenuItem5.Text = "Export folder list..."
+        toolsScanItem.Text = "Scan a folder..."
+        searchMenuItem.Text = "Column filter..."
+        toolsImportItem.Text = "Import..."
+        toolsExportItem.Text = "Export..."
+        toolsRefreshItem.Text = "Refresh"
+        toolsOptionsItem.Text = "Options panel"
+        optionMenuItem.Text = "Language..."
+        optionMenuItem2.Text = "Backup..."
+        optionMenuItem3.Text = "Presets..."
+        optionMenuItem4.Text = "List view"
+        optionMenuItem5.Text = "Flat"
+        optionMenuItem6.Text = "Groups"
+        optionMenuItem7.Text = "Expanded groups"
+        detailMenuItem.Text = "Progress..."
+        toolMenuItem.Text = "Selection assistant..."
+        treeMenuItemA.Text = "Tree..."
+        treeMenuItemB.Text = "Other..."
+        MarkOptionsMenu.IncludeChildrenItem.Text = "Include children"
+        MarkOptionsMenu.SkipExistingItem.Text = "Skip existing"
+        MarkOptionsMenu.MarkSelectionItem.Text = "Mark selection"
+        menuItem1.Text = "Help"
+        menuItem2.Text = "Index"
+        menuItem3.Text = "Search"
+        menuItem4.Text = "Contents"
+        secondMenuItem1.Text = "Troubleshooting"
+        secondMenuItem2.Text = "FAQ"
+        secondMenuItem3.Text = "Glossary"
+        scanMenuItem.Text = "Shortcuts"
+        scanMenuItem2.Text = "About"
+        _menuItem15.Text = "Updates"
+        SortMenuItem11.Text = "Website"
+        SortMenuItem12.Text = "Link"
+        SortMenuItem3.Text = "Check for updates"
+        helpAboutItem.Text = "About..."
+        objectMenuItem.Text = "More"
+        objectMenuItem1.Text = "Lock list"
+        objectMenuItem2.Text = "Set flag"
+        objectMenuItem3.Text = "Delete from list"
+        objectMenuItem4.Text = "Show names"
+        objectMenuItem5.Text = "Lock and scan"
+        objectMenuItem6.Text = "Summary"
+        objectMenuItem7.Text = "Path"
+        objectMenuItem8.Text = "Expand all"
+        objectMenuItem9.Text = "Collapse all"
+        listMenuOpenItem.Text = "Profile lists"
+        listMenuItem1.Text = "Start folders: on"
+        listMenuItem2.Text = "Start folders: off"
+        listMenuItem3.Text = "Exclude files: on"
+        listMenuItem4.Text = "Exclude files: off"
+        listMenuItem5.Text = "Exclude words: on"
+        listMenuItem6.Text = "Exclude words: off"
+        listMenuItem7.Text = "File extensions: on"
+        listMenuItem8.Text = "File extensions: off"
+        listMenuItem9.Text = "Folder files: on"
+        listMenuItem10.Text = "Folder files: off"
+        treeMenuExpandItem.Text = "Expand all"
+        treeMenuCollapseItem.Text = "Collapse all"
+        treeMenuSelectItem.Text = "Add this folder only"
+        mnuOpenFileScanner.Text = "Add to scan list"
+        mnuOpenFileLocation.Text = "Open"
+        treeMenuPropertiesItem.Text = "Properties"
+        treeMenuRefreshItem.Text = "Refresh"
+        mnuShowGroups.Text = "Show groups"
+        listMenuCopyItem.Text = "Sort by name"
+        listMenuDeleteItem.Text = "Sort by size"
+        GroupedViewButton.Text = "Groups"
+        RebuildMenuItem.Text = "Rebuild"
+        CommandMediatoolstripbutton.Text = "All"
+        FolderMediatoolstripbutton.Text = "Folder"
+        MarksSizeDateTakenToolStripButton.Text = "Size and date"
+        CustomMediatoolstripbutton.Text = "Detail"
+        secondToolButton1.Text = "Results window"
+        toolStripButton1.Text = "Custom marking"
+        RunButton.Text = "New"
+        scanHelpButton.Text = "Help"
+        btnStart.Text = "Go"
+        OkButton.Text = "Remove"
+        button1.Text = "Properties"
+        button5.Text = "Import profile"
+        button6.Text = "Export profile"
+        button7.Text = "Language"
 
         ' Mode bar: one pane per mode, each with its picture and caption
         _controlsPanel.Controls.AddRange({Panel_Mode, MainLayout, GetToolbarLayout, PreviewLayout, FooterLayout, GetThumbnailLayout})
@@ -193,12 +276,16 @@ Partial Class MainForm
         FooterLayout.Controls.AddRange({GetPictureBoxSlot2, GetLabelSlot6, GetLabelSlot5})
         GetThumbnailLayout.Controls.AddRange({Button_ModeMultiManage, HintLabel3, GetTitleLabel})
         For Each pane As TableLayoutPanel In {Panel_Mode, MainLayout, GetToolbarLayout, PreviewLayout, FooterLayout, GetThumbnailLayout}
-            pane.Size = New Size(120, 108) : pane.ColumnCount = 1 : pane.BorderStyle = BorderStyle.FixedSingle
+            pane.Size = New Size(120, 108)
+            pane.ColumnCount = 1
+            pane.BorderStyle = BorderStyle.FixedSingle
         Next
         For Each picture As PictureBox In {Button_ModeStart, FooterPicture, Button_ModeFilesearchCards, PreviewBox, GetPictureBoxSlot2, Button_ModeMultiManage}
-            picture.Size = New Size(48, 48) : picture.SizeMode = PictureBoxSizeMode.Zoom
+            picture.Size = New Size(48, 48)
+            picture.SizeMode = PictureBoxSizeMode.Zoom
         Next
-        _controlsPanel.Dock = DockStyle.Top : _controlsPanel.AutoSize = True
+        _controlsPanel.Dock = DockStyle.Top
+        _controlsPanel.AutoSize = True
 
         ' Start page
         Panel_Menu_Finish.Controls.Add(GetFlowPanelSlot1)
@@ -212,7 +299,9 @@ Partial Class MainForm
         For Each flow As FlowLayoutPanel In {flowPanel10, flowPanel11, flowPanel12}
             flow.Dock = DockStyle.Fill
         Next
-        WelcomePanel.Size = New Size(420, 180) : NoticePanel.Size = New Size(420, 100) : TipsPanel.Size = New Size(420, 100)
+        WelcomePanel.Size = New Size(420, 180)
+        NoticePanel.Size = New Size(420, 100)
+        TipsPanel.Size = New Size(420, 100)
 
         ' Search criteria: three tabs and the button row
         MainPanel.Controls.AddRange({MainTabs, flowPanel7, ButtonPanel})
@@ -227,23 +316,31 @@ Partial Class MainForm
         flowPanel3.Controls.AddRange({ActionComboBox, GetApplyButton, ApplyButton, browseButton, ArchiveCheckBox, ExitMenuItem, RefreshMenuItem, OptionsMenuItem2, HelpMenuItem, FilterLabel, SortCombo, GroupCombo, Same_Type, SameReadOnly, ShowHiddenCheckBox, ReadOnlyCheckBox, EnableCheckBox, GetNumericUpDown41, Minutes, ModeCombo, ModeLabel, ModeRadioButton, OptionRadio1, LeftRadioButton, startDatePicker, endDatePicker})
         optionsPanel.Controls.Add(layoutTable3)
         layoutTable3.Controls.AddRange({limitLabel, limitNoneRadio, limitCustomRadio, limitNumeric, limitUnitLabel, ageLabel, recursiveCheck, hiddenCheck, systemCheck, optionCheck11, optionButton, optionNumeric1, optionNumeric2, optionNumeric3, optionNumeric4, optionNumeric5, optionNumeric6, optionNumeric7, optionNumeric8, optionNumeric9, optionNumeric10, optionLabel1, optionLabel2, optionLabel3, optionLabel4, optionLabel5, optionLabel6, optionLabel7, optionLabel8, optionLabel9, optionLabel10, optionLabel11, optionLabel12, optionLabel13, optionLabel14, optionPicture1, optionPicture2, optionPicture3, optionPicture4, optionPicture5, optionPicture6})
-        layoutTable3.ColumnCount = 6 : optionsPanel.Dock = DockStyle.Bottom : optionsPanel.AutoScroll = True
+        layoutTable3.ColumnCount = 6
+        optionsPanel.Dock = DockStyle.Bottom
+        optionsPanel.AutoScroll = True
         DeletedFilesPage.Controls.Add(flowPanel4)
         flowPanel4.Controls.AddRange({_layoutTable13, _layoutTable14, _layoutTable15, _panel4, _flowPanel21, layoutTable4, layoutTable5, layoutTable6, layoutTable7, layoutTable8, layoutTable9, flowPanel14, flowPanel15, flowPanel16, flowPanel17, flowPanel18, flowPanel19, flowPanel20, flowPanel9})
         ButtonPanel.Controls.AddRange({GetPrevButton, GetRefreshButton, scanStartButton, scanStopButton, scanPauseButton, scanResetButton, scanSettingsButton, scanHelpButton, databaseButton, sizeApplyButton, unitApplyButton, cancelButton})
         flowPanel7.Controls.AddRange({chkAutoFileSize, autoScanCheck, scanModeLabel, scanModeComboBox, scanInfoLabel, scanStatusLabel, AutoSaveCheck, ShowGridCheck, ReadOnlyCheck, StatusLabel2, _check7, _check8, _check9, _combo8, searchLabel, searchTextBox})
         For Each flow As FlowLayoutPanel In {flowPanel1, flowPanel2, flowPanel3, flowPanel4}
-            flow.Dock = DockStyle.Fill : flow.AutoScroll = True
+            flow.Dock = DockStyle.Fill
+            flow.AutoScroll = True
         Next
-        ButtonPanel.Dock = DockStyle.Bottom : ButtonPanel.AutoSize = True : flowPanel7.Dock = DockStyle.Bottom : flowPanel7.AutoSize = True
+        ButtonPanel.Dock = DockStyle.Bottom
+        ButtonPanel.AutoSize = True
+        flowPanel7.Dock = DockStyle.Bottom
+        flowPanel7.AutoSize = True
 
         ' Scan locations: folder browser beside the list of folders to scan
         Panel_Menu_Filesearch.Controls.AddRange({secondSplitContainer, flowPanel5})
         secondSplitContainer.Panel1.Controls.AddRange({secondTreeView, txtCustomKeep, GetPathTextBox})
         secondSplitContainer.Panel2.Controls.Add(secondListView)
         flowPanel5.Controls.AddRange({ActionButton9, ActionButton10, ActionButton11, OkButton, GetLoopCheck})
-        flowPanel5.Dock = DockStyle.Top : flowPanel5.AutoSize = True
-        txtCustomKeep.Dock = DockStyle.Top : GetPathTextBox.Dock = DockStyle.Top
+        flowPanel5.Dock = DockStyle.Top
+        flowPanel5.AutoSize = True
+        txtCustomKeep.Dock = DockStyle.Top
+        GetPathTextBox.Dock = DockStyle.Top
         secondListView.SmallImageList = TypeImagesSmall
 
         ' Results: menu and tool bars, filter row, side panels, player and the result list
@@ -259,23 +356,33 @@ Partial Class MainForm
         Control_Multi_Source.Controls.Add(objectFlowPanel)
         objectFlowPanel.Controls.AddRange({chk_view, GroupCheckBox})
         For Each panel As Panel In {SidePanel, flowPanel6, Control_Multi_Source, objectFlowPanel, pnlFindDupesFuncs}
-            panel.AutoSize = True : panel.AutoSizeMode = AutoSizeMode.GrowAndShrink
+            panel.AutoSize = True
+            panel.AutoSizeMode = AutoSizeMode.GrowAndShrink
         Next
-        SidePanel.Dock = DockStyle.Top : flowPanel6.Dock = DockStyle.Top
+        SidePanel.Dock = DockStyle.Top
+        flowPanel6.Dock = DockStyle.Top
         GetPlayerPanel.Controls.Add(GetButtonLayout)
         GetButtonLayout.Controls.AddRange({GetMainPicture, LogoPicture, GetZoomOutButton, GetRotateButton, GetZoomTrack, GetBackPicture, GetNameLabel, GetCaptionLabel, GetDateLabel, sizeLabel, GetAutoPlayCheck, GetShowSizeCheck, _trackBar, _frontPicture, _picture8, _button12, _button13, _button14, _button15, _button16, _button17})
-        GetButtonLayout.ColumnCount = 7 : GetButtonLayout.Dock = DockStyle.Fill
-        GetPlayerPanel.Dock = DockStyle.Bottom : GetPlayerPanel.Height = 150 : GetPlayerPanel.Visible = False
+        GetButtonLayout.ColumnCount = 7
+        GetButtonLayout.Dock = DockStyle.Fill
+        GetPlayerPanel.Dock = DockStyle.Bottom
+        GetPlayerPanel.Height = 150
+        GetPlayerPanel.Visible = False
         pnlSelect.Controls.Add(pnlAutoFill)
         pnlAutoFill.Controls.Add(GetFlowLayoutPanel9)
         GetFlowLayoutPanel9.Controls.AddRange({pnlAutoMark, pnlCustomMark, cmbSearchUsing, cmbSelectAction, cmbSelectConfirmAction, pnlSearchPathInclude, pnlRenameFind, pnlRenameReplace, pnlMusicAlbum, btnAedExit, btnAedHelp, GetFlowLayoutPanel26, GetTableLayoutPanel37, GetTableLayoutPanel40, GetTableLayoutPanel56, GetTableLayoutPanel58})
         pnlSearchPathInclude.Controls.Add(txtSearchPathInclude)
         pnlCustomMark.Controls.AddRange({pnlCustomMark.pnlCleanerInner, pnlCustomMark.btnStop})
-        pnlCustomMark.pnlCleanerInner.Dock = DockStyle.Fill : pnlCustomMark.btnStop.Dock = DockStyle.Bottom : pnlCustomMark.Visible = False
-        GetFlowLayoutPanel9.FlowDirection = FlowDirection.TopDown : GetFlowLayoutPanel9.AutoScroll = True
+        pnlCustomMark.pnlCleanerInner.Dock = DockStyle.Fill
+        pnlCustomMark.btnStop.Dock = DockStyle.Bottom
+        pnlCustomMark.Visible = False
+        GetFlowLayoutPanel9.FlowDirection = FlowDirection.TopDown
+        GetFlowLayoutPanel9.AutoScroll = True
         detailPanel.Controls.Add(layoutTable1)
         layoutTable1.Controls.AddRange({GetLabelSlot4, NameLabel, NameImageLabel, GetZoomLabel, GetFlowLayoutPanel33, GetLabelSlot1, GetLabelSlot3, objectLabel, objectLabel2, objectLabel3, objectPicture, objectPicture2, objectFlowPanel2, previewCaptionLabel, detailPicture1, detailPicture2, detailPicture3, detailPicture4, detailLabel1, detailLabel2, detailLabel3, detailLabel4, detailLabel5, detailRadio, detailCheck1, detailCheck2, detailCheck3, detailCheck4, FooterLabel2, VersionLabel, AuthorLabel, DateLabel2, PathLabel, PathLabel2, TextLabel19, UserLabel, HostLabel, CountLabel2})
-        layoutTable1.ColumnCount = 4 : layoutTable1.AutoSize = True : detailPanel.AutoSize = True
+        layoutTable1.ColumnCount = 4
+        layoutTable1.AutoSize = True
+        detailPanel.AutoSize = True
         For Each panel As Control In {Group_FolderSearch_Multi_Targets, objectListView, GetFlowLayoutPanel9, pnlAutoFill}
             panel.Dock = DockStyle.Fill
         Next
@@ -288,8 +395,12 @@ Partial Class MainForm
         flowPanel8.Controls.AddRange({pnlFindDupesFuncs, SubfoldersOption, ShowAllOption, GetIconPicture, GetFolderPathLabel, GetFolderSizeLabel})
         pnlFindDupesFuncs.Controls.Add(layoutTable2)
         layoutTable2.Controls.AddRange({button1, button2, button3, button4})
-        layoutTable2.ColumnCount = 4 : layoutTable2.AutoSize = True
-        GetFolderListView.View = View.Details : listView.Dock = DockStyle.Bottom : flowPanel8.Dock = DockStyle.Top : flowPanel8.AutoSize = True
+        layoutTable2.ColumnCount = 4
+        layoutTable2.AutoSize = True
+        GetFolderListView.View = View.Details
+        listView.Dock = DockStyle.Bottom
+        flowPanel8.Dock = DockStyle.Top
+        flowPanel8.AutoSize = True
 
         ' Window
         Controls.AddRange({Panel_Menu_Finish, MainPanel, Panel_Menu_Filesearch, Panel_Menu_Results, SecondPanel, SideMenuPanel, _controlsPanel, mainToolStrip, mainMenu, statusStrip})
@@ -300,7 +411,9 @@ Partial Class MainForm
             panel.Visible = False
         Next
         SideMenuPanel.Dock = DockStyle.Right
-        MainMenuStrip = mainMenu : KeyPreview = True : ClientSize = New Size(1100, 720)
+        MainMenuStrip = mainMenu
+        KeyPreview = True
+        ClientSize = New Size(1100, 720)
     End Sub
 
 End Class
