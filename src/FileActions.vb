@@ -4,11 +4,12 @@ Imports System.Text
 
 ''' <summary>
 ''' The actions of BackupForm on the files of the checked rows of the results list, with managed
-''' file calls only. Each returns the files it acted on. current counts marked files no longer on
-''' disk, deleted the files left as they were: their target name was taken, or for merge their
-''' group has no unmarked file. Failures add to ErrorCount and DetailLog; with LogResults on, each
-''' file acted on is written to DetailLog as well. silent and cancelled are only taken: the rows
-''' are those of the list either way, and nothing stops a run on the UI thread.
+''' file calls and, for merge, NativeFile.CreateHardLink. Each returns the files it acted on.
+''' current counts marked files no longer on disk, deleted the files left as they were: their
+''' target name was taken, or for merge their group has no unmarked file. Failures add to
+''' ErrorCount and DetailLog; with LogResults on, each file acted on is written to DetailLog as
+''' well. silent and cancelled are only taken: the rows are those of the list either way, and
+''' nothing stops a run on the UI thread.
 ''' </summary>
 Module FileActions
 
@@ -45,7 +46,9 @@ Module FileActions
     End Function
 
     ''' <summary>
-    ''' Each marked file takes the content of the first unmarked file of its group.
+    ''' Each marked file becomes a hard link to the first unmarked file of its group. The link is
+    ''' made under a temporary name (path.hld, as NativeFile.BreakHardLinks names its copy) and
+    ''' then replaces the marked file, so a link that can't be made leaves the marked file as it is.
     ''' </summary>
     Public Function MergeMarked(ByRef current As Integer, ByRef deleted As Integer, ByRef cancelled As Boolean) As Integer
         Return RunMarked(4, String.Empty, String.Empty, False, False, current, deleted, Nothing)
@@ -112,7 +115,9 @@ Module FileActions
                     If entry.isZip And action < 3 Then origin = ArchiveHelper.ExtractFileFromZip(entry.ZipIndex, source, String.Empty, action = 1)
                     Directory.CreateDirectory(Path.GetDirectoryName(destination))
                     If action = 4 Then
-                        File.Copy(destination, origin, True)
+                        If Not NativeFile.CreateHardLink(origin & ".hld", destination, IntPtr.Zero) Then Throw New Win32Exception()
+                        File.Delete(origin)
+                        File.Move(origin & ".hld", origin)
                     ElseIf action = 2 Then
                         File.Copy(origin, destination, True)
                     Else

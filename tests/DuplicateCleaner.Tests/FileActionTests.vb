@@ -106,15 +106,19 @@ Public Class FileActionTests
     End Sub
 
     ' F4: the merge button is hidden in SilentMode, so merge runs through FileActions.MergeMarked:
-    ' a marked file takes the content of its group's unmarked file; a group with no unmarked file
-    ' is left as it is.
+    ' a marked file is to become a hard link to its group's unmarked file, but CreateHardLink
+    ' (kernel32) is not there under Mono, so the marked file stays as it was, untouched before the
+    ' link, and the error is counted; a group with no unmarked file is skipped.
     <Fact>
-    Public Sub Merge_MarkedFileTakesContentOfUnmarkedOne()
+    Public Sub Merge_MarkedFileStaysWhenLinkFails_SkipsGroupWithoutKeptFile()
         Prepare({"a.txt", "b.txt", "c.txt"}, ("a.txt", 1, True), ("b.txt", 1, False), ("c.txt", 2, True)).Close()
+        FileActions.ErrorCount = 0
         Dim current, skipped As Integer
-        Assert.Equal(1, FileActions.MergeMarked(current, skipped, False))
-        Assert.Equal("b.txt", File.ReadAllText(dir & "a.txt"))
-        Assert.Equal("c.txt", File.ReadAllText(dir & "c.txt"))
+        Assert.Equal(0, FileActions.MergeMarked(current, skipped, False))
+        For Each name In {"a.txt", "b.txt", "c.txt"}
+            Assert.Equal(name, File.ReadAllText(dir & name))
+        Next
+        Assert.Equal(1, FileActions.ErrorCount)
         Assert.Equal(1, skipped)
     End Sub
 
