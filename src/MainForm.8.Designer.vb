@@ -52,12 +52,16 @@ Partial Class MainForm
     Friend WithEvents GetShowSizeCheck, GetSubOptionCheck, GroupCheckBox, Include_Name_Detect As New CheckBox
     Friend WithEvents OptionCheck12, OptionCheck13, OptionCheck14, OptionCheck15, OptionCheck16 As New CheckBox
     Friend WithEvents OptionCheck17, OptionCheck18, OptionCheck19, OptionCheck20, OptionCheck21 As New CheckBox
-    Friend WithEvents OptionCheck22, OptionCheck23, OptionCheck24, ReadOnlyCheckBox, SearchTitle As New CheckBox
+    Friend WithEvents OptionCheck22, OptionCheck23, OptionCheck24, SearchTitle As New CheckBox
     Friend WithEvents ShowHiddenCheckBox, chkAutoFileSize, chk_view, SubfoldersOption, ShowAllOption As New CheckBox
-    Friend WithEvents CenterRadioButton, OptionRadio1 As New RadioButton
-    Friend WithEvents ActionComboBox, ApplyButton, FilterComboBox, GetComboBoxSlot1, OrderCombo As New ComboBox
-    Friend WithEvents SameReadOnly, Same_Type, ShortAudio, SortCombo3, SortComboBox, SortOrderCombo As New ComboBox
-    Friend WithEvents StyleCombo, ThemeCombo2, cmbSearchUsing, cmbSelectAction, cmbSelectConfirmAction As New ComboBox
+    Friend WithEvents ActionComboBox, ApplyButton, FilterComboBox, GetComboBoxSlot1 As New ComboBox
+    Friend WithEvents SortCombo3, SortComboBox, SortOrderCombo As New ComboBox
+    Friend WithEvents ThemeCombo2, cmbSearchUsing, cmbSelectAction, cmbSelectConfirmAction As New ComboBox
+    ' Other names of criteria controls; InitializeComponent points them at the controls.
+    Friend WithEvents CenterRadioButton, OptionRadio1 As RadioButton, ReadOnlyCheckBox As CheckBox
+    Friend WithEvents ShortAudio, StyleCombo, Same_Type, SameReadOnly, OrderCombo As ComboBox
+    ' The size limits and the date filter, which FileScanner applies on every tab.
+    Friend WithEvents SizeLimitPanel, DateFilterPanel As New FlowLayoutPanel
     Friend WithEvents GetNumericUpDown4, GetNumericUpDown17, GetNumericUpDown18 As New NumericUpDown
     Friend WithEvents GetNumericUpDown19, GetNumericUpDown20, GetNumericUpDown22 As New NumericUpDown
     Friend WithEvents GetNumericUpDown24, GetNumericUpDown41, GetDependentControl1 As New NumericUpDown
@@ -303,17 +307,31 @@ Partial Class MainForm
         NoticePanel.Size = New Size(420, 100)
         TipsPanel.Size = New Size(420, 100)
 
-        ' Search criteria: three tabs and the button row
-        MainPanel.Controls.AddRange({MainTabs, flowPanel7, ButtonPanel})
+        ' Search criteria: three tabs, the size limits and date filter under them, and the button row
+        CenterRadioButton = RightRadioButton
+        OptionRadio1 = RightRadioButton
+        ShortAudio = ThemeCombo2
+        StyleCombo = ThemeCombo2
+        Same_Type = ActionComboBox
+        SameReadOnly = SortCombo3
+        OrderCombo = SortCombo3
+        ReadOnlyCheckBox = ExitMenuItem
+        MainPanel.Controls.AddRange({MainTabs, SizeLimitPanel, DateFilterPanel, flowPanel7, ButtonPanel})
+        SizeLimitPanel.Controls.AddRange({EnableCheckBox, TextLabel7, MinSizeUpDown, TextLabel8, GetNumericUpDown41, Minutes, ModeCombo, ModeLabel})
+        DateFilterPanel.Controls.AddRange({ModeRadioButton, RightRadioButton, LeftRadioButton, TextLabel14, startDatePicker, TextLabel15, endDatePicker})
+        For Each group As FlowLayoutPanel In {SizeLimitPanel, DateFilterPanel}
+            group.Dock = DockStyle.Bottom
+            group.AutoSize = True
+        Next
         MainTabs.TabPages.AddRange({FirstTab, SecondTab, ThirdTab, DeletedFilesPage})
         MainTabs.ImageList = GetImageListSlot1
         FirstTab.Controls.Add(flowPanel1)
-        flowPanel1.Controls.AddRange({Include_Name_Detect, GetCheckBoxSlot6, SearchTitle, GetCheckBoxSlot4, GetCheckBox12, GetLabel6, GetNumericUpDown17, GetNumericUpDown18, GetNumericUpDown19, GetLabel15, GetLabel16, GetCheckBoxSlot2, GetCheckBox14, GetLabel13, GetNumericUpDown20, GetNumericUpDown22, GetNumericUpDown24, GetLabel21, GetLabel23, GetCheckBoxSlot5, GetCheckBox3, GetCheckBoxSlot7, GetSubOptionCheck, GetSubOptionControl, GetExclusiveOptionCheck, GetModeOptionCheck, GetLimitOptionCheck, GetNumericUpDown4, GetLabel5, GetDependentOptionCheck, GetDependentControl1, GetDependentControl2, GetCheckBox57, SortComboBox, FilterComboBox, TextLabel5, TextLabel6, TextLabel7, TextLabel8, TextLabel9, OptionCheck12, OptionCheck13, OptionCheck14, GetLabel27, GetLabel28, GetLabel36, GetLabel51, GetLabel60, GetLabel62, MatchPercentUpDown, MinSizeUpDown, ThresholdUpDown, ToleranceUpDown, ExtraCheck1, ExtraCheck2, ExtraCheck3, ExtraCheck4, ExtraCheck5, ExtraCheck6, ExtraCheck7, OrderCombo, SortOrderCombo, StyleCombo, CenterRadioButton, RightRadioButton, filterLabel1, filterLabel2, filterCheck1, filterCheck2, filterCheck3, sizeUnitLabel, sizeComboBox, unitComboBox, startDateCheck, startDateLabel, endDateLabel, flowPanel13})
+        flowPanel1.Controls.AddRange({Include_Name_Detect, GetCheckBoxSlot6, SearchTitle, GetCheckBoxSlot4, GetCheckBox12, GetLabel6, GetNumericUpDown17, GetNumericUpDown18, GetNumericUpDown19, GetLabel15, GetLabel16, GetCheckBoxSlot2, GetCheckBox14, GetLabel13, GetNumericUpDown20, GetNumericUpDown22, GetNumericUpDown24, GetLabel21, GetLabel23, GetCheckBoxSlot5, GetCheckBox3, GetCheckBoxSlot7, GetSubOptionCheck, GetSubOptionControl, GetExclusiveOptionCheck, GetModeOptionCheck, GetLimitOptionCheck, GetNumericUpDown4, GetLabel5, GetDependentOptionCheck, GetDependentControl1, GetDependentControl2, GetCheckBox57, SortComboBox, FilterComboBox, TextLabel5, TextLabel6, TextLabel9, OptionCheck12, OptionCheck13, OptionCheck14, GetLabel27, GetLabel28, GetLabel36, GetLabel51, GetLabel60, GetLabel62, MatchPercentUpDown, ThresholdUpDown, ToleranceUpDown, ExtraCheck1, ExtraCheck2, ExtraCheck3, ExtraCheck4, ExtraCheck5, ExtraCheck6, ExtraCheck7, SortOrderCombo, filterLabel1, filterLabel2, filterCheck1, filterCheck2, filterCheck3, sizeUnitLabel, sizeComboBox, unitComboBox, startDateCheck, startDateLabel, endDateLabel, flowPanel13})
         flowPanel13.Controls.AddRange({ViewControl1, ViewControl2, ViewControl3, ViewControl4, ViewControl5, ViewControl6, ViewControl7, ViewControl8, ViewControl9, ViewControl10, ViewControl11, ViewControl12, ViewControl13, ViewControl14, ViewControl15, ViewControl16, ViewControl17, ViewControl18, ViewControl19, ViewControl20})
         SecondTab.Controls.Add(flowPanel2)
-        flowPanel2.Controls.AddRange({FilterCombo, ThemeCombo, ThemeCombo2, ShortAudio, ShowHiddenCheck, PageSizeUpDown, audio_scan_match_label, GetIntervalInput, ToolsMenuItem2, ViewMenuItem, GetCheckBoxSlot1, SortCombo3, ViewLabel, ViewCombo, ColumnCombo, fuzzy_end, TextLabel12, TextLabel13, TextLabel14, TextLabel15, OptionCheck15, OptionCheck16, OptionCheck17, OptionCheck18, OptionCheck19, OptionCheck20, OptionCheck21, OptionCheck22, OptionCheck23, OptionCheck24})
+        flowPanel2.Controls.AddRange({FilterCombo, ThemeCombo, ThemeCombo2, ShowHiddenCheck, PageSizeUpDown, audio_scan_match_label, GetIntervalInput, ToolsMenuItem2, ViewMenuItem, GetCheckBoxSlot1, ViewLabel, ViewCombo, ColumnCombo, fuzzy_end, TextLabel12, TextLabel13, OptionCheck15, OptionCheck16, OptionCheck17, OptionCheck18, OptionCheck19, OptionCheck20, OptionCheck21, OptionCheck22, OptionCheck23, OptionCheck24})
         ThirdTab.Controls.AddRange({flowPanel3, optionsPanel})
-        flowPanel3.Controls.AddRange({ActionComboBox, GetApplyButton, ApplyButton, browseButton, ArchiveCheckBox, ExitMenuItem, RefreshMenuItem, OptionsMenuItem2, HelpMenuItem, FilterLabel, SortCombo, GroupCombo, Same_Type, SameReadOnly, ShowHiddenCheckBox, ReadOnlyCheckBox, EnableCheckBox, GetNumericUpDown41, Minutes, ModeCombo, ModeLabel, ModeRadioButton, OptionRadio1, LeftRadioButton, startDatePicker, endDatePicker})
+        flowPanel3.Controls.AddRange({ActionComboBox, GetApplyButton, ApplyButton, browseButton, ArchiveCheckBox, ExitMenuItem, RefreshMenuItem, OptionsMenuItem2, HelpMenuItem, FilterLabel, SortCombo, GroupCombo, SortCombo3, ShowHiddenCheckBox})
         optionsPanel.Controls.Add(layoutTable3)
         layoutTable3.Controls.AddRange({limitLabel, limitNoneRadio, limitCustomRadio, limitNumeric, limitUnitLabel, ageLabel, recursiveCheck, hiddenCheck, systemCheck, optionCheck11, optionButton, optionNumeric1, optionNumeric2, optionNumeric3, optionNumeric4, optionNumeric5, optionNumeric6, optionNumeric7, optionNumeric8, optionNumeric9, optionNumeric10, optionLabel1, optionLabel2, optionLabel3, optionLabel4, optionLabel5, optionLabel6, optionLabel7, optionLabel8, optionLabel9, optionLabel10, optionLabel11, optionLabel12, optionLabel13, optionLabel14, optionPicture1, optionPicture2, optionPicture3, optionPicture4, optionPicture5, optionPicture6})
         layoutTable3.ColumnCount = 6

@@ -50,8 +50,17 @@ Public NotInheritable Class ProgressForm
                 options.cbCompareContent = frm.SearchTitle.Checked
                 options.MatchContent = options.cbCompareContent
                 options.UseByteHash = options.cbCompareContent
-                options.MatchKeyA = frm.GetCheckBoxSlot6.Checked
+                ' Name and extension share one stored column: key A alone is the name, key B
+                ' alone the extension. The extension box disables the name box (MainForm.11.vb).
+                options.MatchKeyA = frm.GetCheckBoxSlot6.Checked And frm.GetCheckBoxSlot6.Enabled
                 options.MatchName = options.MatchKeyA
+                options.MatchKeyB = frm.GetCheckBoxSlot5.Checked
+                options.MatchExtension = options.MatchKeyB
+                ' MatchDuration keys on the size column.
+                options.MatchDuration = frm.GetCheckBox3.Checked
+                ' The name's first characters, as many as the value box this box enables.
+                options.UsePrefixLength = frm.GetCheckBoxSlot7.Checked And frm.GetCheckBoxSlot7.Enabled
+                options.PrefixLength = frm.GetSubOptionControl.Value
                 options.MatchFirstDate = frm.GetCheckBoxSlot4.Checked
                 options.FirstDateOnly = frm.GetCheckBox12.Checked
                 options.FirstDateTolerance = New TimeSpan(frm.GetNumericUpDown17.Value, frm.GetNumericUpDown18.Value, frm.GetNumericUpDown19.Value)
@@ -73,18 +82,43 @@ Public NotInheritable Class ProgressForm
                 options.SimilarityThreshold = frm.MatchPercentUpDown.Value
                 options.CustomField1 = If(frm.ThemeCombo.SelectedIndex > 0, frm.ThemeCombo.Text, String.Empty)
                 options.CustomField2 = If(frm.ThemeCombo2.SelectedIndex > 0, frm.ThemeCombo2.Text, String.Empty)
+                ' The quarter-turn and mirror comparisons, which FilterCombo disables (MainForm.11.vb).
+                options.CheckRotations = frm.ToolsMenuItem2.Checked And frm.ToolsMenuItem2.Enabled
+                options.CheckFlips = frm.ViewMenuItem.Checked And frm.ViewMenuItem.Enabled
             Case 2
                 options.IncludeAudio = True
                 options.CompareAudio = True
                 options.UseAudioTags = True
-                options.cbMatchArtist = frm.ArchiveCheckBox.Checked And frm.ArchiveCheckBox.Enabled
+                ' The mode combo: 0 tags only, 1 the hash of the decoded sound, 2 and on the
+                ' AcoustID fingerprint, with the values of the dialog its last entry opens.
+                options.cbCompareAudio = frm.ActionComboBox.SelectedIndex = 1
+                options.cbUseAcoustID = frm.ActionComboBox.SelectedIndex > 1
+                options.MatchAudioFingerprint = options.cbUseAcoustID
+                options.AudioSecondsToDecode = If(AppSettings.bsm, 0, AppSettings.bsj)
+                options.MaxDurationDifference = AppSettings.bsk
+                options.FingerprintThreshold = AppSettings.bsl
+                ' Artist, title and album, two boxes each: the first matches the tag in
+                ' FingerprintMatcher and disables the second (MainForm.11.vb), a key of the first
+                ' search.
+                options.cbMatchArtist = frm.OptionsMenuItem2.Checked
+                options.cbMatchTitle = frm.RefreshMenuItem.Checked
+                options.cbMatchAlbum = frm.HelpMenuItem.Checked
+                options.MatchTag1 = frm.ArchiveCheckBox.Checked And Not options.cbMatchArtist
+                options.MatchTag2 = frm.ShowHiddenCheckBox.Checked And Not options.cbMatchTitle
+                options.MatchAlbumArtist = frm.ExitMenuItem.Checked And Not options.cbMatchAlbum
                 options.MatchArtist = options.cbMatchArtist
+                options.MatchTitle = options.cbMatchTitle
+                options.MatchAlbum = options.cbMatchAlbum
+                ' FingerprintMatcher reads the tags it binds only under MatchTags.
+                options.MatchTags = options.MatchArtist Or options.MatchTitle Or options.MatchAlbum
                 ' Item 0 of the field combos FormLocalizer fills is "none"; a chosen field is stored
                 ' and matched.
                 options.CustomField1 = If(frm.SortCombo.SelectedIndex > 0, frm.SortCombo.Text, String.Empty)
                 options.CustomField2 = If(frm.GroupCombo.SelectedIndex > 0, frm.GroupCombo.Text, String.Empty)
                 options.CustomField3 = If(frm.SortCombo3.SelectedIndex > 0, frm.SortCombo3.Text, String.Empty)
         End Select
+        ' One chosen field under the names Database (stored value), FileListColumns (shown
+        ' column) and SearchRunner (key) read for the same custom column.
         options.CustomColumn1 = options.CustomField1
         options.CustomColumn2 = options.CustomField2
         options.CustomColumn3 = options.CustomField3
