@@ -24,7 +24,8 @@ Partial Public NotInheritable Class MainForm
                 .MultiSelect = True
                 .HeaderStyle = ColumnHeaderStyle.None
 
-                ' Rows can be dragged out of the tree, but no drop target is allowed on it.
+                ' Rows can be dragged out of the tree; no drop spot is marked on it, and AllowModelDrop
+                ' decides which drops it takes.
                 Dim dropper As SimpleDropSink = .DropSink
                 dropper.CanDropOnBackground = False
                 dropper.CanDropBetween = False
@@ -481,7 +482,7 @@ Partial Public NotInheritable Class MainForm
                 ' Padding around each button's text, used with TextBounds sizing.
                 Dim colsize As New Size(14, 2)
 
-                Dim col As New OLVColumn(AppSettings.Translate(185, String.Empty, String.Empty), "folder")
+                Dim col As New OLVColumn(AppSettings.Translate(185, String.Empty, String.Empty), "path_col")
 
 
                 With col
@@ -629,7 +630,7 @@ Partial Public NotInheritable Class MainForm
                 .AllColumns.Add(col)
 
 
-                col = New OLVColumn(AppSettings.Translate(215, String.Empty, String.Empty), "openfolder")
+                col = New OLVColumn(AppSettings.Translate(215, String.Empty, String.Empty), "status_col")
                 col.IsButton = True
                 col.ButtonSizing = OLVColumn.ButtonSizingMode.TextBounds
                 col.ButtonPadding = colsize
@@ -638,7 +639,7 @@ Partial Public NotInheritable Class MainForm
                 .AllColumns.Add(col)
 
 
-                col = New OLVColumn(AppSettings.Translate(403, String.Empty, String.Empty), "readfolder")
+                col = New OLVColumn(AppSettings.Translate(403, String.Empty, String.Empty), "protected_col")
                 col.IsButton = True
                 col.ButtonSizing = OLVColumn.ButtonSizingMode.TextBounds
                 col.ButtonPadding = colsize
@@ -647,7 +648,7 @@ Partial Public NotInheritable Class MainForm
                 .AllColumns.Add(col)
 
 
-                col = New OLVColumn(AppSettings.Translate(402, String.Empty, String.Empty), "changefolder")
+                col = New OLVColumn(AppSettings.Translate(402, String.Empty, String.Empty), "seed_col")
                 col.IsButton = True
                 col.ButtonSizing = OLVColumn.ButtonSizingMode.TextBounds
                 col.ButtonPadding = colsize
@@ -656,7 +657,7 @@ Partial Public NotInheritable Class MainForm
                 .AllColumns.Add(col)
 
 
-                col = New OLVColumn(AppSettings.Translate(300, String.Empty, String.Empty), "changelocation")
+                col = New OLVColumn(AppSettings.Translate(300, String.Empty, String.Empty), "scan_self_col")
                 col.IsButton = True
                 col.ButtonSizing = OLVColumn.ButtonSizingMode.TextBounds
                 col.ButtonPadding = colsize
@@ -664,7 +665,7 @@ Partial Public NotInheritable Class MainForm
                 .AllColumns.Add(col)
 
 
-                col = New OLVColumn(AppSettings.Translate(458, String.Empty, String.Empty), "overridelocation")
+                col = New OLVColumn(AppSettings.Translate(458, String.Empty, String.Empty), "scan_uniques_col")
                 col.IsButton = True
                 col.ButtonSizing = OLVColumn.ButtonSizingMode.TextBounds
                 col.ButtonPadding = colsize
@@ -673,7 +674,7 @@ Partial Public NotInheritable Class MainForm
                 .AllColumns.Add(col)
 
 
-                col = New OLVColumn(AppSettings.Translate(145, String.Empty, String.Empty), "Remove")
+                col = New OLVColumn(AppSettings.Translate(145, String.Empty, String.Empty), "scan_subs_col")
                 col.IsButton = True
                 col.ButtonSizing = OLVColumn.ButtonSizingMode.TextBounds
                 col.ButtonPadding = colsize

@@ -27,8 +27,7 @@ Partial Class MainForm
     Friend WithEvents MenuEntry8, MenuEntry9, MenuEntry10, MenuEntry11, MenuEntry12 As New ToolStripMenuItem
     Friend WithEvents MenuEntry13, MenuEntry14, MenuEntry15, MenuEntry16, MenuEntry17 As New ToolStripMenuItem
     Friend WithEvents MenuEntry18, MenuEntry19, MenuEntry20, MenuEntry21, MenuEntry22 As New ToolStripMenuItem
-    Friend WithEvents MenuEntry23, MenuEntry24, MenuEntry25, MenuEntry26, MenuEntry27 As New ToolStripMenuItem
-    Friend WithEvents MenuEntry28, MenuEntry29, MenuEntry30, MenuEntry31, MenuEntry32 As New ToolStripMenuItem
+    Friend WithEvents MenuEntry23, MenuEntry29, MenuEntry30, MenuEntry31, MenuEntry32 As New ToolStripMenuItem
     Friend WithEvents MenuEntry33, MenuEntry34, MenuEntry35, MenuEntry36, MenuEntry37 As New ToolStripMenuItem
     Friend WithEvents MenuEntry38, MenuEntry39, MenuEntry40, MenuEntry41, MenuEntry42 As New ToolStripMenuItem
     Friend WithEvents MenuEntry43, MenuEntry44, MenuEntry45, MenuEntry46, MenuEntry47 As New ToolStripMenuItem
@@ -111,6 +110,7 @@ Partial Class MainForm
     Friend WithEvents GetMainLayout, GetFooterLayout, FirstPaneButton As TableLayoutPanel, GetSubtitleLabel, GetSizeLabel As Label
     Friend WithEvents pbScanStatus As PictureBox, ActionCombo As ComboBox, HintToolTip As ToolTip, BasicProgressBar As ToolStripProgressBar
     Friend WithEvents GetBrowseListView, ColumnsListView As ListView
+    Friend WithEvents MenuEntry24, MenuEntry25, MenuEntry26, MenuEntry27, MenuEntry28 As ToolStripMenuItem
 
     ''' <summary>
     ''' The marking options menu: its three check items are read when a marking request starts.
@@ -145,6 +145,11 @@ Partial Class MainForm
         BasicProgressBar = ProgressBar
         GetBrowseListView = GetFolderListView
         ColumnsListView = GetFolderListView
+        MenuEntry24 = ToolStripMenuItem19
+        MenuEntry25 = ToolStripMenuItem23
+        MenuEntry26 = ToolStripMenuItem21
+        MenuEntry27 = ToolStripMenuItem34
+        MenuEntry28 = ToolStripMenuItem35
 
         ' Menu bar, tool bar and status bar
         mainMenu.Items.AddRange({fileMenu2, ViewMenuItem2, toolsMenu, helpMenu2})
@@ -162,7 +167,7 @@ Partial Class MainForm
         listContextMenu.Items.AddRange({ViewFileMenuItem, MenuEntry29, MenuEntry54, RenameMenuItem, PrintMenuItem2, PreviewMenuItem, listMenuSeparator1, FolderMenuItem, OptionsMenuItem, MenuEntry30, OpenMenuItem, SaveMenuItem, MenuEntry33, MenuEntry34, MenuEntry41, listMenuSeparator2, GetMenuItemSlot3, GetMenuItemSlot4, GroupFilterMenuItem, GetEditMenu, GetHelpMenu, GetAboutMenu, objectMenuSeparator, CopyMenuItem, PasteMenuItem, UnmarkMenuItem, RedoMenuItem, EditMenuItem, FileMenuItem, menu_CopyNameToClipboard, menu_CopyTo, menu_MoveToSelect, ZoomOutMenuItem, DeleteHardlinksMenuItem, MoveHardlinksMenuItem, MoveResultMenuItem, CopyResultMenuItem, SaveModeMenuItem, objectMenuItem, listMenuOpenItem, listMenuCopyItem, listMenuDeleteItem})
         objectMenuItem.DropDownItems.AddRange({objectMenuItem1, objectMenuItem2, objectMenuItem3, objectMenuItem4, RecentMenuItem, PrintMenuItem, ToolsMenuItem, NewMenuItem, NewMenuItem2, ResetZoomMenuItem, ZoomMenuItem2, HelpTopicMenuItem, GetMenuItemSlot7, NoDuplicatesMenuItem, DuplicateDetailsMenuItem, EditEntryMenuItem, CompareMenuItem, MenuEntry31, MenuEntry32, MenuEntry35, MenuEntry36, MenuEntry37, MenuEntry38, MenuEntry39, MenuEntry40, MenuEntry42, MenuEntry43})
         listMenuOpenItem.DropDownItems.AddRange({listMenuItem1, listMenuItem2, listMenuItem3, listMenuItem4, listMenuItem5, listMenuItem6, listMenuItem7, listMenuItem8, listMenuItem9, listMenuItem10})
-        searchContextMenu.Items.AddRange({ToolStripMenuItem12, ToolStripMenuItem13, ReportMenuItem, ToolStripMenuItem19, GetToolStripMenuItem65, ToolStripMenuItem21, GetToolStripMenuItem64, ToolStripMenuItem23, ToolStripMenuItem34, ToolStripMenuItem35, OpenMenuItem2, SaveMenuItem2, searchMenuSeparator, ImportMenuItem, ExportPdfMenuItem, ToolStripMenuItem32, searchMenuSeparator2, ClearMenuItem, ReportMenuItem2, RebuildMenuItem, searchMenuSeparator3, searchMenuItem1, searchMenuItem2, searchMenuItem3, searchMenuItem4, searchMenuItem5, MenuEntry24, MenuEntry25, MenuEntry26, MenuEntry27, MenuEntry28})
+        searchContextMenu.Items.AddRange({ToolStripMenuItem12, ToolStripMenuItem13, ReportMenuItem, ToolStripMenuItem19, GetToolStripMenuItem65, ToolStripMenuItem21, GetToolStripMenuItem64, ToolStripMenuItem23, ToolStripMenuItem34, ToolStripMenuItem35, OpenMenuItem2, SaveMenuItem2, searchMenuSeparator, ImportMenuItem, ExportPdfMenuItem, ToolStripMenuItem32, searchMenuSeparator2, ClearMenuItem, ReportMenuItem2, RebuildMenuItem, searchMenuSeparator3, searchMenuItem1, searchMenuItem2, searchMenuItem3, searchMenuItem4, searchMenuItem5})
         treeContextMenu.Items.AddRange({MenuEntry56, MenuEntry57, treeMenuExpandItem, treeMenuCollapseItem, treeMenuSeparator1, mnuOpenFileScanner, treeMenuSelectItem, treeMenuSeparator2, mnuOpenFileLocation, treeMenuOpenItem, treeMenuPropertiesItem, treeMenuSeparator3, mnuIgnoreFile, mnuUnignoreFile, mnuIgnoreFolder, mnuUnignoreFolder, treeMenuSeparator4, mnuShowGroups, treeMenuPasteItem, treeMenuDeleteItem, treeMenuRenameItem, treeMenuSeparator5, treeMenuRefreshItem, treeMenuCopyItem, treeMenuSeparator6, MenuEntry58, MenuEntry59, MenuEntry60})
         ContextMenu.Items.AddRange({ContextCopyMenuItem, ContextPasteMenuItem, objectMenuItem8, objectMenuItem9, ContextSeparator2, ContextRenameMenuItem, ContextClipboardMenuItem, MenuEntry55, GetMenuItemSlot14, ContextAddFolderMenuItem, ContextPreviewMenuItem, ContextRemoveMenuItem, ContextDeleteMenuItem, ContextCaptionItem, GridMenuItem6, GetMenuItemSlot16, objectMenuItem5, objectMenuItem6, objectMenuItem7, MenuEntry47, MenuEntry48, MenuEntry49, MenuEntry50, MenuEntry51, MenuEntry52, MenuEntry53})
         objectListView.ContextMenuStrip = listContextMenu
@@ -242,7 +247,7 @@ Partial Class MainForm
         listMenuItem10.Text = "Folder files: off"
         treeMenuExpandItem.Text = "Expand all"
         treeMenuCollapseItem.Text = "Collapse all"
-        treeMenuSelectItem.Text = "Add this folder only"
+        treeMenuSelectItem.Text = "Exclude from scan list"
         mnuOpenFileScanner.Text = "Add to scan list"
         mnuOpenFileLocation.Text = "Open"
         treeMenuPropertiesItem.Text = "Properties"

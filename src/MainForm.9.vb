@@ -9,7 +9,7 @@ Partial Public NotInheritable Class MainForm
     ''' <param name="itemPath"></param>
     ''' <param name="add"></param>
     ''' <remarks></remarks>
-    Public Function AddStartFolder(ByRef itemPath As String, ByVal add As Boolean) As String
+    Public Function AddStartFolder(ByVal itemPath As String, ByVal add As Boolean) As String
         Dim blIsFile As Boolean
         Dim blIsFolder As Boolean = True
         Dim err_Out As String = String.Empty
@@ -26,9 +26,8 @@ Partial Public NotInheritable Class MainForm
                 blIsFile = True
             End If
             If blFound = True Then
-                ' itemPath is ByRef, so the caller also receives the path with the suffix
-                ' appended. Substring is reached only for a non-empty path, because an empty one
-                ' returned above.
+                ' Substring is reached only for a non-empty path, because an empty one returned
+                ' above.
                 If itemPath.Substring(itemPath.Length - 1, 1) <> StringDecoder.Decode(-151148849) Then
                     itemPath = itemPath & StringDecoder.Decode(-151148849)
                 End If

@@ -208,8 +208,8 @@ Namespace Global.BrightIdeasSoftware
 
     ''' <summary>
     ''' Makes its list a drop target: drags of models from an ObjectListView raise ModelCanDrop and
-    ''' ModelDropped, other drags raise CanDrop. Where the CanDrop flags allow it, the handlers
-    ''' choose the effect.
+    ''' ModelDropped, other drags raise CanDrop. The handlers choose the effect; the CanDrop flags
+    ''' only shape the drop feedback, which this stand-in does not draw.
     ''' </summary>
     Public Class SimpleDropSink
         Private ReadOnly _list As ObjectListView
@@ -233,13 +233,7 @@ Namespace Global.BrightIdeasSoftware
             Return New ModelDropEventArgs(e, data.Source, data.Models)
         End Function
 
-        ' Over a row a drop needs CanDropOnItem, OnSubItem or Between; elsewhere CanDropOnBackground.
         Private Sub OnDragOver(sender As Object, e As DragEventArgs)
-            Dim over As ListViewItem = _list.HitTest(_list.PointToClient(New Point(e.X, e.Y))).Item
-            If Not If(over Is Nothing, CanDropOnBackground, CanDropOnItem OrElse CanDropOnSubItem OrElse CanDropBetween) Then
-                e.Effect = DragDropEffects.None
-                Return
-            End If
             Dim args As OlvDropEventArgs = MakeArgs(e)
             _list.RaiseDropEvent(args, False)
             e.Effect = args.Effect

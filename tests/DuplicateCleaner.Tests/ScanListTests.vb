@@ -8,6 +8,14 @@ Public Class ScanListTests
         Return p
     End Function
 
+    ' The main window with the scan list's columns and the folder tree made as its start makes them.
+    Private Shared Function StartedMainForm() As MainForm
+        Dim f As New MainForm
+        GetType(MainForm).GetMethod("ConfigureColumns", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)
+        f.treeMenuRefreshItem.PerformClick()
+        Return f
+    End Function
+
     ' B1: a found folder is added once, included and scanning its subfolders; given again with the
     ' other flag it is toggled, with the same flag refused; a missing path is refused, an empty one
     ' ignored.
@@ -18,7 +26,7 @@ Public Class ScanListTests
             Assert.Equal("", f.AddStartFolder(given, False))
             Dim entry = f.GetObjectListView53.Objects.Cast(Of ScanEntry).Single()
             Assert.True(entry.included And entry.scan_subs And Not entry.ignore)
-            Assert.Equal(given, entry.pathname)
+            Assert.Equal(given & StringDecoder.Decode(-151148849), entry.pathname)
             Assert.NotEqual("", f.AddStartFolder((folder), False))
             Assert.True(entry.included)
             Assert.Equal("", f.AddStartFolder((folder), True))
@@ -26,6 +34,48 @@ Public Class ScanListTests
             Assert.NotEqual("", f.AddStartFolder(folder & "-missing", False))
             Assert.Equal("", f.AddStartFolder("", False))
             Assert.Single(f.GetObjectListView53.Objects.Cast(Of ScanEntry))
+        End Using
+    End Sub
+
+    ' B1, B3 (issue 13): a row shows its path, status and flags in the columns ConfigureColumns
+    ' makes (captions 403 protect, 402 seed, 300 self scan, 458 uniques, 145 subfolders); the
+    ' protect item and the subfolders off-item, reached by its localized name, set their flags.
+    <Fact>
+    Public Sub ScanList_RowShowsPathAndFlags()
+        Using f = StartedMainForm()
+            Dim list = f.GetObjectListView53
+            f.AddStartFolder(NewFolder(), False)
+            list.SelectObject(list.Objects(0))
+            f.GetToolStripMenuItem65.PerformClick()
+            f.MenuEntry28.PerformClick()
+            Dim yes = AppSettings.Translate(301, "", ""), no = AppSettings.Translate(302, "", "")
+            Dim texts = list.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(c) c.Text)
+            Assert.Equal({list.Objects(0).pathname, AppSettings.Translate(279, "", ""), yes, no, yes, no, no}, texts)
+        End Using
+    End Sub
+
+    ' B1 (issue 13): a folder dragged from the folder tree reaches the list's own drop handlers,
+    ' which add it while the tree node keeps its path; the row dragged back onto the tree is
+    ' removed.
+    <Fact>
+    Public Sub ScanList_DropFromTreeAddsAndBackRemoves()
+        Using f = StartedMainForm()
+            Dim list = f.GetObjectListView53, tree = f.GetTreeListView52
+            Dim drag = Sub(target As Control, source As BrightIdeasSoftware.ObjectListView, model As Object)
+                           Dim data As New DataObject(GetType(BrightIdeasSoftware.DragModels).FullName, New BrightIdeasSoftware.DragModels(source, {model}))
+                           Dim e As New DragEventArgs(data, 0, 0, 0, DragDropEffects.All, DragDropEffects.None)
+                           Dim raise = Sub(name As String) GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {e})
+                           raise("OnDragOver")
+                           If e.Effect <> DragDropEffects.None Then raise("OnDragDrop")
+                       End Sub
+            Dim node As New FileEntry(New DirectoryInfo(NewFolder()), "", "", False, "", False, False, False)
+            Dim folder = node.FullName
+            Assert.Empty(Driver.Run(Sub() drag(list, tree, node)))
+            Dim entry = list.Objects.Cast(Of ScanEntry).Single()
+            Assert.StartsWith(folder, entry.pathname)
+            Assert.Equal(folder, node.FullName)
+            drag(tree, list, entry)
+            Assert.Empty(list.Objects)
         End Using
     End Sub
 
