@@ -73,7 +73,10 @@ Partial Public NotInheritable Class MainForm
                                                                      If Not .bgwrunning Then
 
                                                                          ' Start the asynchronous operation.
-                                                                         Task.Factory.StartNew(Sub() .AddsubFolders())
+                                                                         ' The tree keeps the placeholder until the branch is
+                                                                         ' fetched again, once the subfolders are read.
+                                                                         Dim tree = GetTreeListView52()
+                                                                         Task.Factory.StartNew(Sub() .AddsubFolders()).ContinueWith(Sub(t) tree.BeginInvoke(New Action(Sub() tree.RefreshObject(ChildModel))))
 
                                                                      End If
 
