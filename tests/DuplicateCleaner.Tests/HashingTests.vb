@@ -1,23 +1,19 @@
 Public Class HashingTests
 
-    Private Shared Function WriteTemp(content As String) As String
-        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".bin")
-        File.WriteAllText(path, content)
-        Return path
-    End Function
-
-    ' C2: content hashing, whole file and first part, and the failure marker for an unreadable file.
+    ' C2: the content hash takes the algorithm AppSettings.brs picks (2 SHA-1, 3 SHA-256, 4 SHA-512,
+    ' any other MD5); the hex format is a hidden string, so the text shows one format placeholder
+    ' per digest byte. A file that cannot be read gives the failure marker.
     <Fact>
-    Public Sub FileHash_WholeAndFirstPart_AndMissingFile()
-        Dim path = WriteTemp("same content")
-        Dim failure = FileHashing.ComputeMd5FileHash(IO.Path.Combine(IO.Path.GetTempPath(), "missing-" & Guid.NewGuid().ToString("N")), 0)
-        For Each algorithm In {1, 2, 3, 4}
-            AppSettings.brs = algorithm
-            Assert.NotEqual(failure, FileHashing.ComputeFileHash(path, 0))
-            Assert.NotEqual(failure, FileHashing.ComputeFileHash(path, 4))
+    Public Sub FileHash_AlgorithmBySetting_AndFailureMarker()
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".bin")
+        File.WriteAllText(path, "same content")
+        Dim before = AppSettings.brs
+        For Each pick In {({0, 16}), ({2, 20}), ({3, 32}), ({4, 64})}
+            AppSettings.brs = pick(0)
+            Assert.Equal(String.Concat(Enumerable.Repeat(StringDecoder.Decode(-151182785), pick(1))), FileHashing.ComputeFileHash(path, 0))
+            Assert.Equal(StringDecoder.Decode(-151144330), FileHashing.ComputeFileHash(path & ".gone", 0))
         Next
-        AppSettings.brs = 1
-        Assert.Equal(failure, FileHashing.ComputeFileHash(path & ".gone", 0))
+        AppSettings.brs = before
     End Sub
 
 End Class

@@ -1,57 +1,73 @@
-Imports System.ComponentModel
 Imports System.Windows.Forms
 
 Public Class ScanJobTests
 
-    ' C1: a scan set up by ProgressForm.PrepareScan from the main window's criteria and scan list,
-    ' then run through ScanJobRunner.RunScanJob on two equal files and one other. The message boxes
-    ' raised by the hidden SQL are closed as they appear.
-    <Fact>
-    Public Sub PrepareScan_ThenRunScanJob_OnTwoEqualFiles()
-        Dim dir = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+    ''' <summary>
+    ''' Sets the main window's first tab (content, names "*.txt", no size limit) and a scan list of
+    ''' one zip file holding two equal .txt files and a .log file, runs PrepareScan and shows the
+    ''' scan window, whose Shown starts the job; onShown runs after that. Returns the message boxes
+    ''' the scan window raised, each closed as it appears.
+    ''' </summary>
+    Private Shared Function ScanZip(onShown As Action) As List(Of Form)
+        Dim dir = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)
-        File.WriteAllText(dir & "a.txt", "same content")
-        File.WriteAllText(dir & "b.txt", "same content")
-        File.WriteAllText(dir & "c.txt", "other content")
-        Database.ConnectionString = New Data.SQLite.SQLiteConnectionStringBuilder With {.DataSource = dir.TrimEnd(Path.DirectorySeparatorChar) & ".db"}.ConnectionString
-        Dim closer As New Timer With {.Interval = 100}
+        Dim zipPath = Path.Combine(dir, "set.zip")
+        Using zip As New Ionic.Zip.ZipFile()
+            zip.AddEntry("a.txt", "same content")
+            zip.AddEntry("b.txt", "same content")
+            zip.AddEntry("c.log", "other content")
+            zip.Save(zipPath)
+        End Using
+        Database.ConnectionString = New Data.SQLite.SQLiteConnectionStringBuilder With {.DataSource = dir & ".db"}.ConnectionString
+        Dim main = Driver.OpenMain(), progress = AppContext.Forms.ProgressForm
+        main.MainTabs.SelectedIndex = 0
+        main.SortComboBox.Text = "*.txt"
+        main.FilterComboBox.Text = String.Empty
+        main.SearchTitle.Checked = True
+        main.EnableCheckBox.Checked = True
+        main.GetObjectListView53().ClearObjects()
+        ' An accepted archive is listed as a file entry, as AddStartFolder adds it.
+        main.AddStartFolderEntry(zipPath & Path.DirectorySeparatorChar, True, False, True, False, False, True, False, 0)
+        Driver.Run(AddressOf progress.PrepareScan)
+
+        Dim boxes As New List(Of Form)
+        Dim closer As New Timer With {.Interval = 50}
         AddHandler closer.Tick, Sub()
-                                    For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().FullName.Contains("MessageBox")).ToList()
+                                    For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().FullName.Contains("MessageBox") And Not boxes.Contains(f)).ToList()
+                                        boxes.Add(box)
                                         box.Close()
                                     Next
                                 End Sub
-        Dim frm = DuplicateCleaner.AppContext.Forms.MainForm
-        frm.MainTabs.SelectedIndex = 0
-        frm.SortComboBox.Text = "*"
-        frm.FilterComboBox.Text = String.Empty
-        frm.SearchTitle.Checked = True
-        frm.EnableCheckBox.Checked = True
-        frm.GetObjectListView53().ClearObjects()
-        frm.GetObjectListView53().AddObject(New ScanEntry(dir, True, False, True, False, False, True, False, 0))
-
+        Dim shown As EventHandler = Sub(s, e) onShown()
+        AddHandler progress.Shown, shown
         closer.Start()
-        DuplicateCleaner.AppContext.Forms.ProgressForm.PrepareScan()
-        Dim options = AppSettings.ScanInfo
-        Dim worker As New BackgroundWorker With {.WorkerReportsProgress = True, .WorkerSupportsCancellation = True}
-        Dim finished = ScanJobRunner.RunScanJob(worker, options)
+        progress.ShowDialog(main)
         closer.Stop()
+        RemoveHandler progress.Shown, shown
+        Return boxes
+    End Function
 
-        Assert.Equal(1, AppSettings.ScanFolders.Count)
-        Assert.Equal(dir, AppSettings.ScanFolders(0).Path)
-        Assert.Equal(-1, AppSettings.ScanFolders(0).ArchiveLevel)
-        Assert.True(AppSettings.ScanFolders(0).IncludeSubfolders)
-        Assert.Equal(0, AppSettings.LastScanFolderIndex)
-        Assert.Equal({"*"}, options.IncludePatterns)
-        Assert.True(options.cbCompareContent)
-        Assert.Equal(-1D, options.MaxSize)
-        Assert.True(FileScanner.MatchesFilter(options, "a.txt", False))
-        ' FileScanner lists a folder with FindFirstFileW, which only Windows has: elsewhere it logs
-        ' the folder and stores no file. The content stage then stops on its hidden SQL.
-        Assert.Equal(If(Environment.OSVersion.Platform = PlatformID.Win32NT, 3, 0), options.FileCount)
-        Assert.Equal(0, options.FolderCount)
-        Assert.False(finished)
-        ' The content hash that stage stores is the same for the two equal files.
-        Assert.Equal(FileHashing.ComputeFileHash(dir & "a.txt", 0), FileHashing.ComputeFileHash(dir & "b.txt", 0))
+    ' C1: a zip file in the scan list is read by the scan's own archive pass (not FindFirstFileW):
+    ' of its three entries the two the name filter passes are stored, under the archive's own
+    ' index (no folder added), and the content stage then stops on its hidden SQL in one error box.
+    <Fact>
+    Public Sub ScanOfZip_StoresEntriesThatPassTheFilters()
+        Dim boxes = ScanZip(Sub() Return)
+        Assert.Equal(0, AppSettings.ScanFolders(0).ArchiveLevel)
+        Assert.Equal(2, AppSettings.ScanInfo.FileCount)
+        Assert.Equal(0, AppSettings.ScanInfo.FolderCount)
+        Assert.Single(boxes)
+    End Sub
+
+    ' C7: Stop in the scan window, pressed as the job starts, cancels it: the window closes when the
+    ' job ends, no stage after the listing runs (no error box from their hidden SQL) and the run is
+    ' not taken as shown.
+    <Fact>
+    Public Sub StopButton_CancelsTheScan()
+        Dim progress = AppContext.Forms.ProgressForm
+        Dim boxes = ScanZip(AddressOf progress.StopButton.PerformClick)
+        Assert.Empty(boxes)
+        Assert.False(AppSettings.ScanInfo.bitProgressIsShown)
     End Sub
 
 End Class

@@ -84,4 +84,49 @@ Public Class ScanListTests
         End Using
     End Sub
 
+    ' B2: on the scan-location page, Remove takes the selected entries off the scan list and works
+    ' out the ignore flags again (the child of a removed folder is scanned on its own); the clear
+    ' button, answered Yes, empties the list.
+    <Fact>
+    Public Sub RemoveSelected_AndClearList()
+        Dim main = Driver.OpenMain(), list = main.GetObjectListView53
+        main.ChangeFormMode(MainForm.ViewMode.ScanLocation, False)
+        list.ClearObjects()
+        For Each p In {"/a/", "/a/b/", "/c/"}
+            main.AddStartFolderEntry(p, True, False, False, False, False, True, False, 0)
+        Next
+        main.RecalculateIgnoredFolders()
+        For Each i As BrightIdeasSoftware.OLVListItem In list.Items
+            i.Selected = CType(i.RowObject, ScanEntry).pathname <> "/a/b/"
+        Next
+        main.OkButton.PerformClick()
+        Dim child = list.Objects.Cast(Of ScanEntry).Single()
+        Assert.Equal("/a/b/", child.pathname)
+        Assert.False(child.ignore)
+        Driver.Run(AddressOf main.ActionButton9.PerformClick, 1)
+        Assert.Empty(list.Objects)
+    End Sub
+
+    ' B4: the tree menu's Refresh lists the special folders first and the network root last; a
+    ' drive expanded from the tree menu shows its subfolders, by name, once they are read.
+    <Fact>
+    Public Sub FolderTree_RootsAndExpandedDrive()
+        Dim main = Driver.OpenMain(), tree = main.GetTreeListView52
+        main.ChangeFormMode(MainForm.ViewMode.ScanLocation, False)
+        main.treeMenuRefreshItem.PerformClick()
+        Dim roots = tree.Roots.Cast(Of FileEntry).ToList()
+        Assert.Equal(Environment.GetFolderPath(Environment.SpecialFolder.Desktop), roots(0).FullName)
+        Assert.True(roots.Last().IsNetworkRoot)
+        Dim drive = roots.First(Function(r) r.FullName = Path.GetPathRoot(Path.GetTempPath()))
+        tree.SelectObject(drive)
+        main.MenuEntry56.PerformClick()
+        Dim shown = Function() tree.GetChildren(drive).Cast(Of FileEntry).Select(Function(c) c.FullName).ToList()
+        For i = 1 To 250
+            If shown().Count > 0 AndAlso shown()(0) <> String.Empty Then Exit For
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Next
+        Assert.Equal(Directory.GetDirectories(drive.FullName).OrderBy(Function(d) d, StringComparer.CurrentCultureIgnoreCase), shown())
+    End Sub
+
 End Class
