@@ -535,8 +535,8 @@ Namespace Global.BrightIdeasSoftware
 #End Region
 
 #Region "Owner drawing"
-        ' With OwnerDraw set, rows are drawn as usual, except that a sub-item whose column has an
-        ' ImageGetter shows that image before its text.
+        ' With OwnerDraw set, rows are drawn as usual, except that, with ShowImagesOnSubItems set, a
+        ' sub-item whose column has an ImageGetter shows that image before its text.
         Protected Overrides Sub OnDrawColumnHeader(e As DrawListViewColumnHeaderEventArgs)
             e.DrawDefault = True
             MyBase.OnDrawColumnHeader(e)
@@ -550,7 +550,7 @@ Namespace Global.BrightIdeasSoftware
         Protected Overrides Sub OnDrawSubItem(e As DrawListViewSubItemEventArgs)
             Dim column As OLVColumn = TryCast(Columns(e.ColumnIndex), OLVColumn)
             Dim item As OLVListItem = TryCast(e.Item, OLVListItem)
-            If e.ColumnIndex = 0 OrElse item Is Nothing OrElse column Is Nothing OrElse column.ImageGetter Is Nothing OrElse SmallImageList Is Nothing Then
+            If e.ColumnIndex = 0 OrElse Not ShowImagesOnSubItems OrElse item Is Nothing OrElse column Is Nothing OrElse column.ImageGetter Is Nothing OrElse SmallImageList Is Nothing Then
                 e.DrawDefault = True
             Else
                 Dim key As Object = column.ImageGetter.Invoke(item.RowObject)

@@ -65,4 +65,30 @@ Public Class ResultsTests
         Assert.Equal(-1, g.GetGroupMember(groups(0), 0))
     End Sub
 
+    ' D1 and issue 15: the results list, as ConfigureFileList sets it up (sub-item images off),
+    ' repaints a checked row without the error box; drawing does not run the group column's image
+    ' getter, whose database query fails here.
+    <Fact>
+    Public Sub ResultsList_CheckedRowRepaints_NoErrorBox()
+        Dim main = Driver.OpenMain(), list = main.GetVirtualListViewSlot1
+        Assert.Empty(Driver.Run(Sub() FileListColumns.ConfigureFileList(AppSettings.ScanInfo)))
+        main.ChangeFormMode(MainForm.ViewMode.Results, False)
+        main.CommandMediatoolstripbutton.PerformClick()
+        Dim s = DirectCast(list.VirtualListDataSource, FileListSource)
+        s.Table = New DataTable()
+        For Each c In {"c0", "c1", "c2", "c3", "c4", "c5", "c6", "c7", "c8", "c9"}.Concat({-151139893, -151139879, -151143024, -151140258, -151140310, -151140314}.Select(AddressOf StringDecoder.Decode))
+            s.Table.Columns.Add(c, GetType(Object))
+        Next
+        s.Table.Rows.Add(False, True, 0, "a.txt", "/tmp/", 1, 0D, Date.Now, Date.Now, -1, False, False)
+        s.RowCount = 1
+        s.IsFullyLoaded = True
+        Assert.Empty(Driver.Run(Sub()
+                                    list.BuildList()
+                                    list.Refresh()
+                                    Windows.Forms.Application.DoEvents()
+                                End Sub))
+        Assert.Equal(1, list.GetItemCount())
+        main.ChangeFormMode(MainForm.ViewMode.Start, False)
+    End Sub
+
 End Class
