@@ -80,13 +80,14 @@ Partial Public Class DC_Main
         AppContext.Current.AboutForm.ShowDialog(Me)
     End Sub
 
-    ' The scan settings the main scanner reads; counting hard links is the reverse of NoHardLinkCheck.
+    ' The scan settings the main scanner reads, each stored by its own box only; counting hard
+    ' links is the reverse of NoHardLinkCheck.
     Private Sub ScanOption_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles IgnoreZeroChk.CheckedChanged, IgnoreSysChk.CheckedChanged, IgnoreHLChk.CheckedChanged, IgnoreMountChk.CheckedChanged, CountHLChk.CheckedChanged
-        AppSettings.SkipEmptyFiles = IgnoreZeroChk.Checked
-        AppSettings.ExcludeHiddenFolders = IgnoreSysChk.Checked
-        AppSettings.SkipHardLinks = IgnoreHLChk.Checked
-        AppSettings.SkipReparsePoints = IgnoreMountChk.Checked
-        AppSettings.NoHardLinkCheck = Not CountHLChk.Checked
+        If sender Is IgnoreZeroChk Then AppSettings.SkipEmptyFiles = IgnoreZeroChk.Checked
+        If sender Is IgnoreSysChk Then AppSettings.ExcludeHiddenFolders = IgnoreSysChk.Checked
+        If sender Is IgnoreHLChk Then AppSettings.SkipHardLinks = IgnoreHLChk.Checked
+        If sender Is IgnoreMountChk Then AppSettings.SkipReparsePoints = IgnoreMountChk.Checked
+        If sender Is CountHLChk Then AppSettings.NoHardLinkCheck = Not CountHLChk.Checked
     End Sub
 
     ' An exact-match box is only offered while its similar-match box is off.

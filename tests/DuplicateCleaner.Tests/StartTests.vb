@@ -106,17 +106,20 @@ Public Class StartTests
         activation.Close()
     End Sub
 
-    ' Issue 9: DC_Main's scan option boxes store their settings (counting hard links is the reverse
-    ' of NoHardLinkCheck), and a similar-name box disables its exact-name partner only.
+    ' Issues 9 and 15: each of DC_Main's scan option boxes stores its own setting and leaves the
+    ' others as they were (counting hard links is the reverse of NoHardLinkCheck), and a
+    ' similar-name box disables its exact-name partner only.
     <Fact>
     Public Sub DCMain_OptionBoxes_StoreSettings_AndSimilarDisablesSame()
         Dim form As New DC_Main
+        Dim settings = Function() {AppSettings.SkipEmptyFiles, AppSettings.ExcludeHiddenFolders, AppSettings.SkipHardLinks, AppSettings.SkipReparsePoints, AppSettings.NoHardLinkCheck}
+        AppSettings.ExcludeHiddenFolders = True : AppSettings.SkipHardLinks = True : AppSettings.SkipReparsePoints = True : AppSettings.NoHardLinkCheck = True
         form.IgnoreZeroChk.Checked = True
+        Assert.Equal({True, True, True, True, True}, settings())
         form.CountHLChk.Checked = True
-        Assert.True(AppSettings.SkipEmptyFiles)
-        Assert.False(AppSettings.NoHardLinkCheck)
         form.IgnoreZeroChk.Checked = False
-        Assert.False(AppSettings.SkipEmptyFiles)
+        Assert.Equal({False, True, True, True, False}, settings())
+        AppSettings.ExcludeHiddenFolders = False : AppSettings.SkipHardLinks = False : AppSettings.SkipReparsePoints = False
         form.SimilarFileNameChk.Checked = True
         Assert.False(form.SameName.Enabled)
         Assert.True(form.SameName_Im.Enabled)
