@@ -502,10 +502,11 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     ''' <summary>
-    ''' The run item is enabled only when a tool path is configured.
+    ''' The run item is enabled only when a tool path is configured: the application path of the
+    ''' settings dialog, whose run button (SettingsForm2.Button15) has the same caption, 321.
     ''' </summary>
     Private Sub External_Tools_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles toolsMenu.DropDownOpening
-        GetMenuItemSlot11.Enabled = AppSettings.ExternalToolPath <> String.Empty
+        GetMenuItemSlot11.Enabled = AppSettings.g_AddToMyRatingPropertyValue <> String.Empty
     End Sub
 
     Private Sub RunExternalTool_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles GetMenuItemSlot11.Click, optionCheck10.Click
@@ -515,10 +516,10 @@ Partial Public NotInheritable Class MainForm
     Private Sub RunExternalTool()
         Try
             ' With no path set, nothing is started. A start failure shows the path and the error.
-            If AppSettings.ExternalToolPath = String.Empty Then Exit Sub
-            Process.Start(New ProcessStartInfo(AppSettings.ExternalToolPath))
+            If AppSettings.g_AddToMyRatingPropertyValue = String.Empty Then Exit Sub
+            Process.Start(New ProcessStartInfo(AppSettings.g_AddToMyRatingPropertyValue))
         Catch ex As Exception
-            MsgBox(StringDecoder.Decode(-151136687) & AppSettings.ExternalToolPath & StringDecoder.Decode(-151137323) & ex.Message)
+            MsgBox(StringDecoder.Decode(-151136687) & AppSettings.g_AddToMyRatingPropertyValue & StringDecoder.Decode(-151137323) & ex.Message)
         End Try
     End Sub
 #End Region

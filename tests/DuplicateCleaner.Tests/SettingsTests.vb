@@ -113,4 +113,29 @@ Public Class SettingsTests
         list.ClearObjects()
     End Sub
 
+    ' I1 and K6 (issue 15): the application path the settings dialog stores is the external tool:
+    ' the Tools menu enables its run item once the path is set, and the item starts it.
+    <Fact>
+    Public Sub SettingsAppPath_EnablesAndRunsExternalTool()
+        Dim main = Driver.OpenMain(), dir = Temp()
+        Dim tool = Path.Combine(dir, "tool.sh"), ran = Path.Combine(dir, "ran")
+        File.WriteAllText(tool, "#!/bin/sh" & vbLf & "touch " & ran & vbLf)
+        Process.Start("chmod", "+x " & tool).WaitForExit()
+        AppSettings.g_AddToMyRatingPropertyValue = ""
+        main.toolsMenu.ShowDropDown()
+        Assert.False(main.GetMenuItemSlot11.Enabled)
+        main.toolsMenu.HideDropDown()
+        Using d As New SettingsForm2
+            d.Show()
+            d.TextBox1.Text = tool
+            Assert.Empty(Driver.Run(AddressOf d.Button2.PerformClick))
+        End Using
+        main.toolsMenu.ShowDropDown()
+        Assert.True(main.GetMenuItemSlot11.Enabled)
+        Assert.Empty(Driver.Run(AddressOf main.GetMenuItemSlot11.PerformClick))
+        main.toolsMenu.HideDropDown()
+        AppSettings.g_AddToMyRatingPropertyValue = ""
+        Assert.True(Threading.SpinWait.SpinUntil(Function() File.Exists(ran), 5000))
+    End Sub
+
 End Class
