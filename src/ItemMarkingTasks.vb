@@ -682,9 +682,9 @@ Module ItemMarkingTasks
         Update = 7
         Compare = 8
         CompareCustomXML = 9
-        Apply = 10
+        Apply = FileManager
         MarkMatching = 11
-        UpdateByPath = 12
+        UpdateByPath = Update
         Clear = 13
         DeleteByPath = 14
         Insert = 15
@@ -696,10 +696,10 @@ Module ItemMarkingTasks
         Reset = 21
         ' The senders' names. A request that BeginMarkRequest, PropagateMarks or ProcessRequest test
         ' under another name takes that name's value.
-        MarkByColumn = 22
+        MarkByColumn = Apply
         MarkByText = 23
-        MarkByFolder = 24
-        InvertMarks = 25
+        MarkByFolder = UpdateByPath
+        InvertMarks = DeleteByPath
         ApplyAssistant = 26
         UnmarkAll = Clear
         SelectByLocation = 28
@@ -720,7 +720,7 @@ Module ItemMarkingTasks
         Drive = 3
         Subfolders = 4
         EndsWith = 5
-        All = 6
+        All = None
         FolderAndSubfolders = 7
         ParentFolder = 8
         Extension = 9
@@ -729,8 +729,8 @@ Module ItemMarkingTasks
         PT_START_FOLDERS = 12
         PT_EXCLUDE_FILES = 13
         PT_EXCLUDE_WORDS = 14
-        PT_FILE_EXTNS = 15
-        PT_FLD_FILES = 16
+        PT_FILE_EXTNS = Extension
+        PT_FLD_FILES = Folder
         ' FileTreeHelper's names for the CatalogCommands.UpdateFolderRecord scopes.
         WithSubfolders = FolderAndSubfolders
         FolderOnly = Folder

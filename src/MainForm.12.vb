@@ -457,17 +457,18 @@ Partial Public NotInheritable Class MainForm
                 End If
             End If
 
-            ' UnmarkAll shares Clear's value and Settings shares Reset's (ItemMarkingTasks.MarkAction).
+            ' MarkByColumn shares Apply's value, MarkByFolder UpdateByPath's, InvertMarks DeleteByPath's,
+            ' UnmarkAll Clear's and Settings Reset's (ItemMarkingTasks.MarkAction).
             Select Case bpx.Action
-                Case ItemMarkingTasks.MarkAction.Apply, ItemMarkingTasks.MarkAction.MarkByColumn
+                Case ItemMarkingTasks.MarkAction.Apply
                     ItemMarkingTasks.ApplyMarkRequest(bpx)
                 Case ItemMarkingTasks.MarkAction.MarkMatching, ItemMarkingTasks.MarkAction.MarkByText
                     ItemMarkingTasks.MarkMatchingRows(bpx)
-                Case ItemMarkingTasks.MarkAction.UpdateByPath, ItemMarkingTasks.MarkAction.MarkByFolder
+                Case ItemMarkingTasks.MarkAction.UpdateByPath
                     ItemMarkingTasks.UpdateMarkByPath(bpx)
                 Case ItemMarkingTasks.MarkAction.Clear
                     ItemMarkingTasks.ClearTableRows(bpx)
-                Case ItemMarkingTasks.MarkAction.DeleteByPath, ItemMarkingTasks.MarkAction.InvertMarks
+                Case ItemMarkingTasks.MarkAction.DeleteByPath
                     ItemMarkingTasks.DeleteMarkByPath(bpx)
                 Case ItemMarkingTasks.MarkAction.Insert
                     ItemMarkingTasks.InsertMarkRecord(bpx)
@@ -475,9 +476,9 @@ Partial Public NotInheritable Class MainForm
                     ItemMarkingTasks.PropagateMarks(bpx)
                 Case ItemMarkingTasks.MarkAction.MarkByName, ItemMarkingTasks.MarkAction.Filter
                     ItemMarkingTasks.MarkByName(bpx)
-                Case ItemMarkingTasks.MarkAction.MarkDuplicatePrefixes, ItemMarkingTasks.MarkAction.ApplyAssistant, ItemMarkingTasks.MarkAction.ActionSayPath
+                Case ItemMarkingTasks.MarkAction.MarkDuplicatePrefixes
                     ItemMarkingTasks.MarkDuplicatePrefixes(bpx)
-                Case ItemMarkingTasks.MarkAction.CreateTable, ItemMarkingTasks.MarkAction.ActionSaySummary
+                Case ItemMarkingTasks.MarkAction.CreateTable
                     ItemMarkingTasks.CreateMarkTable()
                 Case ItemMarkingTasks.MarkAction.ByFolder, ItemMarkingTasks.MarkAction.SelectByLocation
                     CatalogCommands.UpdateFolderRecord(bpx.MarkValue, bpx.Target, bpx.BasePath, bpx.UseArchive)
