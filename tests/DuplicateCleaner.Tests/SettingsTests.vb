@@ -113,4 +113,84 @@ Public Class SettingsTests
         list.ClearObjects()
     End Sub
 
+    ''' <summary>
+    ''' Runs action while a timer hands the dialog of type T, once open, to answer, then closes it.
+    ''' </summary>
+    Private Shared Sub OnDialog(Of T As Form)(action As Action, answer As Action(Of T))
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   Dim dialog = Application.OpenForms.OfType(Of T).FirstOrDefault()
+                                   If dialog IsNot Nothing Then
+                                       timer.Stop()
+                                       answer(dialog)
+                                       dialog.Close()
+                                   End If
+                               End Sub
+        timer.Start()
+        action()
+        timer.Stop()
+    End Sub
+
+    ' I1: the settings dialog from the main menu shows the stored fingerprint store limit in MB,
+    ' and OK stores the values set in it.
+    <Fact>
+    Public Sub SettingsDialog_StoresValues()
+        AppSettings.g_MusicFingerPrintDatabaseSizeLimit = 100 * 1024 * 1024
+        AppSettings.g_CheckAddKatchy = False
+        Dim shown As Decimal
+        Dim answer = Sub(f As SettingsForm2)
+                         shown = f.NumericUpDown1.Value
+                         f.NumericUpDown1.Value = 300
+                         f.CheckBox9.Checked = True
+                         f.Button2.PerformClick()
+                     End Sub
+        OnDialog(AddressOf Driver.OpenMain().MenuEntry19.PerformClick, answer)
+        Assert.Equal(100, shown)
+        Assert.Equal(300 * 1024 * 1024, AppSettings.g_MusicFingerPrintDatabaseSizeLimit)
+        Assert.True(AppSettings.g_CheckAddKatchy)
+    End Sub
+
+    ' I3: the similarity dialog from the main menu shows the stored values, and OK stores the
+    ' values set in it.
+    <Fact>
+    Public Sub SimilarityDialog_StoresValues()
+        AppSettings.bsk = 7
+        AppSettings.bsn = False
+        Dim shown As Decimal
+        Dim answer = Sub(f As SettingsForm)
+                         shown = f.DelayUpDown.Value
+                         f.DelayUpDown.Value = 45
+                         f.ThresholdUpDown.Value = 60
+                         f.OptionCheckBox.Checked = True
+                         f.OkButton.PerformClick()
+                     End Sub
+        OnDialog(AddressOf Driver.OpenMain().fileSettingsItem.PerformClick, answer)
+        Assert.Equal(7, shown)
+        Assert.Equal({45, 60}, {AppSettings.bsk, AppSettings.bsl})
+        Assert.True(AppSettings.bsn)
+    End Sub
+
+    ' K7: the side menu's panel buttons open the folder panel and the column search window owned
+    ' by the main window, and open the custom marking panel (stored for the next start); its hide
+    ' button hides the side menu and stores that.
+    <Fact>
+    Public Sub SideMenu_PanelButtons()
+        Dim main = Driver.OpenMain(), side = main.SideMenuPanel
+        AppSettings.OpenCustomMarkPanel = False
+        main.UpdateCounts(1, 0)
+        Assert.Empty(Driver.Run(AddressOf side.AccountButton.PerformClick))
+        Assert.Empty(Driver.Run(AddressOf side.RefreshButton.PerformClick))
+        Assert.Empty(Driver.Run(AddressOf side.ItemButtonR.PerformClick))
+        Assert.Same(main, AppContext.Forms.FolderPickerForm.Owner)
+        Assert.Same(main, AppContext.Forms.ColumnSearchForm.Owner)
+        Assert.True(AppContext.Forms.FolderPickerForm.Visible And AppContext.Forms.ColumnSearchForm.Visible And AppSettings.OpenCustomMarkPanel)
+        AppSettings.ShowSideMenu = True
+        side.HideButton.PerformClick()
+        Assert.False(side.Visible Or AppSettings.ShowSideMenu)
+        AppContext.Forms.FolderPickerForm.Hide()
+        AppContext.Forms.ColumnSearchForm.Hide()
+        side.Visible = True
+        main.UpdateCounts(0, 0)
+    End Sub
+
 End Class
