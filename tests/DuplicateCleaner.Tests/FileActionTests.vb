@@ -21,16 +21,7 @@ Public Class FileActionTests
         Dim main = Driver.OpenMain()
         Dim source As New FileListSource(main.GetVirtualListViewSlot1, False, False, False, False, False)
         main.GetVirtualListViewSlot1.VirtualListDataSource = source
-        source.Table = New DataTable
-        For Each type In {GetType(Boolean), GetType(Boolean), GetType(Integer), GetType(String), GetType(String), GetType(Integer), GetType(Decimal), GetType(Date), GetType(Date), GetType(Integer)}
-            source.Table.Columns.Add("c" & source.Table.Columns.Count, type)
-        Next
-        ' The columns MediaEntry reads by name: protected, seed, then hard links and three custom ones.
-        source.Table.Columns.Add(StringDecoder.Decode(-151139893), GetType(Boolean))
-        source.Table.Columns.Add(StringDecoder.Decode(-151139879), GetType(Boolean))
-        For Each key In {-151143024, -151140258, -151140310, -151140314}
-            source.Table.Columns.Add(StringDecoder.Decode(key))
-        Next
+        source.Table = Driver.ResultTable()
         For Each row In rows
             source.Table.Rows.Add(False, row.Marked, 0, row.Name, dir, row.Group, 0D, Date.Now, Date.Now, -1, False, False)
         Next

@@ -12,14 +12,7 @@ Public Class MarkingTests
     Private Shared Function Listed() As MainForm
         Dim main = Driver.OpenMain()
         Dim list = main.GetVirtualListViewSlot1
-        Dim source As New FileListSource(list, False, False, False, False, False) With {.Table = New DataTable, .RowCount = 1}
-        ' The columns MediaEntry reads: ten by position, then protected, seed, hard links and three custom ones.
-        For i = 0 To 9
-            source.Table.Columns.Add("c" & i)
-        Next
-        For Each key In {-151139893, -151139879, -151143024, -151140258, -151140310, -151140314}
-            source.Table.Columns.Add(StringDecoder.Decode(key))
-        Next
+        Dim source As New FileListSource(list, False, False, False, False, False) With {.Table = Driver.ResultTable(), .RowCount = 1}
         source.Table.Rows.Add(False, False, 0, "photo.jpg", "C:\data\", 1, 0, Date.Now, Date.Now, -1, False, False)
         list.VirtualListDataSource = source
         ' Mono selects a row only once the list's window exists.

@@ -54,16 +54,7 @@ Public Class ResultJobTests
         Driver.Run(Sub() FileListColumns.ConfigureFileList(New Import.ScanOptions))
         Dim rows = main.GetVirtualListViewSlot1
         Dim source = DirectCast(rows.VirtualListDataSource, FileListSource)
-        source.Table = New DataTable
-        For Each type In {GetType(Boolean), GetType(Boolean), GetType(Integer), GetType(String), GetType(String), GetType(Integer), GetType(Decimal), GetType(Date), GetType(Date), GetType(Integer)}
-            source.Table.Columns.Add("c" & source.Table.Columns.Count, type)
-        Next
-        ' The columns MediaEntry reads by name: protected, seed, then hard links and three custom ones.
-        source.Table.Columns.Add(StringDecoder.Decode(-151139893), GetType(Boolean))
-        source.Table.Columns.Add(StringDecoder.Decode(-151139879), GetType(Boolean))
-        For Each key In {-151143024, -151140258, -151140310, -151140314}
-            source.Table.Columns.Add(StringDecoder.Decode(key))
-        Next
+        source.Table = Driver.ResultTable()
         For i = 0 To names.Length - 1
             source.Table.Rows.Add(False, False, 5 + i, names(i), dir, 1, New FileInfo(dir & names(i)).Length, Date.Now, Date.Now, -1, False, False)
         Next

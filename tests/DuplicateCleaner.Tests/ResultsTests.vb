@@ -75,10 +75,7 @@ Public Class ResultsTests
         main.ChangeFormMode(MainForm.ViewMode.Results, False)
         main.CommandMediatoolstripbutton.PerformClick()
         Dim s = DirectCast(list.VirtualListDataSource, FileListSource)
-        s.Table = New DataTable()
-        For Each c In {"c0", "c1", "c2", "c3", "c4", "c5", "c6", "c7", "c8", "c9"}.Concat({-151139893, -151139879, -151143024, -151140258, -151140310, -151140314}.Select(AddressOf StringDecoder.Decode))
-            s.Table.Columns.Add(c, GetType(Object))
-        Next
+        s.Table = Driver.ResultTable()
         s.Table.Rows.Add(False, True, 0, "a.txt", "/tmp/", 1, 0D, Date.Now, Date.Now, -1, False, False)
         s.RowCount = 1
         s.IsFullyLoaded = True

@@ -47,6 +47,23 @@ Friend Module Driver
         Return main
     End Function
 
+    ''' <summary>
+    ''' An empty table with the result list's columns: ten by position, then the ones MediaEntry reads
+    ''' by name (protected, seed, then hard links and three custom ones).
+    ''' </summary>
+    Friend Function ResultTable() As Data.DataTable
+        Dim table As New Data.DataTable
+        For Each type In {GetType(Boolean), GetType(Boolean), GetType(Integer), GetType(String), GetType(String), GetType(Integer), GetType(Decimal), GetType(Date), GetType(Date), GetType(Integer)}
+            table.Columns.Add("c" & table.Columns.Count, type)
+        Next
+        table.Columns.Add(StringDecoder.Decode(-151139893), GetType(Boolean))
+        table.Columns.Add(StringDecoder.Decode(-151139879), GetType(Boolean))
+        For Each key In {-151143024, -151140258, -151140310, -151140314}
+            table.Columns.Add(StringDecoder.Decode(key))
+        Next
+        Return table
+    End Function
+
 End Module
 
 Public Class StartTests
