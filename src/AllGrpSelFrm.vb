@@ -28,14 +28,14 @@ Public Class AllGrpSelFrm
             Using SQLCmd As SQLiteCommand = MainForm.SQLiteConnection.CreateCommand
                 SQLCmd.CommandText = "SELECT DISTINCT GroupNumber FROM FileTable ORDER BY GroupNumber ASC"
 
-                Dim GrpReader As SQLiteDataReader = SQLCmd.ExecuteReader()
+                Using GrpReader As SQLiteDataReader = SQLCmd.ExecuteReader()
                 Dim GrpStr As String = MsgText(61, String.Empty, String.Empty, String.Empty)
 
                 While GrpReader.Read()
                     AllChkListBox.Items.Add(GrpStr & ": " & CStr(GrpReader(0)))
                 End While
 
-                GrpReader.Close()
+                End Using
             End Using
 
             If AllChkListBox.Items.Count = 0 Then
