@@ -570,7 +570,7 @@ Module AppUtils
         Dim theta As Double = lon1 - lon2
         ' This is the spherical law of cosines, so the result is the great-circle angle.
         Dim dist As Double = Math.Sin(deg2rad(lat1)) * Math.Sin(deg2rad(lat2)) + Math.Cos(deg2rad(lat1)) * Math.Cos(deg2rad(lat2)) * Math.Cos(deg2rad(theta))
-        dist = Math.Acos(dist)
+        dist = Math.Acos(Math.Min(dist, 1.0))
         dist = rad2deg(dist)
         ' Each degree of arc is 60 nautical miles, and 1.1515 converts those to statute miles.
         ' Miles are the default unit, "K" gives kilometres and "N" gives nautical miles. For
