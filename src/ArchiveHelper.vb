@@ -39,8 +39,8 @@ Module ArchiveHelper
 			' names from different archives apart.
 			Dim folderHash As String = FileHashing.ComputeSha1Text(folderPath)
 			extractedPath = AppSettings.TempFolder & folderHash & StringDecoder.Decode(-151148849) & fileName
-			' Without a target folder, an earlier extraction is reused as a cache.
-			If Not moveToTarget AndAlso File.Exists(extractedPath) Then
+			' Without a target folder or a removal, an earlier extraction is reused as a cache.
+			If Not moveToTarget AndAlso Not removeFromArchive AndAlso File.Exists(extractedPath) Then
 				Return extractedPath
 			End If
 
@@ -61,8 +61,8 @@ Module ArchiveHelper
 							If moveToTarget Then
 								Dim targetPath As String = targetFolder & StringDecoder.Decode(-151148849) & fileName
 								If ShellFileOps.MoveItems(extractedPath, targetPath, ShellFileOps.ShellOpFlags.FOF_SILENT Or ShellFileOps.ShellOpFlags.FOF_RENAMEONCOLLISION Or ShellFileOps.ShellOpFlags.FOF_NOCONFIRMATION Or ShellFileOps.ShellOpFlags.FOF_NOERRORUI) <> 0 _
-									AndAlso (extractedPath.Length > 150 Or targetPath.Length > 150) _
-									AndAlso ShellFileOps.MoveFileW(StringDecoder.Decode(-151143747) & extractedPath, StringDecoder.Decode(-151143747) & targetPath) Then
+									AndAlso Not ((extractedPath.Length > 150 Or targetPath.Length > 150) _
+									AndAlso ShellFileOps.MoveFileW(StringDecoder.Decode(-151143747) & extractedPath, StringDecoder.Decode(-151143747) & targetPath)) Then
 									Return String.Empty
 								End If
 
