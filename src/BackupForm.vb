@@ -42,6 +42,7 @@ Friend Class BackupForm
             LocalizeForm()
 
             DeleteSourceCheck.Checked = AppSettings.DeleteSource
+            LogCheck.Checked = AppSettings.LogResults
             ReplaceCheck.Checked = AppSettings.ReplaceFiles
             SkipFoldersCheck.Checked = AppSettings.SkipFolders
             GeneralOptionCheck.Checked = AppSettings.GeneralOption
@@ -269,7 +270,7 @@ Friend Class BackupForm
                         End If
 
                         If MsgBox(AppSettings.Translate(22, CStr(imageCount), String.Empty), _
-                                  MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, _
+                                  MsgBoxStyle.YesNo Or MsgBoxStyle.Question, _
                                   StringDecoder.Decode(-151130636)) = MsgBoxResult.No Then
                             Return False
                         End If
@@ -686,9 +687,9 @@ Friend Class BackupForm
             If duplicatesCount > 0 And _
                 (actionCode = StringDecoder.Decode(-151139974) Or actionCode = StringDecoder.Decode(-151139977)) Then
 
-                tmpResult = String.Empty
-                tmpResult &= AppSettings.Translate(38, CStr(duplicatesCount), String.Empty)
-                If MsgBox(tmpResult, MsgBoxStyle.YesNo Or MsgBoxStyle.Information, StringDecoder.Decode(-151130636)) = MsgBoxResult.Yes Then
+                Dim tmpQuestion As String = String.Empty
+                tmpQuestion &= AppSettings.Translate(38, CStr(duplicatesCount), String.Empty)
+                If MsgBox(tmpQuestion, MsgBoxStyle.YesNo Or MsgBoxStyle.Information, StringDecoder.Decode(-151130636)) = MsgBoxResult.Yes Then
                     AppUtils.StartProcess(searchPath, False)
                 End If
             End If
@@ -751,6 +752,10 @@ Friend Class BackupForm
         ' The progress row is hidden before results are reported, because ReportSearchResults may
         ' block on message boxes.
         ProgressTable.Visible = False
+
+        If e.Error IsNot Nothing Then
+            MsgBox(e.Error.Message, MsgBoxStyle.Critical)
+        End If
 
         ReportSearchResults()
 
