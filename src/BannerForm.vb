@@ -17,12 +17,12 @@ Public NotInheritable Class BannerForm
 	End Sub
 
 	''' <summary>
-	''' In high contrast the background image is drawn over the clip area itself.
+	''' In high contrast the background image is drawn over the client area, limited to the clip area.
 	''' </summary>
 	Protected Overrides Sub OnPaintBackground(ByVal e As PaintEventArgs)
 		Try
 			If SystemInformation.HighContrast Then
-				e.Graphics.DrawImage(New Bitmap(BackgroundImage), e.ClipRectangle)
+				e.Graphics.DrawImage(BackgroundImage, ClientRectangle)
 			Else
 				MyBase.OnPaintBackground(e)
 			End If
