@@ -515,6 +515,7 @@ Module CatalogCommands
             MsgBox(StringDecoder.Decode(-151178252), MsgBoxStyle.Information, StringDecoder.Decode(-151178311)) : Exit Sub
         End If
 
+        Dim wr As System.IO.StreamWriter = Nothing
         Try
             If (bIsSelectedOnly And MainForm.PrimaryCount = 0) Then
                 MsgBox(AppSettings.Translate(20, String.Empty, String.Empty)) : Exit Sub
@@ -538,8 +539,6 @@ Module CatalogCommands
             End If
 
             Dim incr As Integer = 0
-
-            Dim wr As System.IO.StreamWriter
 
             wr = My.Computer.FileSystem.OpenTextFileWriter(filename, False)
             MainForm.Cursor = Cursors.WaitCursor
@@ -643,6 +642,7 @@ Module CatalogCommands
             End If
             AppSettings.addToStatusBox(AppSettings.Translate(70, CStr(incr), String.Empty) & StringDecoder.Decode(-151145867) & filename)
         Catch ex As Exception
+            If wr IsNot Nothing Then wr.Close()
             MsgBox(StringDecoder.Decode(-151178981) & ex.Message, MsgBoxStyle.Exclamation)
         End Try
         MainForm.Cursor = Cursors.Arrow
@@ -663,7 +663,7 @@ Module CatalogCommands
         Dim data() As String
 
         Dim filename As String = String.Empty
-        Dim parser As Microsoft.VisualBasic.FileIO.TextFieldParser
+        Dim parser As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
         Dim reccountlines As Integer
         Dim reccount As Integer
         Dim incr As Integer
@@ -847,6 +847,8 @@ Module CatalogCommands
         Catch ex As Exception
             MsgBox(AppSettings.Translate(90, String.Empty, String.Empty) & StringDecoder.Decode(-151137323) & ex.Message, MsgBoxStyle.Exclamation)
             MainForm.StatusLabel.Text = AppSettings.Translate(5, String.Empty, String.Empty)
+        Finally
+            If parser IsNot Nothing Then parser.Close()
         End Try
         MainForm.Cursor = Cursors.Arrow
     End Sub
@@ -865,6 +867,7 @@ Module CatalogCommands
             MsgBox(AppSettings.Translate(468, String.Empty, String.Empty))
             Exit Sub
         End If
+        Dim wr As System.IO.StreamWriter = Nothing
         Try
             Dim filter As String = StringDecoder.Decode(-151178355)
             If filename = String.Empty Then
@@ -880,8 +883,6 @@ Module CatalogCommands
             End If
 
             Dim incr As Integer = 0
-
-            Dim wr As System.IO.StreamWriter
 
             wr = My.Computer.FileSystem.OpenTextFileWriter(filename, False)
             ' Each entry's cur is inserted straight into the two queries below.
@@ -962,6 +963,7 @@ Module CatalogCommands
             AppSettings.addToStatusBox(AppSettings.Translate(70, CStr(incr), String.Empty) & StringDecoder.Decode(-151145867) & filename)
 
         Catch ex As Exception
+            If wr IsNot Nothing Then wr.Close()
             MsgBox(StringDecoder.Decode(-151179051) & ex.Message, MsgBoxStyle.Exclamation)
         End Try
         MainForm.Cursor = Cursors.Arrow
