@@ -5,7 +5,7 @@ Module CsvImporter
 		Dim lstItems As New ArrayList
 		Dim strFilter As String
 		Dim intCol, intLines As Integer
-		Dim tfpParser As FileIO.TextFieldParser
+		Dim tfpParser As FileIO.TextFieldParser = Nothing
 		Dim strFields() As String
 		Dim strField As String
 		Dim intRead As Integer
@@ -83,7 +83,7 @@ Module CsvImporter
 						bytData = Convert.FromBase64String(strFields(strFields.Length - 1))
 						strInfo = System.Text.Encoding.ASCII.GetString(bytData)
 						strInfoParts = strInfo.Split(","c)
-						If strInfoParts.Length < 5 Then
+						If strInfoParts.Length < 6 Then
 							MsgBox(AppSettings.GetText(90, String.Empty, String.Empty, String.Empty) & StringTable.GetString(1556014446), MsgBoxStyle.Exclamation)
 							frmMain.Cursor = Cursors.Arrow
 							Exit Sub
@@ -160,6 +160,10 @@ Module CsvImporter
 			MsgBox(AppSettings.GetText(90, String.Empty, String.Empty, String.Empty) & StringTable.GetString(1556014446) & ex.Message, MsgBoxStyle.Exclamation)
 			frmMain.Cursor = Cursors.Arrow
 			frmMain.lblStatus.Text = AppSettings.GetText(5, String.Empty, String.Empty, String.Empty)
+		Finally
+			If tfpParser IsNot Nothing Then
+				tfpParser.Close()
+			End If
 		End Try
 	End Sub
 End Module
