@@ -65,19 +65,19 @@ Partial Public Class DC_Main
             Dim thisobject As TreeListDataSource
             Dim myitem As TreeObject = DirectCast(PathListView.SelectedObjects(0), TreeObject)
 
-            ' Rows with an ArchiveId of 0 or more can be renamed and moved but not deleted, and
-            ' the other rows the reverse.
+            ' Rows with an ArchiveId of 0 or more cannot be renamed, moved or deleted, and the
+            ' other rows can be.
             If myitem.ArchiveId > -1 Then
-                MenuFsRename.Enabled = True
-                MenuFsMove.Enabled = True
-                MenuFsDelete.Enabled = False
-            Else
                 MenuFsRename.Enabled = False
                 MenuFsMove.Enabled = False
+                MenuFsDelete.Enabled = False
+            Else
+                MenuFsRename.Enabled = True
+                MenuFsMove.Enabled = True
                 MenuFsDelete.Enabled = True
             End If
 
-            If fl.FileExists(myitem.filename, False) Then
+            If fl.FileExists(Path.Combine(myitem.folder_name, myitem.filename), False) Then
                 CompareFilesToolStripMenuItem.Visible = True
             Else
                 CompareFilesToolStripMenuItem.Visible = False
