@@ -39,6 +39,7 @@ Partial Public Class DC_Main
                         Node.LastNode.SelectedImageIndex = 19
                     Next
                 Catch ex As Exception
+                    Throw
                 End Try
             End If
         Catch ex As System.Exception
@@ -331,7 +332,7 @@ Partial Public Class DC_Main
         Dim path As String
         With FolderBrowserDialog1
             .ShowNewFolderButton = False
-            .ShowDialog()
+            If .ShowDialog() <> DialogResult.OK Then Exit Sub
         End With
         path = FolderBrowserDialog1.SelectedPath
         ' An empty SelectedPath adds nothing.
@@ -383,7 +384,7 @@ Partial Public Class DC_Main
                         ' This is true when the new path lies inside an entry that is already
                         ' included. With ExcludeIt it is added as an exclusion under that parent.
                         ' With Silent it is not added at all. Otherwise the user chooses.
-                        If InStr(1, path, PathItem) > 0 AndAlso CStr(PathListView.Items(pointer).Tag) = "INCLUDE" Then
+                        If InStr(1, path, PathItem, CompareMethod.Text) > 0 AndAlso CStr(PathListView.Items(pointer).Tag) = "INCLUDE" Then
                             If ExcludeIt = True Then
                                 chkinclude = False
                                 Exit For
@@ -404,7 +405,7 @@ Partial Public Class DC_Main
                         End If
                         ' This is the reverse case: an included entry inside the new path is made
                         ' redundant, so it is tagged REMOVED and reported.
-                        If InStr(PathItem, path) > 0 And CStr(PathListView.Items(pointer).Tag) = "INCLUDE" Then
+                        If InStr(1, PathItem, path, CompareMethod.Text) > 0 And CStr(PathListView.Items(pointer).Tag) = "INCLUDE" Then
                             strPath = strPath & Modal_MsgHand(75, PathListView.Items(pointer).Text, path, String.Empty) + vbNewLine
                             PathListView.Items(pointer).Tag = "REMOVED"
                         End If
@@ -492,12 +493,12 @@ Partial Public Class DC_Main
                             ' identical paths the first is removed on its pass, and the second
                             ' then survives because its only rival is REMOVED.
                             If CStr(PathListView.Items(pointer).Tag) <> "REMOVED" Then
-                                If InStr(ptr2Path, ptr1Path) > 0 AndAlso CStr(PathListView.Items(pointer).Tag) = "INCLUDE" _
+                                If InStr(1, ptr2Path, ptr1Path, CompareMethod.Text) > 0 AndAlso CStr(PathListView.Items(pointer).Tag) = "INCLUDE" _
                             And CStr(PathListView.Items(i).Tag) <> "EXCLUDE" Then
                                     PathListView.Items(i).Tag = "REMOVED"
                                     ChkWarningDupFound = True
                                 End If
-                                If InStr(ptr1Path, ptr2Path) > 0 AndAlso CStr(PathListView.Items(i).Tag) = "INCLUDE" _
+                                If InStr(1, ptr1Path, ptr2Path, CompareMethod.Text) > 0 AndAlso CStr(PathListView.Items(i).Tag) = "INCLUDE" _
                             And CStr(PathListView.Items(pointer).Tag) <> "EXCLUDE" Then
                                     PathListView.Items(pointer).Tag = "REMOVED"
                                     ChkWarningDupFound = True
