@@ -172,25 +172,25 @@ Partial Public Class DC_Main
     ''' and all act on the first selected entry's folder.
     ''' </summary>
     Private Sub OnSelectPathSubs_Context(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If DuplicateListView.FocusedItem IsNot Nothing Then
+        If DuplicateListView.SelectedObjects.Count > 0 Then
             Dim path As Path_Entry = DuplicateListView.SelectedObjects.Item(0)
             SelectPathSubs(path.folder_name, False, True, False)
         End If
     End Sub
     Private Sub OnSelectPathUnderSubs_Context(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If DuplicateListView.FocusedItem IsNot Nothing Then
+        If DuplicateListView.SelectedObjects.Count > 0 Then
             Dim path As Path_Entry = DuplicateListView.SelectedObjects.Item(0)
             SelectPathSubs(path.folder_name, True, True, False)
         End If
     End Sub
     Private Sub OnUnselectPathSubs_Context(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If DuplicateListView.FocusedItem IsNot Nothing Then
+        If DuplicateListView.SelectedObjects.Count > 0 Then
             Dim path As Path_Entry = DuplicateListView.SelectedObjects.Item(0)
             SelectPathSubs(path.folder_name, False, False, False)
         End If
     End Sub
     Private Sub OnUnselectPathUnderSubs_Context(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If DuplicateListView.FocusedItem IsNot Nothing Then
+        If DuplicateListView.SelectedObjects.Count > 0 Then
             Dim path As Path_Entry = DuplicateListView.SelectedObjects.Item(0)
             SelectPathSubs(path.folder_name, True, False, False)
         End If
@@ -453,6 +453,7 @@ Partial Public Class DC_Main
         Dim SizeOfExcludes As Decimal
         Dim folder_name As String
         Dim FileListView_Item As ListViewItem
+        Dim cmd As SQLiteCommand = Nothing
 
         Try
             ' A negative id means no folder is shown, so the list is cleared, disabled and greyed.
@@ -466,7 +467,6 @@ Partial Public Class DC_Main
                 SizeOfKeeps = 0
                 SizeOfExcludes = 0
                 'create arraylists of files (one for delete(keep), one for do not delete(act_keep)
-                Dim cmd As SQLiteCommand
                 cmd = sq_db.CreateCommand
                 cmd.CommandText = sql_getfiles & CStr(id)
                 Dim rdr As SQLiteDataReader = cmd.ExecuteReader
@@ -483,6 +483,7 @@ Partial Public Class DC_Main
                     End While
                     rdr.Close()
                 End Using
+                cmd.Dispose()
 
                 'get the number of files in this subfolder that have been archived 
                 cmd = sq_db.CreateCommand
@@ -556,10 +557,9 @@ Partial Public Class DC_Main
                             ' The backslash is appended so D1 has the same form as inArch_subpath.
                             ' For entries at the archive root, both stay empty and match.
                             If inArch_subpath <> String.Empty Then D1 = D1 & "\"
-                            ' Like compares against a pattern. Only entries directly inside the
-                            ' inner folder match, and any ?, *, # or [ ] in the folder name act as
-                            ' wildcards.
-                            If D1 Like inArch_subpath Then
+                            ' The names are compared as plain text. Only entries directly inside
+                            ' the inner folder match.
+                            If D1 = inArch_subpath Then
                                 Dim str As String = Path.GetFileName(e.FileName)
 
                                 ' Directory entries have no file name part and are skipped.
@@ -655,6 +655,8 @@ Msg:
             ' Any failure, such as a missing folder or an unreadable archive, keeps the rows added
             ' so far and shows only a message in the size label.
             TotalSizeLabel.Text = GetMiscString(204)
+        Finally
+            If cmd IsNot Nothing Then cmd.Dispose()
         End Try
     End Sub
 
