@@ -192,7 +192,10 @@ Partial Public Class DC_Main
         OpenExploreHere()
     End Sub
     Private Sub CopyBranchText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        OpenExploreHere()
+        Dim nItem As FolderData.ListBranch = FolderTree.SelectedObject
+        If nItem IsNot Nothing AndAlso Not String.IsNullOrEmpty(nItem.filepath) Then
+            Clipboard.SetText(nItem.filepath)
+        End If
     End Sub
 
     Private Sub FolderTree_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs)
@@ -223,7 +226,7 @@ Partial Public Class DC_Main
         Try
             Cursor = Cursors.WaitCursor
 
-            ' Holds the last path that was toggled. A later selected folder whose path contains it
+            ' Holds the last path that was toggled. A later selected folder whose path lies under it
             ' is skipped. Selecting C:\Music, C:\Music\Rock and D:\X toggles C:\Music and D:\X
             ' only. Only the most recent toggled path is compared.
             Dim DupeMatch As String = String.Empty
@@ -233,7 +236,7 @@ Partial Public Class DC_Main
                         Dim enteredSel As Boolean = False
 
                         If DupeMatch <> String.Empty Then
-                            If nObject.filepath.Contains(DupeMatch) Then enteredSel = True
+                            If nObject.filepath.StartsWith(DupeMatch.TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar, StringComparison.OrdinalIgnoreCase) Then enteredSel = True
                         End If
                         If Not enteredSel Then
                             PickTools.ChangePick(nToggle, PickTools.PickScope.Folder, nObject.filepath)
@@ -636,8 +639,8 @@ Partial Public Class DC_Main
                 e.Cancel = True
             Else
 
-                ' The first selected row is taken as the row being edited.
-                Dim nRow As DuplicateRow = DuplicateFiles.SelectedObjects(0)
+                ' The row being edited is taken from the edit event.
+                Dim nRow As DuplicateRow = e.RowObject
                 Dim oFile As String = System.IO.Path.Combine(nRow.folder_name, nRow.filename)
                 Dim nFile As String = System.IO.Path.Combine(nRow.folder_name, newValue)
 
