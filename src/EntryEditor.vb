@@ -10,6 +10,7 @@ Friend NotInheritable Class EntryEditor
     ''' Holds -1 when no single stored entry matches the fields, otherwise that entry's array index.
     ''' </summary>
     Public SelectedRow As Integer = -1
+    Private boldRowFont As Font = Nothing
 
     Private Sub EntryEditor_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         If SystemInformation.HighContrast = True Then Me.BackColor = SystemColors.Window
@@ -61,7 +62,8 @@ Friend NotInheritable Class EntryEditor
                     lvi.SubItems.Add(AppSettings.TypeCategory(i))
                     lvi.SubItems.Add(AppSettings.TypeCustom(i))
                     lvi.UseItemStyleForSubItems = False
-                    lvi.Font = New Font(lvi.Font, FontStyle.Bold)
+                    If boldRowFont Is Nothing Then boldRowFont = New Font(lvi.Font, FontStyle.Bold)
+                    lvi.Font = boldRowFont
                     ' Tag keeps the array index because sorting reorders the rows, so a row's
                     ' position in the list is not its index.
                     lvi.Tag = i
@@ -251,6 +253,10 @@ Friend NotInheritable Class EntryEditor
     Private Sub SecondFieldBox_TextChanged(sender As Object, e As EventArgs) Handles SecondFieldBox.TextChanged
         PopulateAddCustomTile()
         Me.SelectedRow = -1
+    End Sub
+    Private Sub EntryEditor_DisposedFont(sender As Object, e As EventArgs) Handles Me.Disposed
+        If boldRowFont IsNot Nothing Then boldRowFont.Dispose()
+        boldRowFont = Nothing
     End Sub
     Private Sub EntryEditor_Resize(sender As Object, e As EventArgs) Handles Me.ResizeEnd
         PopulateButtons()
