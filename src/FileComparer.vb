@@ -18,6 +18,9 @@ Public NotInheritable Class FileComparer
     ''' </summary>
     Private firstLoaded As Boolean
 
+    ' Length of the first file, kept alongside the cached block.
+    Private firstFileLength As Long
+
     'this byte array stores the first file as we go through it a chunk at a time
     Private firstBuffer As Byte()
 
@@ -63,9 +66,9 @@ Public NotInheritable Class FileComparer
 
         Dim blockLength As Integer
 
-        Dim secondStream As IO.FileStream
+        Dim secondStream As IO.FileStream = Nothing
 
-        Dim firstStream As IO.FileStream
+        Dim firstStream As IO.FileStream = Nothing
 
         Dim isEqual As Boolean
 
@@ -101,6 +104,7 @@ Public NotInheritable Class FileComparer
 
                 ReDim firstBuffer(blockLength - 1)
                 firstStream.Read(firstBuffer, 0, blockLength)
+                firstFileLength = firstStream.Length
                 usingCached = False
 
             End If
@@ -121,7 +125,8 @@ Public NotInheritable Class FileComparer
 
             Loop
 
-            firstLoaded = True
+            If secondStream.Length <> firstFileLength Then isEqual = False
+            firstLoaded = usingCached OrElse firstFileLength <= compareBlockSize
             If usingCached = False Then firstStream.Close()
             secondStream.Close()
 
@@ -130,6 +135,8 @@ Public NotInheritable Class FileComparer
             Return isEqual
 
         Catch
+            If firstStream IsNot Nothing Then firstStream.Close()
+            If secondStream IsNot Nothing Then secondStream.Close()
             Return False
 
         End Try
@@ -140,8 +147,8 @@ Public NotInheritable Class FileComparer
         Dim firstRead As Integer
         Dim secondRead As Integer
 
-        Dim firstStream As IO.FileStream
-        Dim secondStream As IO.FileStream
+        Dim firstStream As IO.FileStream = Nothing
+        Dim secondStream As IO.FileStream = Nothing
 
         Dim firstLength As Long
         Dim secondLength As Long
@@ -171,6 +178,7 @@ Public NotInheritable Class FileComparer
             firstRead = differenceBlockSize
             secondRead = differenceBlockSize
 
+            firstLoaded = False
             firstBuffer = New Byte(firstRead - 1) {}
             Dim secondBuffer As Byte() = New Byte(secondRead - 1) {}
 
@@ -234,6 +242,8 @@ Public NotInheritable Class FileComparer
                 Return True
             End If
         Catch
+            If firstStream IsNot Nothing Then firstStream.Close()
+            If secondStream IsNot Nothing Then secondStream.Close()
             Return False
 
         End Try

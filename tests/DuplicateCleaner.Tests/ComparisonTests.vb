@@ -13,8 +13,8 @@ Public Class ComparisonTests
     End Function
 
     ' C6: FilesIdentical holds only for the same bytes, over several blocks; a changed byte late in
-    ' the file, a shorter file or a missing one fail; with only the second file changed, the first
-    ' file's block held from the last call is used.
+    ' the file, a shorter file (also one that ends on a block's end) or a missing one fail; with only
+    ' the second file changed, the first file's block held from the last call is used.
     <Fact>
     Public Sub FilesIdentical_ComparesBlocks()
         Dim bytes = Data(10000), late = Data(10000)
@@ -23,6 +23,8 @@ Public Class ComparisonTests
         Assert.True(New FileComparer(first, Temp(bytes)).FilesIdentical())
         Assert.False(New FileComparer(first, Temp(late)).FilesIdentical())
         Assert.False(New FileComparer(first, Temp(Data(9999))).FilesIdentical())
+        Assert.False(New FileComparer(Temp(Data(8192)), Temp(Data(4096))).FilesIdentical())
+        Assert.False(New FileComparer(Temp({1, 2, 3}), Temp({1, 2, 3, 0})).FilesIdentical())
         Assert.False(New FileComparer(first, first & ".missing").FilesIdentical())
         Dim small As New FileComparer(Temp({1, 2, 3}), Temp({1, 2, 3}))
         Assert.True(small.FilesIdentical())
