@@ -13,8 +13,8 @@ Module FileHasher
 				Using agsSHA1 = New System.Security.Cryptography.SHA1Managed
 					If intLength > 0 Then
 						Dim inbytData(intLength - 1) As Byte
-						FS.Read(inbytData, 0, intLength)
-						inbytHash = agsSHA1.ComputeHash(inbytData, 0, intLength)
+						Dim intRead As Integer = FS.Read(inbytData, 0, intLength)
+						inbytHash = agsSHA1.ComputeHash(inbytData, 0, intRead)
 					Else
 						inbytHash = agsSHA1.ComputeHash(FS)
 					End If
@@ -44,8 +44,8 @@ Module FileHasher
 				Using agsSHA256 = New System.Security.Cryptography.SHA256Managed
 					If intLength > 0 Then
 						Dim inbytData(intLength - 1) As Byte
-						FS.Read(inbytData, 0, intLength)
-						inbytHash = agsSHA256.ComputeHash(inbytData, 0, intLength)
+						Dim intRead As Integer = FS.Read(inbytData, 0, intLength)
+						inbytHash = agsSHA256.ComputeHash(inbytData, 0, intRead)
 					Else
 						inbytHash = agsSHA256.ComputeHash(FS)
 					End If
@@ -72,14 +72,15 @@ Module FileHasher
 		Dim inbytHash() As Byte
 		Try
 			Using FS As New System.IO.FileStream(ingFullPath, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
-				Dim agsMD5 = System.Security.Cryptography.MD5.Create()
+				Using agsMD5 = System.Security.Cryptography.MD5.Create()
 				If intLength > 0 Then
 					Dim inbytData(intLength - 1) As Byte
-					FS.Read(inbytData, 0, intLength)
-					inbytHash = agsMD5.ComputeHash(inbytData, 0, intLength)
+					Dim intRead As Integer = FS.Read(inbytData, 0, intLength)
+					inbytHash = agsMD5.ComputeHash(inbytData, 0, intRead)
 				Else
 					inbytHash = agsMD5.ComputeHash(FS)
 				End If
+				End Using
 			End Using
 			Dim intCount As Byte
 			For intCount = 0 To inbytHash.Length - 1
