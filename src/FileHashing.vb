@@ -44,20 +44,22 @@ Module FileHashing
                                     FileShare.Read)
             End Try
             Dim digest As Byte()
+            Using stream
             Using hasher As SHA1Managed = New SHA1Managed()
                 If byteCount > 0 Then
                     ' The buffer is sized to byteCount, so a large prefix setting is allocated in
                     ' full for every file.
                     Dim buffer As Byte() = New [Byte](byteCount - 1) {}
-                    stream.
+                    Dim bytesRead As Integer = stream.
                                                     Read(buffer, 0, byteCount)
-                    digest = hasher.ComputeHash(buffer, 0, byteCount)
+                    digest = hasher.ComputeHash(buffer, 0, bytesRead)
                 Else
                     ' Streams the file through the hasher, so whole-file hashing does not hold the
                     ' file in memory.
                     digest =
                                                 hasher.ComputeHash(CType(stream, Stream))
                 End If
+            End Using
             End Using
             stream.Close()
             stream.Dispose()
@@ -96,16 +98,18 @@ Module FileHashing
                                     FileShare.Read)
             End Try
             Dim digest As Byte()
+            Using stream
             Using hasher As SHA256Managed = New SHA256Managed()
                 If byteCount > 0 Then
                     Dim buffer As Byte() = New [Byte](byteCount - 1) {}
-                    stream.
+                    Dim bytesRead As Integer = stream.
                                                     Read(buffer, 0, byteCount)
-                    digest = hasher.ComputeHash(buffer, 0, byteCount)
+                    digest = hasher.ComputeHash(buffer, 0, bytesRead)
                 Else
                     digest =
                                                 hasher.ComputeHash(CType(stream, Stream))
                 End If
+            End Using
             End Using
             stream.Close()
             stream.Dispose()
@@ -142,16 +146,18 @@ Module FileHashing
                                     FileShare.Read)
             End Try
             Dim digest As Byte()
+            Using stream
             Using hasher As SHA512Managed = New SHA512Managed()
                 If byteCount > 0 Then
                     Dim buffer As Byte() = New [Byte](byteCount - 1) {}
-                    stream.
+                    Dim bytesRead As Integer = stream.
                                                     Read(buffer, 0, byteCount)
-                    digest = hasher.ComputeHash(buffer, 0, byteCount)
+                    digest = hasher.ComputeHash(buffer, 0, bytesRead)
                 Else
                     digest =
                                                 hasher.ComputeHash(CType(stream, Stream))
                 End If
+            End Using
             End Using
             stream.Close()
             stream.Dispose()
@@ -189,18 +195,20 @@ Module FileHashing
             End Try
 
             Dim digest As Byte()
+            Using stream
             Using hasher As MD5 = MD5.Create()
                 If byteCount > 0 Then
                     Dim buffer As Byte() = New [Byte](byteCount - 1) {}
-                    stream.
+                    Dim bytesRead As Integer = stream.
                                                     Read(buffer, 0, byteCount)
-                    digest = hasher.ComputeHash(buffer, 0, byteCount)
+                    digest = hasher.ComputeHash(buffer, 0, bytesRead)
                 Else
                     digest =
                                                 hasher.ComputeHash(CType(stream, Stream))
                 End If
                 stream.Close()
                 stream.Dispose()
+            End Using
             End Using
 
             Dim hash As String = String.Empty
