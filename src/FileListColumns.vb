@@ -330,7 +330,9 @@ Partial Module FileListColumns
             Dim dbimage As New ImageLoader2
             dbimage.TryLoadBitmap(path, bitthumb)
             If Not bitthumb Is Nothing Then
-                Return createThumbnail2(bitthumb, AppInfo.BufferSize, isReadOnly, False, withFolderIcon)
+                Dim thumb As Image = createThumbnail2(bitthumb, AppInfo.BufferSize, isReadOnly, False, withFolderIcon)
+                bitthumb.Dispose()
+                Return thumb
             End If
             Return ImageResources.Image037
         Catch
@@ -360,7 +362,11 @@ Partial Module FileListColumns
     ''' </summary>
     Public Function LoadThumbnailFromSource(path As String, isReadOnly As Boolean, withFolderIcon As Boolean) As Image
         Try
-            Return createThumbnail2(NativeFileApi.GetFileIcon(path, False, True).ToBitmap, AppInfo.BufferSize, isReadOnly, True, withFolderIcon)
+            Using ico As Icon = NativeFileApi.GetFileIcon(path, False, True)
+                Using iconBitmap As Bitmap = ico.ToBitmap
+                    Return createThumbnail2(iconBitmap, AppInfo.BufferSize, isReadOnly, True, withFolderIcon)
+                End Using
+            End Using
         Catch
             Return ImageResources.Image037
         End Try
@@ -393,7 +399,9 @@ Partial Module FileListColumns
                 Else
                     ' The thumbnail is made at p_size square and then drawn into the
                     ' aspect-correct rectangle worked out above.
-                    g.DrawImage(p_bitmap.GetThumbnailImage(p_size, p_size, Function() False, IntPtr.Zero), New RectangleF(_pos, _size))
+                    Using thumbImg As Image = p_bitmap.GetThumbnailImage(p_size, p_size, Function() False, IntPtr.Zero)
+                        g.DrawImage(thumbImg, New RectangleF(_pos, _size))
+                    End Using
                 End If
                 ' The read-only overlay covers the whole square. The folder icon is a 33x16 badge
                 ' in the top-right corner.
