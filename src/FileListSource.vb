@@ -68,6 +68,7 @@ Friend NotInheritable Class FileListSource
         If RatingFilter(SortLevel) > 0 And Not ShowAll Then Return True
         If NameFilter(SortLevel) <> String.Empty Then Return True
         If TagFilter(SortLevel) <> String.Empty Then Return True
+        If KeywordFilter(SortLevel) <> String.Empty Then Return True
         If RangeFilter(SortLevel) <> String.Empty Then Return True
 
         Return False

@@ -33,6 +33,16 @@ Public Class ResultsTests
         Assert.Equal(-1, s.FindRow(0, "png", names))
     End Sub
 
+    ' A keyword filter alone counts as a filter, since LoadRows narrows the rows by it; so the bulk
+    ' actions warn that rows are hidden.
+    <Fact>
+    Public Sub HasFilters_CountsKeywordAlone()
+        Dim s = Rows(1)
+        Assert.False(s.HasFilters())
+        s.KeywordFilter(0) = "holiday"
+        Assert.True(s.HasFilters())
+    End Sub
+
     ' D1: the band flag flips at each new set key, so neighbouring sets alternate; a leading key of 0
     ' starts on False.
     <Fact>
