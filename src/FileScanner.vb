@@ -302,11 +302,12 @@ Public Module FileScanner
                     ArchivePass = True
                 End If
                 '
-                If ArchivePass AndAlso match_pathfilename.Length < 260 Then
+                If ArchivePass AndAlso AppSettings.ScanFolders(i).Path.Length - 1 < 260 Then
                     match_pathfilename = AppSettings.ScanFolders(i).Path
                     ' Removes the one-character folder suffix to get the archive file path.
                     match_pathfilename = match_pathfilename.Substring(0, match_pathfilename.Length() - 1)
                     folder_zipfilename_find = String.Empty
+                    zipFile1 = Nothing
                     'find archive files
                     Try
                         zipFile1 = Ionic.Zip.ZipFile.Read(match_pathfilename)
@@ -493,6 +494,9 @@ Public Module FileScanner
                         ' An archive that cannot be read is logged with its path and message, and
                         ' the scan goes on with the next item.
                         outpath.AppendLine(StringDecoder.Decode(-151169948) & match_pathfilename & StringDecoder.Decode(-151137323) & ex3.Message)
+                        If zipFile1 IsNot Nothing Then
+                            zipFile1.Dispose()
+                        End If
                     End Try
                 End If
             End If
