@@ -127,7 +127,7 @@ Module FileTreeHelper
 
     ''' <summary>
     ''' Kind 1 nodes and protected nodes are left as they are. The value returned is what the tree
-    ''' then shows as the check state, even when the node was skipped.
+    ''' then shows as the check state, so a skipped node shows its state unchanged.
     ''' </summary>
     Public Function ApplyCheckState(e As FileNode, ByVal as1 As Boolean, ByVal by As Boolean) As Boolean
         If e.Kind <> 1 And Not e.IsProtected Then
@@ -146,7 +146,7 @@ Module FileTreeHelper
             AppContext.GetCurrent().GetMainForm().UpdateMarkedCounts(True, False)
             AppContext.GetCurrent().GetMainForm().UpdateMenuEdit()
         End If
-        Return as1
+        Return e.Checked
     End Function
 
     ''' <summary>
