@@ -179,6 +179,7 @@ Module FingerprintMatcher
 
                     ' updateWhere is rebuilt here as the condition of the per-row candidate query.
                     updateWhere = String.Empty
+                    drillCmd.Parameters.Clear()
 
                     If options.UseMasterFolders = True Or options.IgnoreWithinMasterFolders = True Then
                         updateWhere = StringDecoder.Decode(-151168640) & tr1ID.ToString & StringDecoder.Decode(-151168920) & CInt((groupReader(StringDecoder.Decode(-151143117)))).ToString
