@@ -16,8 +16,8 @@ Friend Module FormLocalizer
         Dim frm As MainForm
         Dim noneText As String
         Dim selectedIndex As Integer
-        ' Any exception, including an out-of-range saved combo index, ends the method here and is
-        ' only reported in a message box. Nothing after the failing line runs.
+        ' Any exception, including an out-of-range saved combo index, ends the method here, is
+        ' reported in a message box and resumes layout. Nothing else after the failing line runs.
         Try
             frm = AppContext.Forms.MainForm
             ' Suspends layout so that changing hundreds of captions does not trigger a layout pass
@@ -409,6 +409,9 @@ Friend Module FormLocalizer
             AppContext.Forms.MainForm.ResizeButtons()
             frm = Nothing
         Catch ex As Exception
+            If frm IsNot Nothing Then
+                frm.ResumeLayout()
+            End If
             MsgBox(StringDecoder.Decode(-151180847) & ex.Message, MsgBoxStyle.OkOnly, Nothing)
         End Try
     End Sub
