@@ -57,6 +57,8 @@ Module HashCacheDatabase
 
             connection.Close()
         Catch
+        Finally
+            If connection IsNot Nothing Then connection.Close()
         End Try
 
         Return groupCount
