@@ -10,7 +10,7 @@ Friend NotInheritable Class HashUtil
             Dim i As Integer = 0
             Do While (i < str.Length)
                 ' Each UTF-16 code unit is hashed as one value, not split into bytes.
-                ret = (CUInt(AscW(str(i))) Xor ret) * 16777619UI
+                ret = CUInt(((CULng(AscW(str(i))) Xor ret) * 16777619UL) And &HFFFFFFFFUL)
                 i += 1
             Loop
         End If
