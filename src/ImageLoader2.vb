@@ -2,7 +2,7 @@ Imports FreeImageAPI
 
 ''' <summary>
 ''' Loads pictures through FreeImage and hands them back as GDI+ bitmaps. The FreeImage handles
-''' never outlive a call, except when an exception is thrown.
+''' never outlive a call.
 ''' </summary>
 Public NotInheritable Class ImageLoader2
 
@@ -42,6 +42,9 @@ Public NotInheritable Class ImageLoader2
             Return True
         Catch
             Return False
+        Finally
+            FreeImage.UnloadEx(_bm)
+            FreeImage.UnloadEx(_tb)
         End Try
     End Function
 
@@ -63,9 +66,12 @@ Public NotInheritable Class ImageLoader2
             ' The format is detected from the file, and JPEG_FAST trades some quality for decode
             ' speed.
             bm = FreeImage.LoadEx(FileName, FREE_IMAGE_LOAD_FLAGS.JPEG_FAST)
-            outBmp = FreeImage.GetBitmap(bm)
-            FreeImage.Unload(bm)
-            bm.SetNull()
+            Try
+                outBmp = FreeImage.GetBitmap(bm)
+            Finally
+                FreeImage.Unload(bm)
+                bm.SetNull()
+            End Try
             Return True
         Catch
             Return False

@@ -52,6 +52,11 @@ Namespace Global.FreeImageAPI
             Throw Unavailable()
         End Sub
 
+        Public Shared Sub UnloadEx(ByRef dib As FIBITMAP)
+            ' A set handle is unloaded and nulled, a null one left alone; no load succeeds here, so each is null.
+            dib.SetNull()
+        End Sub
+
     End Class
 
     Public NotInheritable Class FreeImageBitmap
