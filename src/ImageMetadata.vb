@@ -219,7 +219,7 @@ Public NotInheritable Class ImageMetadata
                     fNumber = CSng(Math.Pow(2, (num2 / 2.0F)))
                     Exit Select
                 Case 34855
-                    isoSpeed = ReadShort(item.Value)
+                    isoSpeed = System.BitConverter.ToUInt16(item.Value, &H0)
                     Exit Select
                 Case &H132
                     dateTaken = DateTime.ParseExact(ReadString(item.Value), StringDecoder.Decode(-151142178), Nothing)
