@@ -34,7 +34,11 @@ Partial Friend NotInheritable Class ImageViewerForm
 							Debug.WriteLine("Cancelling bgWorker: " & ingFullPath)
 						Else
 							'Run BgWorker
+							Dim imgPrevious As System.Drawing.Image = pcvzThumb.Image
 							pcvzThumb.Image = pcttThumbRefresh.Image
+							If imgPrevious IsNot Nothing AndAlso imgPrevious IsNot pcttThumbRefresh.Image Then
+								imgPrevious.Dispose()
+							End If
 							pcvzThumb.SizeMode = PictureBoxSizeMode.CenterImage
 							pbgwImageLoader.RunWorkerAsync(ingFullPath)
 							pinqAllImages.RemoveAll()
