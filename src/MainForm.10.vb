@@ -97,8 +97,8 @@ Partial Public NotInheritable Class MainForm
 
     'goto the item that matches this item
     Private Sub NavigateToRelatedItem(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GetMenuItemSlot14.Click
-        Dim dbRead As SQLiteDataReader
-        Dim dbCom As SQLiteCommand
+        Dim dbRead As SQLiteDataReader = Nothing
+        Dim dbCom As SQLiteCommand = Nothing
         Dim item2 As Integer
         Dim FoundItemToSelect As Boolean
         Try
@@ -174,6 +174,9 @@ Partial Public NotInheritable Class MainForm
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            If dbRead IsNot Nothing Then dbRead.Close()
+            If dbCom IsNot Nothing Then dbCom.Dispose()
         End Try
     End Sub
 
@@ -531,6 +534,7 @@ Partial Public NotInheritable Class MainForm
             End If
         Catch ex As Exception
 
+            Cursor = Cursors.Default
             MsgBox(StringDecoder.Decode(-151135797)) ' error starting program
 
         End Try
