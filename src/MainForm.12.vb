@@ -77,9 +77,10 @@ Partial Public NotInheritable Class MainForm
 
     Private Sub DrawBorder(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pnlSelect.Paint
         'Draw black border across left side of the panel
-        Dim p As New Pen(Color.Black, 1)
-        ' Height - 1 is the last visible pixel row, so the line spans the full panel height.
-        e.Graphics.DrawLine(p, 0, 0, 0, pnlSelect.Height - 1)
+        Using p As New Pen(Color.Black, 1)
+            ' Height - 1 is the last visible pixel row, so the line spans the full panel height.
+            e.Graphics.DrawLine(p, 0, 0, 0, pnlSelect.Height - 1)
+        End Using
     End Sub
 
     Private Sub SyncPanelWidth(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkAutoFileSize.SizeChanged
@@ -486,8 +487,8 @@ Partial Public NotInheritable Class MainForm
                     ' The scan starts in OnRequestCompleted, on the form's thread.
             End Select
 
-            ' If anything above throws, e.Result stays Nothing and OnRequestCompleted fails in its
-            ' own Catch.
+            ' If anything above throws, e.Result stays Nothing, which OnRequestCompleted reads as an
+            ' empty request (MarkRequest is a structure), so the list and totals are still refreshed.
             e.Result = bpx
         Catch
         End Try
