@@ -350,6 +350,7 @@ Partial Public NotInheritable Class MainForm
                 GetFolderListView().SuspendLayout()
                 GetFolderListView().BeginUpdate()
                 GetFolderListView().Font = AppSettings.ListFont
+                GetFolderListView().Items.Clear()
                 GetFolderListView().Items.AddRange(result.Items.ToArray())
                 ' The items are sorted by the first column after the whole batch is added, so the
                 ' sort runs once.
