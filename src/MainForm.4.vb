@@ -582,6 +582,7 @@ Partial Public NotInheritable Class MainForm
             GetMenuItemSlot13.Enabled = False
             ArchiveCheckBox.Enabled = False
             ExportMenuItem.Enabled = False
+            menu_CopyTo.Enabled = False
             UpdateMenuItem.Enabled = False
             Buttons_Results_DeleteSuccessB.Enabled = False
             Buttons_Results_DeleteSucessAX.Enabled = False
