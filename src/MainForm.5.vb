@@ -447,7 +447,7 @@ Partial Public NotInheritable Class MainForm
                 ChangeFormMode(ViewMode.ScanLocation, False)
                 ' Only Ignore starts the scan despite overlapping folders. Abort and Retry both
                 ' return to the location view.
-                If MsgBox(AppSettings.Translate(420, String.Empty, String.Empty) & StringDecoder.Decode(-151137323) & real_paths, MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, AppSettings.Translate(119, String.Empty, String.Empty)) <> MsgBoxResult.Ignore Then Exit Sub
+                If MsgBox(AppSettings.Translate(420, String.Empty, String.Empty) & StringDecoder.Decode(-151137323) & real_paths, MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Critical, AppSettings.Translate(119, String.Empty, String.Empty)) <> MsgBoxResult.Ignore Then Exit Sub
             End If
 
             ' The free-space test runs only when that option is checked, and it compares against
