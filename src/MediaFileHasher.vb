@@ -25,7 +25,7 @@ Friend Module MediaFileHasher
         Try
             ' MediaFoundationReader decodes the file to sound samples, so the hash covers the
             ' audio rather than the tags, and files differing only in tags match.
-            Dim oMediaFoundationReader As MediaFoundationReader = New MediaFoundationReader(FilePath)
+            Using oMediaFoundationReader As MediaFoundationReader = New MediaFoundationReader(FilePath)
             If IsNothing(oMediaFoundationReader) Then Return NO_TITLE_ERRONEOUS_TAGS
             ' The buffer holds two measure blocks: 2 × 384,000 = 768,000 bytes, about two seconds
             ' of CD-quality sound per read.
@@ -36,11 +36,12 @@ Friend Module MediaFileHasher
                 ' The helper stores the byte count and returns it, so the loop ends when Read
                 ' returns 0.
                 While InlineAssignHelper(bytesRead, oMediaFoundationReader.Read(arrBytes, 0, totalBytesToRead)) > 0
-                    md5.TransformBlock(arrBytes, 0, totalBytesToRead, Nothing, 0)
+                    md5.TransformBlock(arrBytes, 0, bytesRead, Nothing, 0)
                 End While
                 ' Finishing with an empty final block completes the hash so md5.Hash can be read.
                 md5.TransformFinalBlock(New Byte(-1) {}, 0, 0)
                 Return Format(md5.Hash)
+            End Using
             End Using
         Catch
             ' Any failure, including an unreadable or unsupported file, returns this marker
