@@ -124,7 +124,9 @@ Module NativeFile
 	''' </summary>
 	Public Function BreakHardLinks(ByRef aFilePath As String) As Boolean
 		Try
-			If GetExtraLinkCount(aFilePath) > 0 Then
+			Dim nExtraLinks As Integer = GetExtraLinkCount(aFilePath)
+			If nExtraLinks < 0 Then Return False
+			If nExtraLinks > 0 Then
 				Dim tempPath As String = aFilePath & ".hld"
 
 				' Throws if a .hld file already exists, which ends with False and a message box.
