@@ -46,6 +46,10 @@ Module NativeFileApi
 	<DllImport("shell32.dll", CharSet:=CharSet.Auto)> _
 	Public Function SHGetFileInfo(ByVal pidl As String, ByVal fileAttributes As Integer, ByRef psfi As ShellFileInfo, ByVal cbSizeFileInfo As Integer, ByVal wFlags As Integer) As IntPtr
 	End Function
+
+	<DllImport("user32.dll", SetLastError:=True)> _
+	Private Function DestroyIcon(ByVal hIcon As IntPtr) As Boolean
+	End Function
 #End Region
 
 #Region "Structures"
@@ -160,7 +164,9 @@ Module NativeFileApi
 		' A zero return means the shell found no information, so no icon is built.
 		If SHGetFileInfo(FilePath, 128, fi, Runtime.InteropServices.Marshal.SizeOf(fi),
 							  IconFlag).ToInt32() = 0 Then Return Nothing
-		Return System.Drawing.Icon.FromHandle(fi.IconHandle)
+		Dim ico As Icon = CType(System.Drawing.Icon.FromHandle(fi.IconHandle).Clone(), Icon)
+		DestroyIcon(fi.IconHandle)
+		Return ico
 	End Function
 
 	''' <summary>
