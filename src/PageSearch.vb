@@ -370,23 +370,24 @@ Module PageSearch
 
                         If options.ProcessSpecialFormats AndAlso AppUtils.IsExcludedFile(imagePath, False, True, False) Then
                             Dim pageBitmap As Bitmap = Nothing
+                            Try
+                                If options.UseExtendedLoader Then
+                                    imageSize = loader.GetImageSize(imagePath)
+                                    loader.TryLoadBitmap(imagePath, pageBitmap)
+                                Else
+                                    loader.LoadBitmapWithInfo(imagePath, pageBitmap, False, Nothing)
+                                End If
 
-                            If options.UseExtendedLoader Then
-                                imageSize = loader.GetImageSize(imagePath)
-                                loader.TryLoadBitmap(imagePath, pageBitmap)
-                            Else
-                                loader.LoadBitmapWithInfo(imagePath, pageBitmap, False, Nothing)
-                            End If
-
-                            ' Status 1 marks a usable signature and 2 a failed one. The comparison
-                            ' step only uses Status 1.
-                            If ImageHelpers.FillSignature(pageBitmap, AppSettings.Chunks(chunkIndex), imageSize) Then
-                                AppSettings.Chunks(chunkIndex).Status = 1
-                            Else
-                                AppSettings.Chunks(chunkIndex).Status = 2
-                            End If
-
-                            pageBitmap.Dispose()
+                                ' Status 1 marks a usable signature and 2 a failed one. The comparison
+                                ' step only uses Status 1.
+                                If ImageHelpers.FillSignature(pageBitmap, AppSettings.Chunks(chunkIndex), imageSize) Then
+                                    AppSettings.Chunks(chunkIndex).Status = 1
+                                Else
+                                    AppSettings.Chunks(chunkIndex).Status = 2
+                                End If
+                            Finally
+                                If pageBitmap IsNot Nothing Then pageBitmap.Dispose()
+                            End Try
                         Else
                             Dim pageBitmap As Bitmap = ImageLoader.LoadBitmapFromFile(imagePath)
                             Try
