@@ -778,7 +778,7 @@ Module ProfileStore
             Next
 
             For Each itmp As ColumnHeader In AppContext.Forms.MainForm.GetObjectListView53.Columns
-                If itmp.Width > 0 Then SaveValue(StringDecoder.Decode(-151210179) & itmp.Index, itmp.Width, Nothing)
+                SaveValue(StringDecoder.Decode(-151210179) & itmp.Index, itmp.Width, Nothing)
             Next
 
             For Each itmp As BrightIdeasSoftware.OLVColumn In AppContext.Forms.MainForm.GetTreeListViewSlot1.AllColumns
