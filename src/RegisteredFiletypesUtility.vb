@@ -11,6 +11,7 @@ Friend Class RegisteredFiletypesUtility
 
     Public Shared Function Extension(ByVal HasDot As Boolean) As String
         Dim Result As String = String.Empty
+        Dim Added As New List(Of String)
         Dim position As Integer = NO_MATCH
         Dim Count As Integer
 
@@ -22,10 +23,10 @@ Friend Class RegisteredFiletypesUtility
                 ' later dot adds nothing. For "*.mp3" this adds ".mp3", or "mp3" without the dot.
                 For Count = 1 To Item.Length - 1
                     If Item(Count) = DOT Then
-                        If HasDot Then
-                            Result &= Item.Substring(Count)
-                        Else
-                            Result &= Item.Substring(Count + 1)
+                        Dim Ext As String = If(HasDot, Item.Substring(Count), Item.Substring(Count + 1))
+                        If Not Added.Contains(Ext) Then
+                            Added.Add(Ext)
+                            Result &= Ext
                         End If
                         Exit For
                     End If
