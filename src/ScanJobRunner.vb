@@ -191,9 +191,9 @@ Module ScanJobRunner
 
             If pSession.bitProgressIsShown Then
                 pSession.DuplicatesFound = lIntReturnValue
-                ' Renumbering and the size total only run when more than three duplicates were
-                ' found. Otherwise DuplicateSize keeps whatever value it held before.
-                If pSession.DuplicatesFound > 3 Then
+                ' Renumbering and the size total only run when at least one duplicate was found.
+                ' Otherwise DuplicateSize keeps whatever value it held before.
+                If pSession.DuplicatesFound > 0 Then
                     RenumberGroups()
                     pSession.DuplicateSize = Database.ReadDecimalValue()
                 End If
