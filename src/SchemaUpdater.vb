@@ -16,7 +16,7 @@ Module SchemaUpdater
 
             ' Only a stored version strictly older than this threshold triggers the reset.
             If oldVersion < New Version(StringDecoder.Decode(-151207977)) Then
-                ' Errors from the reset or script stop here, without a message or log entry.
+                ' Errors from the reset or script pass on to the outer handler, which shows and logs them.
                 Try
                     Database.RunResetScript()
                     Using conn As New SQLiteConnection(Database.ConnectionString)
@@ -27,6 +27,7 @@ Module SchemaUpdater
                         End Using
                     End Using
                 Catch ex As Exception
+                    Throw
                 End Try
             End If
         Catch ex As Exception
