@@ -173,6 +173,8 @@ Public NotInheritable Class SettingsForm2
             ' An empty path cannot be used, so the option that needs it is cleared.
             If TextBox1.Text = vbNullString Then
                 CheckBox10.Checked = False
+                TextBox1.Enabled = False
+                Button5.Enabled = False
             End If
         Catch ex As Exception
             MsgBox("Could not locate music app path " & ex.Message)
