@@ -128,22 +128,24 @@ Friend NotInheritable Class ShellFileOperation
                 ' object.
                 bindContext.RevokeObjectParam(StringDecoder.Decode(-151209863))
 
-                If updateRef = True Then
-                    fileOperation.MoveItem(
-                        sourceItem.GetComObject,
-                        destinationItem,
-                        newName,
-                        Nothing)
-                Else
-                    fileOperation.CopyItem(
-                        sourceItem.GetComObject,
-                        destinationItem,
-                        Nothing,
-                        Nothing)
-                End If
-
-                ' This item is not wrapped in a ComWrapper, so it is released here.
-                Marshal.FinalReleaseComObject(destinationItem)
+                Try
+                    If updateRef = True Then
+                        fileOperation.MoveItem(
+                            sourceItem.GetComObject,
+                            destinationItem,
+                            newName,
+                            Nothing)
+                    Else
+                        fileOperation.CopyItem(
+                            sourceItem.GetComObject,
+                            destinationItem,
+                            Nothing,
+                            Nothing)
+                    End If
+                Finally
+                    ' This item is not wrapped in a ComWrapper, so it is released here.
+                    Marshal.FinalReleaseComObject(destinationItem)
+                End Try
             End Using
 
             Return String.Empty
