@@ -120,12 +120,12 @@ Partial Public NotInheritable Class MainForm
                         For Each t As ScanEntry In GetObjectListView53().Objects
                             If li IsNot t Then
                                 ' InStr finds the parent path anywhere inside the other path, not
-                                ' only at its start. With no compare argument it follows the
-                                ' file's Option Compare setting. Paths added through
+                                ' only at its start, and ignores case as the duplicate test in
+                                ' AddStartFolder does. Paths added through
                                 ' AddStartFolder all end with the same appended suffix, so a
                                 ' folder matches its own subfolders but not a sibling whose name
                                 ' only begins the same way.
-                                If InStr(t.pathname, li.pathname) > 0 Then
+                                If InStr(1, t.pathname, li.pathname, CompareMethod.Text) > 0 Then
                                     'the sub has the parent in its pathname
                                     If li.included And t.included Then
                                         'both enabled, then ignore the sub
@@ -143,7 +143,7 @@ Partial Public NotInheritable Class MainForm
                                     ' This is the reverse case, where li lies inside t. It only
                                     ' applies when t scans its subfolders; li's own scan_subs is
                                     ' what let this inner loop run at all.
-                                    If InStr(li.pathname, t.pathname) > 0 Then
+                                    If InStr(1, li.pathname, t.pathname, CompareMethod.Text) > 0 Then
                                         'the sub has the parent in its pathname
                                         If t.scan_subs And li.included And t.included Then
                                             'both enabled, then ignore the sub

@@ -96,20 +96,20 @@ Public Class ScanListTests
         End Using
     End Sub
 
-    ' B3: a listed folder inside an included folder that scans its subfolders is ignored, a sibling
-    ' with a longer name is not; the list menu's flags (exclude, include, subfolders, seed, protect)
+    ' B3: a listed folder inside an included folder that scans its subfolders is ignored, also when
+    ' typed in other letter case, a sibling with a longer name is not; the list menu's flags (exclude, include, subfolders, seed, protect)
     ' change the selected entry and the ignore flags and seed state are worked out again.
     <Fact>
     Public Sub ScanFlags_FromMenuAndIgnoreRules()
         Using f As New MainForm
             Dim list = f.GetObjectListView53
-            For Each p In {"/a/b/", "/a/", "/ab/"}
+            For Each p In {"/a/b/", "/a/", "/ab/", "/C/", "/c/d/"}
                 f.AddStartFolderEntry(p, True, False, False, False, False, True, False, 0)
             Next
             Assert.Empty(Driver.Run(AddressOf f.RecalculateIgnoredFolders))
             Dim e = list.Objects.Cast(Of ScanEntry).ToDictionary(Function(x) x.pathname)
             Dim child = e("/a/b/"), parent = e("/a/")
-            Assert.True(child.ignore)
+            Assert.True(child.ignore And e("/c/d/").ignore)
             Assert.False(parent.ignore Or e("/ab/").ignore)
             Dim click = Sub(entry As ScanEntry, item As ToolStripMenuItem)
                             For Each i As BrightIdeasSoftware.OLVListItem In list.Items
