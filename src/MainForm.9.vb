@@ -344,32 +344,32 @@ Partial Public NotInheritable Class MainForm
         CatalogCommands.ExportSelectedItem((1 = 0), ItemMarkingTasks.MarkScope.PT_EXCLUDE_FILES)
     End Sub
     Private Sub OnOpenFolderOption1(sender As Object, e As System.EventArgs) Handles OpenMenuItem.Click, OpenToolButton.Click
-        If GetVirtualListViewSlot1().FocusedItem IsNot Nothing Then
+        If GetVirtualListViewSlot1().SelectedObjects.Count > 0 Then
             CatalogCommands.LaunchFile(DirectCast(GetVirtualListViewSlot1().SelectedObjects(0), MediaEntry).folder_name, False, True, False, False)
         End If
     End Sub
     Private Sub OnOpenFolderOption2(sender As Object, e As System.EventArgs) Handles SaveMenuItem.Click, SaveToolButton.Click
-        If GetVirtualListViewSlot1().FocusedItem IsNot Nothing Then
+        If GetVirtualListViewSlot1().SelectedObjects.Count > 0 Then
             CatalogCommands.LaunchFile(DirectCast(GetVirtualListViewSlot1().SelectedObjects(0), MediaEntry).folder_name, True, True, False, False)
         End If
     End Sub
     Private Sub OnOpenFolderOption3(sender As Object, e As System.EventArgs) Handles MenuEntry33.Click
-        If GetVirtualListViewSlot1().FocusedItem IsNot Nothing Then
+        If GetVirtualListViewSlot1().SelectedObjects.Count > 0 Then
             CatalogCommands.LaunchFile(DirectCast(GetVirtualListViewSlot1().SelectedObjects(0), MediaEntry).folder_name, False, True, False, True)
         End If
     End Sub
     Private Sub OnOpenFolderOption4(sender As Object, e As System.EventArgs) Handles MenuEntry34.Click
-        If GetVirtualListViewSlot1().FocusedItem IsNot Nothing Then
+        If GetVirtualListViewSlot1().SelectedObjects.Count > 0 Then
             CatalogCommands.LaunchFile(DirectCast(GetVirtualListViewSlot1().SelectedObjects(0), MediaEntry).folder_name, True, True, False, True)
         End If
     End Sub
     Private Sub OnOpenFolderOption5(sender As Object, e As System.EventArgs) Handles OptionsMenuItem.Click
-        If GetVirtualListViewSlot1().FocusedItem IsNot Nothing Then
+        If GetVirtualListViewSlot1().SelectedObjects.Count > 0 Then
             CatalogCommands.LaunchFile(DirectCast(GetVirtualListViewSlot1().SelectedObjects(0), MediaEntry).folder_name, False, False, False, False)
         End If
     End Sub
     Private Sub OnOpenFolderOption6(sender As Object, e As System.EventArgs) Handles MenuEntry30.Click
-        If GetVirtualListViewSlot1().FocusedItem IsNot Nothing Then
+        If GetVirtualListViewSlot1().SelectedObjects.Count > 0 Then
             CatalogCommands.LaunchFile(DirectCast(GetVirtualListViewSlot1().SelectedObjects(0), MediaEntry).folder_name, True, False, False, False)
         End If
     End Sub
