@@ -384,11 +384,11 @@ Partial Public NotInheritable Class MainForm
                 Dim filename As String = file_card.folder_name & file_card.filename
 
                 If filename <> String.Empty Then
-                    NativeFile.BreakHardLinks(filename)
-
-                    ' After the links are broken, the item's rating in the data source is reset to
-                    ' 0.
-                    DirectCast(GetVirtualListViewSlot1().VirtualListDataSource, FileListSource).SetRating(file_card.Id, 0)
+                    If NativeFile.BreakHardLinks(filename) Then
+                        ' After the links are broken, the item's rating in the data source is reset to
+                        ' 0.
+                        DirectCast(GetVirtualListViewSlot1().VirtualListDataSource, FileListSource).SetRating(file_card.Id, 0)
+                    End If
                 End If
             End If
         Catch ex As Exception
