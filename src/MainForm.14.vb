@@ -37,6 +37,7 @@ Partial Public Class MainForm
                 Loop
                 resultReader.Close()
             End Using
+            command.Dispose()
 
             command = Database.MainConnection.CreateCommand
             command.CommandText = "select filenameid, bestitemid from scans where scanid = @scanid"
@@ -106,8 +107,8 @@ Partial Public Class MainForm
                             ' innerFolder.
                             entryFolder = String.Concat(entryFolder, "\")
                         End If
-                        ' Like treats *, ?, # and [ in innerFolder as pattern characters.
-                        If entryFolder Like innerFolder Then
+                        ' The names are compared as plain text.
+                        If entryFolder = innerFolder Then
                             Dim entryName As String = Path.GetFileName(entry.FileName)
                             ' Folder entries have no file name part and are skipped.
                             If entryName <> String.Empty Then
