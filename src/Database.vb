@@ -252,6 +252,7 @@ Module Database
     ''' not affect which placeholder they fill.
     ''' </summary>
     Public Sub InsertTrackWithId(ByVal chunk As Import.Chunk, ByVal id As Integer)
+        secondCommand.Parameters.Clear()
         secondCommand.Parameters.AddWithValue(StringDecoder.Decode(-151162114), id)
         secondCommand.Parameters.AddWithValue(StringDecoder.Decode(-151162168), chunk.Width)
         secondCommand.Parameters.AddWithValue(StringDecoder.Decode(-151140285), chunk.Height)
@@ -274,6 +275,7 @@ Module Database
     ''' with the key added after the fields.
     ''' </summary>
     Public Sub InsertTrackWithPath(ByVal chunk As Import.Chunk, ByVal id As String)
+        batchCommand.Parameters.Clear()
         batchCommand.Parameters.AddWithValue(StringDecoder.Decode(-151162168), chunk.Width)
         batchCommand.Parameters.AddWithValue(StringDecoder.Decode(-151140285), chunk.Height)
         batchCommand.Parameters.AddWithValue(StringDecoder.Decode(-151162169), chunk.AspectRatio)

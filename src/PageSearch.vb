@@ -297,6 +297,7 @@ Module PageSearch
 
                     If AppSettings.UseHashCache Then
                         cacheCommand.CommandText = StringDecoder.Decode(-151170883)
+                        cacheCommand.Parameters.Clear()
 
                         ' Such files get this prefix on their cache key. The same rule is applied
                         ' when storing, and both must stay in step or entries will never be found.
