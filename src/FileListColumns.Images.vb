@@ -13,7 +13,9 @@ Partial Module FileListColumns
             If Not SmallImages().ContainsKey(key) Then
                 Dim image As Image = ImageResources.Image037
                 Try
-                    image = NativeFileApi.GetFileIcon(name, False, False).ToBitmap
+                    Using ico As Icon = NativeFileApi.GetFileIcon(name, False, False)
+                        image = ico.ToBitmap
+                    End Using
                 Catch
                 End Try
                 SmallImages().Add(key, image)
