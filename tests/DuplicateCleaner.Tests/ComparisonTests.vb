@@ -12,7 +12,7 @@ Public Class ComparisonTests
         Return Enumerable.Range(0, length).Select(Function(i) CByte(i Mod 251)).ToArray()
     End Function
 
-    ' C6: FilesIdentical holds only for the same bytes, over several blocks; a changed byte late in
+    ' FilesIdentical holds only for the same bytes, over several blocks; a changed byte late in
     ' the file, a shorter file (also one that ends on a block's end) or a missing one fail; with only
     ' the second file changed, the first file's block held from the last call is used.
     <Fact>
@@ -34,7 +34,7 @@ Public Class ComparisonTests
         Assert.True(small.FilesIdentical())
     End Sub
 
-    ' C6: IsWithinDifference counts the length gap and each differing byte as shares of the larger
+    ' IsWithinDifference counts the length gap and each differing byte as shares of the larger
     ' file (either order); a difference equal to the limit passes; a missing file fails.
     <Fact>
     Public Sub IsWithinDifference_SharesOfLargerFile()
@@ -49,7 +49,7 @@ Public Class ComparisonTests
         Assert.False(New FileComparer(full, full & ".missing").IsWithinDifference(100))
     End Sub
 
-    ' C6: the edit distance ignores case and counts a swap of neighbours as one edit; lengths more
+    ' The edit distance ignores case and counts a swap of neighbours as one edit; lengths more
     ' than 3 apart give 99; strings past the table's size give 999.
     <Fact>
     Public Sub ComputeDistance_Rules()
@@ -60,7 +60,7 @@ Public Class ComparisonTests
         Assert.Equal(999, StringDistance.ComputeDistance(New String("x"c, 1001), New String("y"c, 1001)))
     End Sub
 
-    ' C6: the program's SQL functions answer through a real SQLite connection. ISRAW and GETFILETYPE
+    ' The program's SQL functions answer through a real SQLite connection. ISRAW and GETFILETYPE
     ' only have to answer: their results rest on a hidden extension marker and the Windows shell.
     <Fact>
     Public Sub SqlFunctions_ThroughSQLite()

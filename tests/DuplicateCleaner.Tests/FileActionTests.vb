@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 
 ''' <summary>
-''' F1 to F5: BackupForm's actions on the checked rows of the result list, on files written here.
+''' BackupForm's actions on the checked rows of the result list, on files written here.
 ''' BackupForm runs in SilentMode (its pre-check queries are hidden SQL there otherwise), with
 ''' replace on, delete-source off and skip-folders on, so each action runs on the UI thread.
 ''' </summary>
@@ -40,7 +40,7 @@ Public Class FileActionTests
         Return dialog
     End Function
 
-    ' F1: the marked file is deleted, the unmarked one of its group stays.
+    ' The marked file is deleted, the unmarked one of its group stays.
     <Fact>
     Public Sub Delete_RemovesMarkedFilesOnly()
         Dim dialog = Prepare({"a.txt", "b.txt"}, ("a.txt", 1, True), ("b.txt", 1, False))
@@ -50,7 +50,7 @@ Public Class FileActionTests
         Assert.True(File.Exists(dir & "b.txt"))
     End Sub
 
-    ' F2: the marked file moves into the target folder; a marked file no longer on disk is
+    ' The marked file moves into the target folder; a marked file no longer on disk is
     ' passed over, not counted as an error.
     <Fact>
     Public Sub Move_MovesMarkedFiles_PassesOverMissingOne()
@@ -65,7 +65,7 @@ Public Class FileActionTests
         Assert.Equal(0, FileActions.ErrorCount)
     End Sub
 
-    ' F3: the marked files are copied; one whose name is taken in the target is left as it is.
+    ' The marked files are copied; one whose name is taken in the target is left as it is.
     <Fact>
     Public Sub Copy_CopiesMarkedFiles_SkipsTakenName()
         Dim dialog = Prepare({"a.txt", "c.txt"}, ("a.txt", 1, True), ("c.txt", 2, True))
@@ -79,7 +79,7 @@ Public Class FileActionTests
         Assert.Equal("taken", File.ReadAllText(Path.Combine(dir & "copies", "c.txt")))
     End Sub
 
-    ' F5: a name with a character no file name may hold is refused; then the marked file takes
+    ' A name with a character no file name may hold is refused; then the marked file takes
     ' the new name before and the suffix after its own name.
     <Fact>
     Public Sub Rename_RefusesInvalidName_ThenRenamesMarkedFile()
@@ -96,7 +96,7 @@ Public Class FileActionTests
         Assert.True(File.Exists(dir & "b.txt"))
     End Sub
 
-    ' F4: the merge button is hidden in SilentMode, so merge runs through FileActions.MergeMarked:
+    ' The merge button is hidden in SilentMode, so merge runs through FileActions.MergeMarked:
     ' a marked file is to become a hard link to its group's unmarked file, but CreateHardLink
     ' (kernel32) is not there under Mono, so the marked file stays as it was, untouched before the
     ' link, and the error is counted; a group with no unmarked file is skipped.

@@ -1,6 +1,6 @@
 Public Class HashingTests
 
-    ' C2: the content hash takes the algorithm AppSettings.brs picks (2 SHA-1, 3 SHA-256, 4 SHA-512,
+    ' The content hash takes the algorithm AppSettings.brs picks (2 SHA-1, 3 SHA-256, 4 SHA-512,
     ' any other MD5); the hex format is a hidden string, so the text shows one format placeholder
     ' per digest byte. A file that cannot be read gives the failure marker.
     <Fact>

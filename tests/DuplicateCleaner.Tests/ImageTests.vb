@@ -15,7 +15,7 @@ Public Class ImageTests
         Return b
     End Function
 
-    ' C3: the same pixels give the same hash whatever the file format; one changed pixel gives
+    ' The same pixels give the same hash whatever the file format; one changed pixel gives
     ' another; a file that is no picture, or is missing, gives "0".
     <Fact>
     Public Sub PixelHash_SameForSamePixels()
@@ -35,7 +35,7 @@ Public Class ImageTests
         Assert.Equal("0", ImageHasher.ComputeBitmapHash(name & ".gif"))
     End Sub
 
-    ' C4: a picture and its 180-degree turn match through the turned signature but not the upright
+    ' A picture and its 180-degree turn match through the turned signature but not the upright
     ' one; size and aspect ratios come from the picture or from the size given.
     <Fact>
     Public Sub Signature_MatchesTurnedPicture()
@@ -55,7 +55,7 @@ Public Class ImageTests
         Assert.False(ImageHelpers.FillSignature(Nothing, a, Size.Empty))
     End Sub
 
-    ' C4 score: differences up to Tolerance count as none; each level of the pyramid weighs the same
+    ' In the score, differences up to Tolerance count as none; each level of the pyramid weighs the same
     ' in full (a 16x16 byte weighs 1); counting stops once the score falls to the aim; only bytes up
     ' to numofbytes count.
     <Fact>

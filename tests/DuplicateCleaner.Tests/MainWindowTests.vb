@@ -2,7 +2,7 @@ Imports BrightIdeasSoftware
 
 Public Class MainWindowTests
 
-    ' C8: "New" in the File menu readies the window for a new run: the scan list is emptied and the
+    ' "New" in the File menu readies the window for a new run: the scan list is emptied and the
     ' result counts go back to 0 (its startup script is hidden SQL and only reports its error). The
     ' combo that ResetState sets first is filled as the start fills it.
     <Fact>
@@ -19,7 +19,7 @@ Public Class MainWindowTests
         Assert.Equal({0, 0, 0, 0}, {main.PrimaryCount, main.SecondaryCount, main.ItemCount, main.ErrorCount})
     End Sub
 
-    ' D2: on the results list's columns as a scan's results set them up, the "Folder" layout button
+    ' On the results list's columns as a scan's results set them up, the "Folder" layout button
     ' shows its preset (the file name and the columns tagged 7 and 9 to 14) and stores the choice.
     ' Setting up the columns turns on the list's reloading, which is turned off again for the
     ' other tests.

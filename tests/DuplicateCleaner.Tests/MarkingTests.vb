@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Imports System.Windows.Forms
 
 ''' <summary>
-''' E4, E5: the marking requests the program's controls send, as ExportWorker receives them.
+''' The marking requests the program's controls send, as ExportWorker receives them.
 ''' </summary>
 Public Class MarkingTests
 
@@ -43,7 +43,7 @@ Public Class MarkingTests
         Return request
     End Function
 
-    ' E5: with Include children and Skip existing ticked in the marking options, a side-menu rule
+    ' With Include children and Skip existing ticked in the marking options, a side-menu rule
     ' button's request takes BeginMarkRequest's option-reading branch and carries both; the first
     ' column's button (FileManager with column -151144406, no subtree) does not clear first.
     <Fact>
@@ -60,7 +60,7 @@ Public Class MarkingTests
         Assert.False(request.ClearFirst)
     End Sub
 
-    ' E4: "File extensions: on" in the Profile lists sends the focused file's extension with the
+    ' "File extensions: on" in the Profile lists sends the focused file's extension with the
     ' Extension scope that CatalogCommands.UpdateFolderRecord tests, not the file's folder.
     <Fact>
     Public Sub FileExtensionsItem_SendsExtension()

@@ -78,7 +78,7 @@ Public Class ResultJobTests
         Return CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
     End Function
 
-    ' D7: the properties item shows the selected file's properties, titled with its name and
+    ' The properties item shows the selected file's properties, titled with its name and
     ' starting with its full path.
     <Fact>
     Public Sub Properties_ShowsSelectedFile()
@@ -88,7 +88,7 @@ Public Class ResultJobTests
         Assert.StartsWith(dir & "b.txt" & vbCrLf, Message(box))
     End Sub
 
-    ' D9: the copy item puts the selected rows' full paths on the clipboard, the separator between
+    ' The copy item puts the selected rows' full paths on the clipboard, the separator between
     ' them.
     <Fact>
     Public Sub CopyNames_PutsSelectedPathsOnClipboard()
@@ -98,7 +98,7 @@ Public Class ResultJobTests
         Assert.Equal(dir & "a.txt" & StringDecoder.Decode(-151137323) & dir & "b.txt", Clipboard.GetText())
     End Sub
 
-    ' D10: the folder info item shows the selected row's folder with the size of its files.
+    ' The folder info item shows the selected row's folder with the size of its files.
     <Fact>
     Public Sub FolderInfo_ShowsFolderAndSize()
         List({"a.txt", "b.txt"}, 0)
@@ -106,7 +106,7 @@ Public Class ResultJobTests
         Assert.Equal(dir & " " & AppSettings.FormatSize(6), Message(box))
     End Sub
 
-    ' D14: the results window button shows the results window owned by the main window, with the
+    ' The results window button shows the results window owned by the main window, with the
     ' last scan's file count.
     <Fact>
     Public Sub ResultsWindow_ShownWithCount()
@@ -120,7 +120,7 @@ Public Class ResultJobTests
         results.Hide()
     End Sub
 
-    ' E1: ticking a row's box stores the mark of that row's ID in filecrchms, through the plain SQL.
+    ' Ticking a row's box stores the mark of that row's ID in filecrchms, through the plain SQL.
     <Fact>
     Public Sub TickRow_StoresMark()
         OpenDatabase("CREATE TABLE filecrchms (ID INTEGER, DELETED INTEGER)", "INSERT INTO filecrchms VALUES (5, 0), (6, 0)")
@@ -132,7 +132,7 @@ Public Class ResultJobTests
         End Using
     End Sub
 
-    ' G4: selecting a folder in the duplicate-folder tree lists its files by name: the one the
+    ' Selecting a folder in the duplicate-folder tree lists its files by name: the one the
     ' scan's results mark for deletion, the other as ignored; the size line gives the size to
     ' delete. The listing's columns are made at the start (InitializeColumns).
     <Fact>
@@ -163,7 +163,7 @@ Public Class ResultJobTests
         Assert.StartsWith(AppUtils.FormatByteSize(4), size)
     End Sub
 
-    ' J2: the preview item shows a selected image file (no media file) in the preview window: its
+    ' The preview item shows a selected image file (no media file) in the preview window: its
     ' picture, full path and size.
     <Fact>
     Public Sub Preview_ShowsImage()

@@ -17,7 +17,7 @@ Public Class ResultsTests
         Return s
     End Function
 
-    ' D4: FindRow searches from the given row on, ignoring case, over the chosen columns; -1 when
+    ' FindRow searches from the given row on, ignoring case, over the chosen columns; -1 when
     ' nothing matches, and also when a cell cannot be read as text.
     <Fact>
     Public Sub FindRow_SearchesFromRowOverColumns()
@@ -43,7 +43,7 @@ Public Class ResultsTests
         Assert.True(s.HasFilters())
     End Sub
 
-    ' D1: the band flag flips at each new set key, so neighbouring sets alternate; a leading key of 0
+    ' The band flag flips at each new set key, so neighbouring sets alternate; a leading key of 0
     ' starts on False.
     <Fact>
     Public Sub CalculateGroups_BandsAlternateBySet()
@@ -56,7 +56,7 @@ Public Class ResultsTests
         Assert.Equal({False, False, True}, band(Rows(0, 0, 5)))
     End Sub
 
-    ' D1: BuildGroups makes one group per run of equal set keys, sized by its rows, and maps each row
+    ' BuildGroups makes one group per run of equal set keys, sized by its rows, and maps each row
     ' to its group and place in it; a key that comes back later starts a new group; no rows, no group.
     <Fact>
     Public Sub BuildGroups_OneGroupPerRun()
@@ -75,7 +75,7 @@ Public Class ResultsTests
         Assert.Equal(-1, g.GetGroupMember(groups(0), 0))
     End Sub
 
-    ' D1 and issue 15: the results list, as ConfigureFileList sets it up (sub-item images off),
+    ' The results list, as ConfigureFileList sets it up (sub-item images off),
     ' repaints a checked row without the error box; drawing does not run the group column's image
     ' getter, whose database query fails here.
     <Fact>

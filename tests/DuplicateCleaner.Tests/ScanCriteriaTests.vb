@@ -14,7 +14,7 @@ Public Class ScanCriteriaTests
         Return AppSettings.ScanInfo
     End Function
 
-    ' C1, issue 14: the files tab's extension, size and name-prefix boxes reach the keys
+    ' The files tab's extension, size and name-prefix boxes reach the keys
     ' SearchRunner and Database read; the extension box disables the name box, so only the
     ' extension is keyed. The date radio buttons are one group: checking one clears the other.
     <Fact>
@@ -36,7 +36,7 @@ Public Class ScanCriteriaTests
         Assert.Equal(2, options.DateFilterMode)
     End Sub
 
-    ' C3/C4, issue 14: on the images tab the rotation and mirror boxes reach PageSearch's fields
+    ' On the images tab the rotation and mirror boxes reach PageSearch's fields
     ' while FilterCombo leaves them enabled, and the second field combo StartDetection tests
     ' (ShortAudio) is the one whose field is stored and shown.
     <Fact>
@@ -53,7 +53,7 @@ Public Class ScanCriteriaTests
         Assert.Equal(AppContext.Forms.MainForm.ShortAudio.Text, options.PartialTextA)
     End Sub
 
-    ' C5, issue 14: on the audio tab the mode combo StartDetection tests (Same_Type) starts the
+    ' On the audio tab the mode combo StartDetection tests (Same_Type) starts the
     ' fingerprint or the audio-hash stage; each tag's matcher box sets the field FingerprintMatcher
     ' binds and MatchTags, under which it reads the tag, and turns off its partner key; without the
     ' matcher boxes the partners are keys of the first search.

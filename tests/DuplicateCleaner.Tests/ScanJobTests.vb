@@ -47,7 +47,7 @@ Public Class ScanJobTests
         Return boxes
     End Function
 
-    ' C1: a zip file in the scan list is read by the scan's own archive pass (not FindFirstFileW):
+    ' A zip file in the scan list is read by the scan's own archive pass (not FindFirstFileW):
     ' of its three entries the two the name filter passes are stored, under the archive's own
     ' index (no folder added), and the content stage then stops on its hidden SQL in one error box.
     <Fact>
@@ -59,7 +59,7 @@ Public Class ScanJobTests
         Assert.Single(boxes)
     End Sub
 
-    ' C7: Stop in the scan window, pressed as the job starts, cancels it: the window closes when the
+    ' Stop in the scan window, pressed as the job starts, cancels it: the window closes when the
     ' job ends, no stage after the listing runs (no error box from their hidden SQL) and the run is
     ' not taken as shown.
     <Fact>

@@ -16,7 +16,7 @@ Public Class ScanListTests
         Return f
     End Function
 
-    ' B1: a found folder is added once, included and scanning its subfolders; given again with the
+    ' A found folder is added once, included and scanning its subfolders; given again with the
     ' other flag it is toggled, with the same flag refused; a missing path is refused, an empty one
     ' ignored.
     <Fact>
@@ -37,7 +37,7 @@ Public Class ScanListTests
         End Using
     End Sub
 
-    ' B1, B3 (issue 13): a row shows its path, status and flags in the columns ConfigureColumns
+    ' A row shows its path, status and flags in the columns ConfigureColumns
     ' makes (captions 403 protect, 402 seed, 300 self scan, 458 uniques, 145 subfolders); the
     ' protect item and the subfolders off-item, reached by its localized name, set their flags.
     <Fact>
@@ -54,7 +54,7 @@ Public Class ScanListTests
         End Using
     End Sub
 
-    ' B1 (issue 13): a folder dragged from the folder tree reaches the list's own drop handlers,
+    ' A folder dragged from the folder tree reaches the list's own drop handlers,
     ' which add it while the tree node keeps its path; the row dragged back onto the tree is
     ' removed.
     <Fact>
@@ -79,7 +79,7 @@ Public Class ScanListTests
         End Using
     End Sub
 
-    ' B1: at 10,000 rows a new path is refused while a listed one can still be toggled. The rows are
+    ' At 10,000 rows a new path is refused while a listed one can still be toggled. The rows are
     ' padded directly, as adding 10,000 entries one by one rebuilds the list each time.
     <Fact>
     Public Sub AddStartFolder_CapAt10000()
@@ -96,7 +96,7 @@ Public Class ScanListTests
         End Using
     End Sub
 
-    ' B3: a listed folder inside an included folder that scans its subfolders is ignored, also when
+    ' A listed folder inside an included folder that scans its subfolders is ignored, also when
     ' typed in other letter case, a sibling with a longer name is not; the list menu's flags (exclude, include, subfolders, seed, protect)
     ' change the selected entry and the ignore flags and seed state are worked out again.
     <Fact>
@@ -134,7 +134,7 @@ Public Class ScanListTests
         End Using
     End Sub
 
-    ' B2: on the scan-location page, Remove takes the selected entries off the scan list and works
+    ' On the scan-location page, Remove takes the selected entries off the scan list and works
     ' out the ignore flags again (the child of a removed folder is scanned on its own); the clear
     ' button, answered Yes, empties the list.
     <Fact>
@@ -157,7 +157,7 @@ Public Class ScanListTests
         Assert.Empty(list.Objects)
     End Sub
 
-    ' B4: the tree menu's Refresh lists the special folders first and the network root last; a
+    ' The tree menu's Refresh lists the special folders first and the network root last; a
     ' drive expanded from the tree menu shows its subfolders, by name, once they are read.
     <Fact>
     Public Sub FolderTree_RootsAndExpandedDrive()

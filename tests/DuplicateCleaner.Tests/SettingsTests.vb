@@ -9,7 +9,7 @@ Public Class SettingsTests
         Return p
     End Function
 
-    ' K1: one language per file, named by its culture; the language form falls back to English
+    ' One language per file, named by its culture; the language form falls back to English
     ' (United Kingdom) and takes its captions from the file, and follows a new choice; Translate
     ' fills %1 and %2 and shows the id where the language lacks a text; no files, no languages.
     <Fact>
@@ -44,7 +44,7 @@ Public Class SettingsTests
         End Try
     End Sub
 
-    ' K4: the fetched version is compared as a version with the program's own: a newer one asks to
+    ' The fetched version is compared as a version with the program's own: a newer one asks to
     ' update, an equal or older one says so only when not silent, an unreadable one reports an error
     ' even when silent, and none fetched shows nothing.
     <Fact>
@@ -69,7 +69,7 @@ Public Class SettingsTests
         End Try
     End Sub
 
-    ' I5: adding through the preset editor grows the three preset lists together, or overwrites the
+    ' Adding through the preset editor grows the three preset lists together, or overwrites the
     ' entry with the same name (any case) or the same category and custom pair; removing takes the
     ' same place out of each; the calling form's fields preselect their entry.
     <Fact>
@@ -102,7 +102,7 @@ Public Class SettingsTests
         End Using
     End Sub
 
-    ' H5: a profile file that cannot be read is reported, and the scan list stays as it was.
+    ' A profile file that cannot be read is reported, and the scan list stays as it was.
     <Fact>
     Public Sub ImportProfile_UnreadableFileReported()
         Dim list = AppContext.Forms.MainForm.GetObjectListView53
@@ -113,7 +113,7 @@ Public Class SettingsTests
         list.ClearObjects()
     End Sub
 
-    ' I1 and K6 (issue 15): the application path the settings dialog stores is the external tool:
+    ' The application path the settings dialog stores is the external tool:
     ' the Tools menu enables its run item once the path is set, and the item starts it.
     <Fact>
     Public Sub SettingsAppPath_EnablesAndRunsExternalTool()
@@ -156,7 +156,7 @@ Public Class SettingsTests
         timer.Stop()
     End Sub
 
-    ' I1: the settings dialog from the main menu shows the stored fingerprint store limit in MB,
+    ' The settings dialog from the main menu shows the stored fingerprint store limit in MB,
     ' and OK stores the values set in it.
     <Fact>
     Public Sub SettingsDialog_StoresValues()
@@ -175,7 +175,7 @@ Public Class SettingsTests
         Assert.True(AppSettings.g_CheckAddKatchy)
     End Sub
 
-    ' I3: the similarity dialog from the main menu shows the stored values, and OK stores the
+    ' The similarity dialog from the main menu shows the stored values, and OK stores the
     ' values set in it.
     <Fact>
     Public Sub SimilarityDialog_StoresValues()
@@ -195,7 +195,7 @@ Public Class SettingsTests
         Assert.True(AppSettings.bsn)
     End Sub
 
-    ' K7: the side menu's panel buttons open the folder panel and the column search window owned
+    ' The side menu's panel buttons open the folder panel and the column search window owned
     ' by the main window, and open the custom marking panel (stored for the next start); its hide
     ' button hides the side menu and stores that.
     <Fact>

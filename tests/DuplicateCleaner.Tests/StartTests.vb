@@ -68,7 +68,7 @@ End Module
 
 Public Class StartTests
 
-    ' K3 and issue 5: MainForm's controls exist in their containers, and a menu item's Click
+    ' MainForm's controls exist in their containers, and a menu item's Click
     ' reaches its handler (UndoOption_Click stores the item's new check state).
     <Fact>
     Public Sub MainForm_ControlsCreated_MenuClickReachesHandler()
@@ -83,7 +83,7 @@ Public Class StartTests
         Assert.Equal(main.UndoMenuItem.Checked, AppSettings.KeepUndoHistory)
     End Sub
 
-    ' K3: the licence library refuses, the activation dialog is closed, LicenseLevel stays 0, so
+    ' The licence library refuses, the activation dialog is closed, LicenseLevel stays 0, so
     ' ShowLicenseDialog marks the program as shutting down and closes the main window.
     <Fact>
     Public Sub ShowLicenseDialog_Refused_ShutsDown()
@@ -108,7 +108,7 @@ Public Class StartTests
         AppSettings.ShuttingDown = False
     End Sub
 
-    ' K3: a key typed into the activation dialog is refused: the evaluation level drops to 0, a
+    ' A key typed into the activation dialog is refused: the evaluation level drops to 0, a
     ' message says so and the dialog stays open.
     <Fact>
     Public Sub EnterLicence_TypedKey_Refused()
