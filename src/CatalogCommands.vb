@@ -86,7 +86,7 @@ Module CatalogCommands
     ''' Disables the tree and starts a reload with the action flag set.
     ''' </summary>
     Public Sub LockListView()
-        MainForm.GetTreeListViewSlot1.Enabled = False
+        MainForm.DuplicateFolderTree.Enabled = False
         AppSettings.bIsExecuteAction = True
         MainForm.BeginLoad(True, False, True, True)
     End Sub
@@ -98,7 +98,7 @@ Module CatalogCommands
     Public Function ConfirmAction() As Boolean
         Try
             Dim vlvdata As FileListSource
-            vlvdata = CType(MainForm.GetVirtualListViewSlot1.VirtualListDataSource, FileListSource)
+            vlvdata = CType(MainForm.ResultsListView.VirtualListDataSource, FileListSource)
             Dim ret As Boolean = True
             If vlvdata.HasFilters() Then
                 If MsgBox(AppSettings.Translate(379, String.Empty, String.Empty), MsgBoxStyle.OkCancel Or MsgBoxStyle.Question) = MsgBoxResult.Cancel Then ret = False
@@ -116,12 +116,12 @@ Module CatalogCommands
     ''' when the selection is empty.
     ''' </summary>
     Public Sub SetSelectedFlag()
-        If MainForm.GetVirtualListViewSlot1.SelectedObjects.Count > 0 Then
+        If MainForm.ResultsListView.SelectedObjects.Count > 0 Then
             MainForm.Cursor = Cursors.WaitCursor
             Try
                 Database.BeginIntBatch()
 
-                For Each c As MediaEntry In MainForm.GetVirtualListViewSlot1.SelectedObjects
+                For Each c As MediaEntry In MainForm.ResultsListView.SelectedObjects
                     Database.ExecuteIntBatchRow(c.Kind)
                 Next
                 Database.CommitBatch(False)
@@ -135,7 +135,7 @@ Module CatalogCommands
             MainForm.Cursor = Cursors.Default
 
             ' The selection is cleared and the list reloads even when the batch raised an error.
-            MainForm.GetVirtualListViewSlot1.SelectObjects(Nothing)
+            MainForm.ResultsListView.SelectObjects(Nothing)
             AppSettings.bIsExecuteAction = True
             MainForm.BeginLoad(True, False, False, True)
         End If
@@ -150,7 +150,7 @@ Module CatalogCommands
             If preserve_selection Then
                 SelectedFilesToKeepSelected = New List(Of Integer)
 
-                For Each c As MediaEntry In MainForm.GetVirtualListViewSlot1.SelectedObjects
+                For Each c As MediaEntry In MainForm.ResultsListView.SelectedObjects
                     SelectedFilesToKeepSelected.Add(c.Kind)
                 Next
             Else
@@ -158,12 +158,12 @@ Module CatalogCommands
                 ' goes to the empty Catch, so nothing is reselected.
                 If SelectedFilesToKeepSelected.Count > 0 Then
                     Dim ol As IList = New List(Of Object)
-                    For Each c As MediaEntry In MainForm.GetVirtualListViewSlot1.Objects
+                    For Each c As MediaEntry In MainForm.ResultsListView.Objects
                         If SelectedFilesToKeepSelected.Contains(c.Kind) Then
                             ol.Add(c)
                         End If
                     Next
-                    MainForm.GetVirtualListViewSlot1.SelectObjects(ol)
+                    MainForm.ResultsListView.SelectObjects(ol)
                     SelectedFilesToKeepSelected = Nothing
                 End If
             End If
@@ -215,7 +215,7 @@ Module CatalogCommands
         Try
             ' If nothing is focused and no folder is given, the method does nothing.
             If folder = String.Empty Then
-                If MainForm.GetVirtualListViewSlot1.FocusedItem IsNot Nothing Then folder = CType(MainForm.GetVirtualListViewSlot1.SelectedObject, MediaEntry).folder_name
+                If MainForm.ResultsListView.FocusedItem IsNot Nothing Then folder = CType(MainForm.ResultsListView.SelectedObject, MediaEntry).folder_name
             End If
             If folder <> String.Empty Then
                 ' This exit comes before the wait cursor is set, so skipping the reset below
@@ -265,13 +265,13 @@ Module CatalogCommands
         Dim fullname As String
         Dim names As String
         Try
-            If MainForm.GetVirtualListViewSlot1.SelectedObjects.Count > 0 Then
+            If MainForm.ResultsListView.SelectedObjects.Count > 0 Then
                 MainForm.Cursor = Cursors.WaitCursor
                 ' DoEvents lets the wait cursor appear before a long selection is walked.
                 Application.DoEvents()
                 names = String.Empty
 
-                For Each c As MediaEntry In MainForm.GetVirtualListViewSlot1.SelectedObjects
+                For Each c As MediaEntry In MainForm.ResultsListView.SelectedObjects
                     ' The separator goes only between names, so the text has no trailing
                     ' separator.
                     If names <> String.Empty Then
@@ -300,12 +300,12 @@ Module CatalogCommands
         Dim names As String
         Dim info As String
         Try
-            If MainForm.GetVirtualListViewSlot1.SelectedObjects.Count > 0 Then
+            If MainForm.ResultsListView.SelectedObjects.Count > 0 Then
                 MainForm.Cursor = Cursors.WaitCursor
                 Application.DoEvents()
                 names = String.Empty
 
-                For Each c As MediaEntry In MainForm.GetVirtualListViewSlot1.SelectedObjects
+                For Each c As MediaEntry In MainForm.ResultsListView.SelectedObjects
                     Dim folder As String = c.folder_name
                     info = MainForm.GetFolderInfo(folder, True)
                     ' Entries with empty info are skipped. Two selected files in the same folder
@@ -387,7 +387,7 @@ Module CatalogCommands
             If scope = ItemMarkingTasks.MarkScope.Extension Then
                 ' Extension scope takes the extension from the focused item's text, not from the
                 ' folder argument. It throws if nothing is focused.
-                Dim ext As String = System.IO.Path.GetExtension(MainForm.GetVirtualListViewSlot1.FocusedItem.Text)
+                Dim ext As String = System.IO.Path.GetExtension(MainForm.ResultsListView.FocusedItem.Text)
                 ext = Database.EscapeText(ext)
                 Using xcmd As SQLite.SQLiteCommand = conn.CreateCommand
                     xcmd.CommandText = StringDecoder.Decode(-151139186) & table & StringDecoder.Decode(-151178379)
@@ -410,8 +410,8 @@ Module CatalogCommands
     Public Sub ExportSelectedItem(ByVal bMark As Boolean, ByVal scope As ItemMarkingTasks.MarkScope)
         Try
 
-            If MainForm.GetVirtualListViewSlot1.FocusedItem IsNot Nothing Then
-                Dim c As MediaEntry = CType(MainForm.GetVirtualListViewSlot1.SelectedObject, MediaEntry)
+            If MainForm.ResultsListView.FocusedItem IsNot Nothing Then
+                Dim c As MediaEntry = CType(MainForm.ResultsListView.SelectedObject, MediaEntry)
 
                 Dim item As String
 
@@ -463,7 +463,7 @@ Module CatalogCommands
         MainForm.Cursor = Cursors.WaitCursor
         Dim flag As Integer
         Try
-            If MainForm.GetVirtualListViewSlot1.SelectedObjects.Count > 0 Then
+            If MainForm.ResultsListView.SelectedObjects.Count > 0 Then
                 ItemMarkingTasks.RefreshViewState()
                 If bSet Then
                     flag = 1
@@ -472,7 +472,7 @@ Module CatalogCommands
                 End If
                 Database.BeginQueryBatchAlt(StringDecoder.Decode(-151178491))
 
-                For Each c As MediaEntry In MainForm.GetVirtualListViewSlot1.SelectedObjects
+                For Each c As MediaEntry In MainForm.ResultsListView.SelectedObjects
                     ' Protected entries are never written, whatever bSet or bToggle say.
                     If Not c.isprotected Then
                         ' With bToggle, each entry gets the opposite of its own IsChecked, and

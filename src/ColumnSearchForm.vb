@@ -19,7 +19,7 @@ Public NotInheritable Class ColumnSearchForm
                 Me.Icon = AppContext.Forms.MainForm.Icon
 
                 Dim i As Integer = 0
-                For Each OLV_column As BrightIdeasSoftware.OLVColumn In AppContext.Forms.MainForm.GetVirtualListViewSlot1.AllColumns
+                For Each OLV_column As BrightIdeasSoftware.OLVColumn In AppContext.Forms.MainForm.ResultsListView.AllColumns
                     ' Option Compare Text makes these name comparisons case-insensitive.
                     If OLV_column.AspectName <> "Preference" And OLV_column.AspectName <> "A" And OLV_column.AspectName <> "B" And OLV_column.AspectName <> "Count" Then
                         Me.ColumnComboBox.Items.Add(OLV_column.Text)

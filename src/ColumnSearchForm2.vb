@@ -60,11 +60,11 @@ Public NotInheritable Class ColumnSearchForm2
     ''' </summary>
     Private Function IsPropsChanged() As Boolean
         Try
-            If searchStrings.Length <> AppContext.GetInstance().GetMainForm().GetVirtualListViewSlot1.AllColumns.Count Then
+            If searchStrings.Length <> AppContext.GetInstance().GetMainForm().ResultsListView.AllColumns.Count Then
                 Return True
             End If
             Dim iw As Integer = 0
-            For Each searchStringsLoop As BrightIdeasSoftware.OLVColumn In AppContext.GetInstance().GetMainForm().GetVirtualListViewSlot1.AllColumns
+            For Each searchStringsLoop As BrightIdeasSoftware.OLVColumn In AppContext.GetInstance().GetMainForm().ResultsListView.AllColumns
                 If searchStringsLoop.AspectName <> "Checked" Then
                     If searchStrings(iw) <> searchStringsLoop.AspectName Then
                         Return True
@@ -85,13 +85,13 @@ Public NotInheritable Class ColumnSearchForm2
             CheckedColumns.Clear()
 
             'create the array with the last check 
-            ReDim searchStrings(AppContext.GetInstance().GetMainForm().GetVirtualListViewSlot1.AllColumns.Count - 1)
+            ReDim searchStrings(AppContext.GetInstance().GetMainForm().ResultsListView.AllColumns.Count - 1)
             'clear the checklist
             With ColumnList.Items
                 .Clear()
                 'populate the checklist
                 Dim iw As Integer = 0
-                For Each searchStringsLoop As BrightIdeasSoftware.OLVColumn In AppContext.GetInstance().GetMainForm().GetVirtualListViewSlot1.AllColumns
+                For Each searchStringsLoop As BrightIdeasSoftware.OLVColumn In AppContext.GetInstance().GetMainForm().ResultsListView.AllColumns
                     If searchStringsLoop.AspectName <> "Checked" Then
                         .Add(searchStringsLoop.Text)
                         searchStrings(iw) = searchStringsLoop.AspectName
@@ -149,7 +149,7 @@ Public NotInheritable Class ColumnSearchForm2
             AppContext.GetInstance().GetMainForm().SearchText = String.Empty
         End If
         'refresh the data
-        AppContext.GetInstance().GetMainForm().GetVirtualListViewSlot1.Refresh()
+        AppContext.GetInstance().GetMainForm().ResultsListView.Refresh()
     End Sub
     Private Sub btnFindNext_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles FindFirstButton.Click
         FindMatch(True)
@@ -168,7 +168,7 @@ Public NotInheritable Class ColumnSearchForm2
 
                 'if we are actually searching for the next item start from the one after the selected
                 If Not direction Then
-                    item = AppContext.GetInstance().GetMainForm().GetVirtualListViewSlot1.SelectedIndex + 1
+                    item = AppContext.GetInstance().GetMainForm().ResultsListView.SelectedIndex + 1
                 End If
 
                 'create the arraylist
@@ -181,12 +181,12 @@ Public NotInheritable Class ColumnSearchForm2
                 Next
 
                 'search for it and if the result >=0 format the form
-                Dim nextItem As Integer = CType(AppContext.GetInstance().GetMainForm().GetVirtualListViewSlot1.VirtualListDataSource, FileListSource).FindRow(item, SearchBox.Text, searchArray)
+                Dim nextItem As Integer = CType(AppContext.GetInstance().GetMainForm().ResultsListView.VirtualListDataSource, FileListSource).FindRow(item, SearchBox.Text, searchArray)
                 If nextItem >= 0 Then
                     'there's a match so set the index ensuring it's visible
-                    AppContext.GetInstance().GetMainForm().GetVirtualListViewSlot1.EnsureVisible(nextItem)
+                    AppContext.GetInstance().GetMainForm().ResultsListView.EnsureVisible(nextItem)
                     ' EnsureVisible scrolls the match into view before it is selected.
-                    AppContext.GetInstance().GetMainForm().GetVirtualListViewSlot1.SelectedIndex = nextItem
+                    AppContext.GetInstance().GetMainForm().ResultsListView.SelectedIndex = nextItem
                     'displays a message
                     StatusLabel.Text = String.Empty
                 Else
@@ -210,7 +210,7 @@ Public NotInheritable Class ColumnSearchForm2
         StatusLabel.Text = String.Empty
         'set the filter string and refresh
         AppContext.GetInstance().GetMainForm().SearchText = SearchBox.Text
-        AppContext.GetInstance().GetMainForm().GetVirtualListViewSlot1.Refresh()
+        AppContext.GetInstance().GetMainForm().ResultsListView.Refresh()
 
         If e.KeyCode = Keys.Enter Then
             e.Handled = True
@@ -234,7 +234,7 @@ Public NotInheritable Class ColumnSearchForm2
             Next
 
             'refresh
-            AppContext.GetInstance().GetMainForm().GetVirtualListViewSlot1.Refresh()
+            AppContext.GetInstance().GetMainForm().ResultsListView.Refresh()
         Catch ex As Exception
             MsgBox("Error while updating the search columns: " & ex.Message)
         End Try

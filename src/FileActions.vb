@@ -63,7 +63,7 @@ Module FileActions
         Dim position As Integer = 0
         ' BackupWorker's thread has its own My.Forms, so the main window is taken from the open
         ' forms. Rows not loaded yet are loaded first, as Ctrl+A does.
-        Dim rows As FileListSource = Application.OpenForms.OfType(Of MainForm)().First().GetVirtualListViewSlot1.VirtualListDataSource
+        Dim rows As FileListSource = Application.OpenForms.OfType(Of MainForm)().First().ResultsListView.VirtualListDataSource
         If Not rows.IsFullyLoaded Then
             rows.NextLimit = -1
             rows.LoadRows(rows.RowCount)

@@ -27,13 +27,13 @@ Partial Module FileListColumns
             showAudio = False
             showImageSize = False
             showHardLink = False
-            images = New ImageListHolder(AppContext.Forms.MainForm.GetVirtualListViewSlot1())
+            images = New ImageListHolder(AppContext.Forms.MainForm.ResultsListView())
             images.SmallImages().Add(StringDecoder.Decode(-151170321), ImageResources.Image047)
             images.SmallImages().Add(StringDecoder.Decode(-151170397), ImageResources.Image148)
             images.SmallImages().Add(StringDecoder.Decode(-151170532), ImageResources.Image090)
             images.LargeImages().Add(StringDecoder.Decode(-151170370), ImageResources.Image037)
             images.LargeImages().Add(StringDecoder.Decode(-151170420), ImageResources.Image004)
-            fileList = AppContext.Forms.MainForm.GetVirtualListViewSlot1()
+            fileList = AppContext.Forms.MainForm.ResultsListView()
             ' Saves the current widths under each column's Tag before Reset and Clear drop the
             ' columns. This is why the reset must come after this loop.
             If fileList.AllColumns.Count > 0 Then
@@ -262,17 +262,17 @@ Partial Module FileListColumns
 
             ' Both variables read the same slot, so the data source is built for the list it is
             ' then assigned to. The show flags fix which optional fields the source provides.
-            Dim targetList As VirtualObjectListView = AppContext.Forms.MainForm.GetVirtualListViewSlot1()
+            Dim targetList As VirtualObjectListView = AppContext.Forms.MainForm.ResultsListView()
             Dim form As MainForm = AppContext.Forms.MainForm
-            Dim sourceList As VirtualObjectListView = form.GetVirtualListViewSlot1()
+            Dim sourceList As VirtualObjectListView = form.ResultsListView()
             Dim dataSource As New FileListSource(sourceList, showHash, showAudio, showImageSize, showHardLink, showGroups)
             form.objectListView = sourceList
             targetList.VirtualListDataSource = dataSource
 
-            AppContext.Forms.MainForm.GetVirtualListViewSlot1().CheckedAspectName = StringDecoder.Decode(-151178491)
+            AppContext.Forms.MainForm.ResultsListView().CheckedAspectName = StringDecoder.Decode(-151178491)
             ' Protected entries refuse the change: Not isChecked is returned, so the box keeps its
             ' old state and no totals move.
-            AppContext.Forms.MainForm.GetVirtualListViewSlot1().BooleanCheckStatePutter =
+            AppContext.Forms.MainForm.ResultsListView().BooleanCheckStatePutter =
                 Function(rowObject As Object, isChecked As Boolean) As Boolean
                     Dim newValue As Boolean
                     Dim entry As MediaEntry = DirectCast(rowObject, MediaEntry)
@@ -283,7 +283,7 @@ Partial Module FileListColumns
                         lastProcessedId = 0
                         ' Keeps the data source's copy of the checked state in step with the
                         ' entry.
-                        DirectCast(AppContext.Forms.MainForm.GetVirtualListViewSlot1().VirtualListDataSource, FileListSource).SetChecked(entry.Id, isChecked)
+                        DirectCast(AppContext.Forms.MainForm.ResultsListView().VirtualListDataSource, FileListSource).SetChecked(entry.Id, isChecked)
                         ' In selection mode the secondary totals move, otherwise the primary ones.
                         ' Ticking adds one file and its size, and unticking takes them back. For
                         ' example, ticking a 2,048-byte file raises the count by 1 and the size by
@@ -312,7 +312,7 @@ Partial Module FileListColumns
                 End Function
             ' Needs the data source set above. It must stay after the VirtualListDataSource
             ' assignment.
-            AppContext.Forms.MainForm.GetVirtualListViewSlot1().GroupingStrategy = New VirtualGroupProvider(DirectCast(AppContext.Forms.MainForm.GetVirtualListViewSlot1().VirtualListDataSource, FileListSource))
+            AppContext.Forms.MainForm.ResultsListView().GroupingStrategy = New VirtualGroupProvider(DirectCast(AppContext.Forms.MainForm.ResultsListView().VirtualListDataSource, FileListSource))
             AppContext.Forms.MainForm.AutoRefresh = True
         Catch ex As Exception
             MsgBox(StringDecoder.Decode(-151170401) & ex.Message)

@@ -521,35 +521,35 @@ Public Module FileScanner
     ''' otherwise audio comparison keeps only media files. Any exception gives False.
     ''' </summary>
     Public Function MatchesFilter(ByVal options As Import.ScanOptions, ByVal filename As String, ByVal excludeArchives As Boolean) As Boolean
-        Dim by As Boolean, i As Int32, ii As Int32
+        Dim nameMatches As Boolean, i As Int32, ii As Int32
         Try
-            by = False
+            nameMatches = False
             For i = 0 To options.IncludePatternCount - 1
                 ' Under Option Compare Text, Like ignores case here.
                 If filename Like options.IncludePatterns(i) Then
-                    by = True
+                    nameMatches = True
                     Exit For
                 End If
             Next
             If options.ExcludePatternCount > 0 Then
                 For ii = 0 To options.ExcludePatternCount - 1
                     If filename Like options.ExcludePatterns(ii) Then
-                        by = False
+                        nameMatches = False
                         Exit For
                     End If
                 Next
             End If
             If options.ImagesOnly = True Then
                 ' ImagesOnly takes precedence, and the audio check applies only when it is off.
-                If Not AppUtils.IsExcludedFile(filename, True, options.ExtendedImageFormats, True) Then by = False
+                If Not AppUtils.IsExcludedFile(filename, True, options.ExtendedImageFormats, True) Then nameMatches = False
             ElseIf options.CompareAudio = True AndAlso Not IsMediaFile(filename) Then
-                by = False
+                nameMatches = False
             End If
             If excludeArchives AndAlso filename Like StringDecoder.Decode(-151184175) Then
-                by = False
+                nameMatches = False
             End If
             '
-            Return by
+            Return nameMatches
             '
         Catch ex As Exception
             Return False

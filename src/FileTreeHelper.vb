@@ -129,17 +129,17 @@ Module FileTreeHelper
     ''' Kind 1 nodes and protected nodes are left as they are. The value returned is what the tree
     ''' then shows as the check state, so a skipped node shows its state unchanged.
     ''' </summary>
-    Public Function ApplyCheckState(e As FileNode, ByVal as1 As Boolean, ByVal by As Boolean) As Boolean
+    Public Function ApplyCheckState(e As FileNode, ByVal newChecked As Boolean, ByVal applyToSubfolders As Boolean) As Boolean
         If e.Kind <> 1 And Not e.IsProtected Then
-            e.Checked = as1
+            e.Checked = newChecked
             ' With subfolders, the catalogue update covers the whole subtree. In memory, only the
             ' children already loaded are ticked; the rest read their state from the catalogue
             ' when they load.
-            If by = True Then
-                CatalogCommands.UpdateFolderRecord(as1, ItemMarkingTasks.MarkScope.WithSubfolders, e.RawPath, False)
-                If e.HasChildren = True Then SetCheckedRecursive(e, as1)
+            If applyToSubfolders = True Then
+                CatalogCommands.UpdateFolderRecord(newChecked, ItemMarkingTasks.MarkScope.WithSubfolders, e.RawPath, False)
+                If e.HasChildren = True Then SetCheckedRecursive(e, newChecked)
             Else
-                CatalogCommands.UpdateFolderRecord(as1, ItemMarkingTasks.MarkScope.FolderOnly, e.RawPath, False)
+                CatalogCommands.UpdateFolderRecord(newChecked, ItemMarkingTasks.MarkScope.FolderOnly, e.RawPath, False)
             End If
             AppContext.GetCurrent().GetMainForm().FileTreeView.Refresh()
             AppSettings.ListChanged = True
@@ -153,10 +153,10 @@ Module FileTreeHelper
     ''' Descends only into children marked Expanded. Only those have had their own children fetched
     ''' by the ChildrenGetter.
     ''' </summary>
-    Public Sub SetCheckedRecursive(ByVal e As FileNode, ByVal as1 As Boolean)
+    Public Sub SetCheckedRecursive(ByVal e As FileNode, ByVal newChecked As Boolean)
         For Each f As FileNode In AppContext.GetCurrent().GetMainForm().FileTreeView.GetChildren(CObj(e))
-            f.Checked = as1
-            If f.Expanded Then SetCheckedRecursive(f, as1)
+            f.Checked = newChecked
+            If f.Expanded Then SetCheckedRecursive(f, newChecked)
         Next
     End Sub
 
@@ -165,17 +165,17 @@ Module FileTreeHelper
     ''' second row, gives False.
     ''' </summary>
     Public Function CheckFlag(ByVal e As Integer) As Boolean
-        Dim as1 As Boolean = False
+        Dim flagSet As Boolean = False
         Using co As New SQLiteConnection(Database.ConnectionString)
             co.Open()
             Using cm As New SQLiteCommand(StringDecoder.Decode(-151159229) & CStr(e), co)
                 Using re As SQLiteDataReader = cm.ExecuteReader
                     ' The second Read makes sure there is no further row.
-                    If re.Read AndAlso CBool(re(0)) AndAlso Not re.Read Then as1 = True
+                    If re.Read AndAlso CBool(re(0)) AndAlso Not re.Read Then flagSet = True
                 End Using
             End Using
         End Using
-        Return as1
+        Return flagSet
     End Function
 
 #Region "TreeData"
@@ -266,7 +266,7 @@ Module FileTreeHelper
                     ' A second command is needed because the reader on cm stays open while each
                     ' row is looked at.
                     Using cm As New SQLiteCommand(co), cmd As New SQLiteCommand(co)
-                        Dim as1 As Boolean, by As Boolean
+                        Dim childChecked As Boolean, childCanExpand As Boolean
                         ' Set before the children are built, so the image getter shows the
                         ' expanded image and SetCheckedRecursive will descend into this node.
                         ob.Expanded = True
@@ -282,13 +282,13 @@ Module FileTreeHelper
                                     ' A child can expand only if this lookup returns at least one
                                     ' row. The reader is closed at once so cmd can be reused for
                                     ' the next row.
-                                    by = rea2.Read
+                                    childCanExpand = rea2.Read
                                     rea2.Close()
-                                    as1 = CheckFlag(CInt(rea.Item(StringDecoder.Decode(-151144406))))
+                                    childChecked = CheckFlag(CInt(rea.Item(StringDecoder.Decode(-151144406))))
                                     ' Children of a Kind 1 node take the parent's Score and get
                                     ' Kind 0.
-                                    Dim ftA As FileNode = New FileNode(by, CInt(rea.Item(StringDecoder.Decode(-151144406))), CStr(rea.Item(1)), ob.Score,
-                                                                       rea.Item(StringDecoder.Decode(-151179202)), 0, CInt(rea.Item(StringDecoder.Decode(-151144431))), as1,
+                                    Dim ftA As FileNode = New FileNode(childCanExpand, CInt(rea.Item(StringDecoder.Decode(-151144406))), CStr(rea.Item(1)), ob.Score,
+                                                                       rea.Item(StringDecoder.Decode(-151179202)), 0, CInt(rea.Item(StringDecoder.Decode(-151144431))), childChecked,
                                                                        CBool(rea.Item(StringDecoder.Decode(-151158867))), rea.Item(StringDecoder.Decode(-151158864)))
                                     ' Loaded makes Path return RawPath unchanged rather than its
                                     ' parent folder name.
@@ -304,11 +304,11 @@ Module FileTreeHelper
                                     Do While rea.Read
                                         cmd.CommandText = StringDecoder.Decode(-151159020) & CStr(rea.Item(StringDecoder.Decode(-151144406))) & StringDecoder.Decode(-151158820)
                                         Dim rea2 As SQLiteDataReader = cmd.ExecuteReader
-                                        by = rea2.Read
+                                        childCanExpand = rea2.Read
                                         rea2.Close()
-                                        as1 = CheckFlag(CInt(rea.Item(StringDecoder.Decode(-151144406))))
-                                        Dim ftB As FileNode = New FileNode(by, CInt(rea.Item(StringDecoder.Decode(-151144406))), CStr(rea.Item(1)), ob.Score,
-                                                                           rea.Item(StringDecoder.Decode(-151179202)), 2, CInt(rea.Item(StringDecoder.Decode(-151144431))), as1,
+                                        childChecked = CheckFlag(CInt(rea.Item(StringDecoder.Decode(-151144406))))
+                                        Dim ftB As FileNode = New FileNode(childCanExpand, CInt(rea.Item(StringDecoder.Decode(-151144406))), CStr(rea.Item(1)), ob.Score,
+                                                                           rea.Item(StringDecoder.Decode(-151179202)), 2, CInt(rea.Item(StringDecoder.Decode(-151144431))), childChecked,
                                                                            CBool(rea.Item(StringDecoder.Decode(-151158867))), 0)
                                         ftB.Loaded = True
                                         exSub.Add(ftB)
@@ -323,17 +323,17 @@ Module FileTreeHelper
                             Do While rea.Read
                                 cmd.CommandText = StringDecoder.Decode(-151159020) & CStr(rea.Item(StringDecoder.Decode(-151144406))) & StringDecoder.Decode(-151158820)
                                 Dim rea2 As SQLiteDataReader = cmd.ExecuteReader
-                                by = rea2.Read
+                                childCanExpand = rea2.Read
                                 rea2.Close()
-                                as1 = False
+                                childChecked = False
                                 ' The marked state is looked up only when the score column is not
                                 ' null. Otherwise the node starts unticked.
-                                If rea.Item(StringDecoder.Decode(-151135915)) IsNot DBNull.Value Then as1 = CheckFlag(CInt(rea.Item(StringDecoder.Decode(-151144406))))
+                                If rea.Item(StringDecoder.Decode(-151135915)) IsNot DBNull.Value Then childChecked = CheckFlag(CInt(rea.Item(StringDecoder.Decode(-151144406))))
                                 ' These children take the parent's Kind. They are not marked
                                 ' Loaded, so Path shows the parent folder of RawPath.
-                                Dim ftC As FileNode = New FileNode(by, CInt(rea.Item(StringDecoder.Decode(-151144406))), CStr(rea.Item(StringDecoder.Decode(-151144386))), rea.Item(StringDecoder.Decode(-151135915)),
+                                Dim ftC As FileNode = New FileNode(childCanExpand, CInt(rea.Item(StringDecoder.Decode(-151144406))), CStr(rea.Item(StringDecoder.Decode(-151144386))), rea.Item(StringDecoder.Decode(-151135915)),
                                                                    rea.Item(StringDecoder.Decode(-151179202)),
-                                                                   ob.Kind, CInt(rea.Item(StringDecoder.Decode(-151144431))), as1, CBool(rea.Item(StringDecoder.Decode(-151158867))), rea.Item(StringDecoder.Decode(-151158864)))
+                                                                   ob.Kind, CInt(rea.Item(StringDecoder.Decode(-151144431))), childChecked, CBool(rea.Item(StringDecoder.Decode(-151158867))), rea.Item(StringDecoder.Decode(-151158864)))
                                 exSub1.Add(ftC)
                             Loop : rea.Close()
                         End Using

@@ -34,8 +34,8 @@ Friend Module FormLocalizer
             frm.TitleLabel2.Text = AppSettings.Translate(338, "", "")
             frm.TextLabel4.Text = AppSettings.Translate(338, "", "")
             frm.GetTitleLabel.Text = AppSettings.Translate(202, "", "")
-            frm.GetLabelSlot6.Text = AppSettings.Translate(400, "", "")
-            frm.GetLabelSlot5.Text = AppSettings.Translate(202, "", "")
+            frm.MultiResultsCaptionLabel.Text = AppSettings.Translate(400, "", "")
+            frm.MultiResultsCountLabel.Text = AppSettings.Translate(202, "", "")
             frm.GetLabel27.Text = AppSettings.Translate(318, "", "")
             frm.OptionCheck1.Text = AppSettings.Translate(404, "", "")
             frm.OptionCheck2.Text = AppSettings.Translate(322, "", "")
@@ -80,19 +80,19 @@ Friend Module FormLocalizer
             frm.TextLabel8.Text = AppSettings.Translate(218, "", "")
             frm.BrowseButton.Text = AppSettings.Translate(6, "", "")
             frm.OptionCheck11.Text = AppSettings.Translate(113, "", "")
-            frm.GetCheckBoxSlot2.Text = AppSettings.Translate(116, "", "")
-            frm.GetCheckBoxSlot4.Text = AppSettings.Translate(110, "", "")
-            frm.GetCheckBox14.Text = AppSettings.Translate(423, "", "")
-            frm.GetCheckBox12.Text = AppSettings.Translate(423, "", "")
-            frm.GetLabel6.Text = AppSettings.Translate(424, "", "")
-            frm.GetLabel13.Text = AppSettings.Translate(424, "", "")
+            frm.MatchSecondDateCheckBox.Text = AppSettings.Translate(116, "", "")
+            frm.MatchFirstDateCheckBox.Text = AppSettings.Translate(110, "", "")
+            frm.SecondDateOnlyCheckBox.Text = AppSettings.Translate(423, "", "")
+            frm.FirstDateOnlyCheckBox.Text = AppSettings.Translate(423, "", "")
+            frm.FirstDateToleranceLabel.Text = AppSettings.Translate(424, "", "")
+            frm.SecondDateToleranceLabel.Text = AppSettings.Translate(424, "", "")
             frm.GetCheckBoxSlot6.Text = AppSettings.Translate(114, "", "")
-            frm.GetCheckBox3.Text = AppSettings.Translate(443, "", "")
+            frm.MatchSizeCheckBox.Text = AppSettings.Translate(443, "", "")
             frm.OptionCheck12.Text = AppSettings.Translate(115, "", "")
             frm.GetLabel5.Text = AppSettings.Translate(444, "", "")
             frm.OptionCheck13.Text = AppSettings.Translate(305, "", "")
             frm.OptionCheck14.Text = AppSettings.Translate(306, "", "")
-            frm.GetCheckBoxSlot5.Text = AppSettings.Translate(346, "", "")
+            frm.MatchExtensionCheckBox.Text = AppSettings.Translate(346, "", "")
             frm.TextLabel9.Text = StringDecoder.Decode(-151180858) & AppSettings.Translate(347, "", "")
             frm.TitleLabel.Text = AppSettings.Translate(440, "", "")
             frm.DetailLabel.Text = AppSettings.Translate(441, "", "")
@@ -201,7 +201,7 @@ Friend Module FormLocalizer
             frm.LeftRadioButton.Text = AppSettings.Translate(222, "", "")
             frm.TextLabel14.Text = AppSettings.Translate(223, "", "")
             frm.TextLabel15.Text = AppSettings.Translate(224, "", "")
-            frm.GetCheckBoxSlot7.Text = AppSettings.Translate(421, "", "")
+            frm.PrefixLengthCheckBox.Text = AppSettings.Translate(421, "", "")
             frm.OptionCheck17.Text = AppSettings.Translate(422, "", "")
             frm.OptionCheck18.Text = AppSettings.Translate(500, "", "")
             frm.PathLabel.Text = AppSettings.Translate(279, "", "") & StringDecoder.Decode(-151131714)
@@ -219,14 +219,14 @@ Friend Module FormLocalizer
             frm.MenuEntry16.Text = AppSettings.Translate(143, "", "")
             frm.ExportMenuItem.Text = AppSettings.Translate(144, "", "")
             frm.MenuEntry17.Text = AppSettings.Translate(469, "", "")
-            frm.GetMenuItemSlot16.Text = AppSettings.Translate(394, "", "")
+            frm.ContextExportFolderListMenuItem.Text = AppSettings.Translate(394, "", "")
             frm.ExitMenuItem.Text = AppSettings.Translate(106, "", "")
             frm.ViewMenuItem.Text = AppSettings.Translate(139, "", "")
             frm.ZoomMenuItem.Text = AppSettings.Translate(102, "", "") & StringDecoder.Decode(-151157691)
             frm.GetFileMenu.Text = AppSettings.Translate(487, "", "")
             frm.GetMenuItemSlot13.Text = AppSettings.Translate(105, "", "")
             frm.ViewMenuItem2.Text = AppSettings.Translate(120, "", "")
-            frm.GetMenuItemSlot11.Text = AppSettings.Translate(321, "", "")
+            frm.RunExternalToolMenuItem.Text = AppSettings.Translate(321, "", "")
             frm.UpdateMenuItem.Text = AppSettings.Translate(205, "", "")
             frm.MenuEntry18.Text = AppSettings.Translate(101, "", "")
             frm.GetLabel28.Text = AppSettings.Translate(319, "", "")
@@ -240,7 +240,7 @@ Friend Module FormLocalizer
             frm.RefreshButton.Text = AppSettings.Translate(109, "", "") & StringDecoder.Decode(-151157691)
             frm.MenuEntry19.Text = AppSettings.Translate(109, "", "") & StringDecoder.Decode(-151157691)
             frm.ToolsMenuItem2.Text = AppSettings.Translate(140, "", "")
-            frm.GetCheckBox57.Text = AppSettings.Translate(312, "", "")
+            frm.FreeSpaceCheckBox.Text = AppSettings.Translate(312, "", "")
             frm.OptionCheck22.Text = AppSettings.Translate(147, "", "")
             frm.GetAutoPlayCheck.Text = AppSettings.Translate(478, "", "")
             frm.GetShowSizeCheck.Text = AppSettings.Translate(501, "", "")
@@ -264,9 +264,9 @@ Friend Module FormLocalizer
             frm.ExportPdfMenuItem.ShortcutKeys = Keys.Control Or Keys.Enter
             frm.ReportMenuItem.Text = AppSettings.Translate(300, "", "")
             frm.MenuEntry24.Text = AppSettings.Translate(303, "", "")
-            frm.GetToolStripMenuItem64.Text = AppSettings.Translate(454, "", "")
+            frm.EnableSeedMenuItem.Text = AppSettings.Translate(454, "", "")
             frm.MenuEntry25.Text = AppSettings.Translate(455, "", "")
-            frm.GetToolStripMenuItem65.Text = AppSettings.Translate(456, "", "")
+            frm.EnableProtectMenuItem.Text = AppSettings.Translate(456, "", "")
             frm.MenuEntry26.Text = AppSettings.Translate(457, "", "")
             frm.OpenMenuItem2.Text = AppSettings.Translate(458, "", "")
             frm.SaveMenuItem2.Text = AppSettings.Translate(459, "", "")
@@ -338,7 +338,7 @@ Friend Module FormLocalizer
             frm.MenuEntry50.Text = AppSettings.Translate(414, "", "")
             frm.MenuEntry51.Text = AppSettings.Translate(204, "", "")
             frm.MenuEntry52.Text = AppSettings.Translate(331, "", "")
-            frm.GetMenuItemSlot14.Text = AppSettings.Translate(382, "", "")
+            frm.ContextGoToMatchMenuItem.Text = AppSettings.Translate(382, "", "")
             frm.ContextDeleteMenuItem.Text = AppSettings.Translate(378, "", "")
             frm.MenuEntry53.Text = AppSettings.Translate(371, "", "") & StringDecoder.Decode(-151145867) & AppSettings.Translate(56, "", "")
             frm.MenuEntry54.Text = AppSettings.Translate(99, "", "")
@@ -359,7 +359,7 @@ Friend Module FormLocalizer
             frm.HostLabel.Text = AppSettings.Translate(474, "", "")
             frm.GetLabelSlot1.Text = AppSettings.Translate(373, "", "") & StringDecoder.Decode(-151131714)
             frm.GetLabelSlot3.Text = AppSettings.Translate(367, "", "") & StringDecoder.Decode(-151131714)
-            frm.GetLabelSlot2.Text = AppSettings.Translate(368, "", "")
+            frm.ActiveFilterLabel.Text = AppSettings.Translate(368, "", "")
             frm.OptionCheck24.Text = AppSettings.Translate(448, "", "")
             frm.GetOpenButton.Text = AppSettings.Translate(485, "", "")
             frm.GetSaveButton.Text = AppSettings.Translate(485, "", "")
@@ -372,20 +372,20 @@ Friend Module FormLocalizer
             frm.ToolItem2.ToolTipText = AppSettings.Translate(242, "", "")
             frm.ToolItem3.ToolTipText = AppSettings.Translate(241, "", "")
             frm.ToolItem4.ToolTipText = AppSettings.Translate(243, "", "")
-            frm.HintToolTip.SetToolTip(frm.GetButtonSlot6, AppSettings.Translate(370, "", ""))
-            frm.HintToolTip.SetToolTip(frm.GetButtonSlot5, AppSettings.Translate(369, "", ""))
+            frm.HintToolTip.SetToolTip(frm.ApplyDateFilterButton, AppSettings.Translate(370, "", ""))
+            frm.HintToolTip.SetToolTip(frm.ClearFiltersButton, AppSettings.Translate(369, "", ""))
             frm.HintToolTip.SetToolTip(frm.ActionButton11, AppSettings.Translate(101, "", ""))
             frm.HintToolTip.SetToolTip(frm.GetThumbPicture, AppSettings.Translate(4, "", ""))
             ' Headers are set on AllColumns, which also includes hidden columns, so a hidden
             ' column gets translated text too. The guard checks that the list has more than one
             ' column.
-            If frm.GetObjectListView53.Columns.Count > 1 Then
-                Dim columns As List(Of OLVColumn) = frm.GetObjectListView53.AllColumns
+            If frm.ScanListView.Columns.Count > 1 Then
+                Dim columns As List(Of OLVColumn) = frm.ScanListView.AllColumns
                 columns(0).Text = AppSettings.Translate(185, "", "")
                 columns(1).Text = AppSettings.Translate(215, "", "")
             End If
             ' ObjectListView shows this text in place of rows when the list has no items.
-            frm.GetObjectListView53.EmptyListMsg = AppSettings.Translate(434, "", "")
+            frm.ScanListView.EmptyListMsg = AppSettings.Translate(434, "", "")
             ' Runs after the action combo items have their final texts, so the drop-down width
             ' fits the translated entries.
             AppUtils.AutoSizeDropDownWidth(frm.ActionCombo)
@@ -430,23 +430,23 @@ Friend Module FormLocalizer
             count = 2
         End If
         Dim frm As MainForm = AppContext.Forms.MainForm
-        frm.GetComboBoxSlot1.Items.Clear()
+        frm.DateFilterCombo.Items.Clear()
         ' Integers are added as placeholders so that Items has the right length. Each one is then
         ' replaced by index with a translated string.
         For i As Integer = 1 To count
-            frm.GetComboBoxSlot1.Items.Add(i)
+            frm.DateFilterCombo.Items.Add(i)
         Next
         ' Items 0 and 1 always exist because count is never below 2.
-        frm.GetComboBoxSlot1.Items(0) = AppSettings.Translate(364, "", "")
-        frm.GetComboBoxSlot1.Items(1) = AppSettings.Translate(365, "", "")
+        frm.DateFilterCombo.Items(0) = AppSettings.Translate(364, "", "")
+        frm.DateFilterCombo.Items(1) = AppSettings.Translate(365, "", "")
         ' These nested checks mirror how count was chosen. With limitToThree only, there are three
         ' items: 364, 365 and 366. With neither flag, entries 374 to 376 fill items 3 to 5.
         If Not limitToTwo Then
-            frm.GetComboBoxSlot1.Items(2) = AppSettings.Translate(366, "", "")
+            frm.DateFilterCombo.Items(2) = AppSettings.Translate(366, "", "")
             If Not limitToThree Then
-                frm.GetComboBoxSlot1.Items(3) = AppSettings.Translate(374, "", "")
-                frm.GetComboBoxSlot1.Items(4) = AppSettings.Translate(375, "", "")
-                frm.GetComboBoxSlot1.Items(5) = AppSettings.Translate(376, "", "")
+                frm.DateFilterCombo.Items(3) = AppSettings.Translate(374, "", "")
+                frm.DateFilterCombo.Items(4) = AppSettings.Translate(375, "", "")
+                frm.DateFilterCombo.Items(5) = AppSettings.Translate(376, "", "")
             End If
         End If
         frm = Nothing

@@ -20,13 +20,13 @@ Module ItemMarkingTasks
 
                 AppContext.Forms.MainForm.StatusLabel.Text = AppSettings.Translate(182, "Backing up database", "")
                 AppContext.Forms.MainForm.MarkOptionsMenu.Enabled = False
-                AppContext.Forms.MainForm.GetVirtualListViewSlot1.Enabled = False
-                AppContext.Forms.MainForm.GetTreeListViewSlot1.Enabled = False
+                AppContext.Forms.MainForm.ResultsListView.Enabled = False
+                AppContext.Forms.MainForm.DuplicateFolderTree.Enabled = False
 
                 AppContext.Forms.ProgressForm.ShowProgress()
 
-                If CType(AppContext.Forms.MainForm.GetVirtualListViewSlot1.VirtualListDataSource, FileListSource).ShowAll Then
-                    AppContext.Forms.MainForm.GetPictureBoxSlot2.Image = ImageResources.Image065
+                If CType(AppContext.Forms.MainForm.ResultsListView.VirtualListDataSource, FileListSource).ShowAll Then
+                    AppContext.Forms.MainForm.Button_ModeMultiResults.Image = ImageResources.Image065
                 Else
                     AppContext.Forms.MainForm.PreviewBox.Image = ImageResources.Image065
                 End If
@@ -94,7 +94,7 @@ Module ItemMarkingTasks
     Public Sub RunWorkerForRequest(ByVal request As MarkRequest)
 
         AppContext.Forms.MainForm.StatusLabel.Text = AppSettings.Translate(182, "Backing up database", "")
-        AppContext.Forms.MainForm.GetTreeListViewSlot1.Enabled = False
+        AppContext.Forms.MainForm.DuplicateFolderTree.Enabled = False
 
         AppContext.Forms.ProgressForm.ShowProgress()
 
@@ -157,7 +157,7 @@ Module ItemMarkingTasks
             End Using
 
             Database.BeginQueryBatchAlt(StringDecoder.Decode(-151167561))
-            For Each entry As MediaEntry In AppContext.Forms.MainForm.GetVirtualListViewSlot1.SelectedObjects
+            For Each entry As MediaEntry In AppContext.Forms.MainForm.ResultsListView.SelectedObjects
                 Database.ExecuteTwoIntRow(entry.Kind, 1)
             Next
             Database.CommitBatch(False)

@@ -6,16 +6,16 @@ Partial Public NotInheritable Class MainForm
 #Region "Load and resize stuff"
     ' set which context menu items are shown for the selection
     Private Sub ContextMenu_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenu.Opening
-        If GetTreeListViewSlot1.SelectedObjects.Count > 1 Then
+        If DuplicateFolderTree.SelectedObjects.Count > 1 Then
             ContextAddFolderMenuItem.Visible = False
-            GetMenuItemSlot14.Visible = False
+            ContextGoToMatchMenuItem.Visible = False
             ' With several nodes selected, add-folder and its companion entry appear if at least
             ' one node is not Kind 1 and has an ItemLine above -1. The first such node is enough,
             ' so the loop stops there.
-            For Each literation1 As FileTreeHelper.FileNode In GetTreeListViewSlot1.SelectedObjects
+            For Each literation1 As FileTreeHelper.FileNode In DuplicateFolderTree.SelectedObjects
                 If Not literation1.Kind = 1 And literation1.ItemLine > -1 Then
                     ContextAddFolderMenuItem.Visible = True
-                    GetMenuItemSlot14.Visible = True
+                    ContextGoToMatchMenuItem.Visible = True
                     Exit For
                 End If
             Next
@@ -27,7 +27,7 @@ Partial Public NotInheritable Class MainForm
             ContextCopyMenuItem.Visible = True
             ContextPasteMenuItem.Visible = True
         Else
-            Dim SelectedItemObject As FileTreeHelper.FileNode = CType(GetTreeListViewSlot1.SelectedObject, FileTreeHelper.FileNode) ' find item in listview
+            Dim SelectedItemObject As FileTreeHelper.FileNode = CType(DuplicateFolderTree.SelectedObject, FileTreeHelper.FileNode) ' find item in listview
             If SelectedItemObject Is Nothing = False Then
                 ContextDeleteMenuItem.Visible = False
                 ' Delete is offered only for a single node of Kind 2.
@@ -45,7 +45,7 @@ Partial Public NotInheritable Class MainForm
                 ' VB's Not binds tighter than And, so this reads as (Kind is not 1) And (ItemLine
                 ' > -1).
                 ContextAddFolderMenuItem.Visible = Not (SelectedItemObject.Kind = 1) And (SelectedItemObject.ItemLine > -1)
-                GetMenuItemSlot14.Visible = Not (SelectedItemObject.Kind = 1) And (SelectedItemObject.ItemLine > -1)
+                ContextGoToMatchMenuItem.Visible = Not (SelectedItemObject.Kind = 1) And (SelectedItemObject.ItemLine > -1)
                 ContextClipboardMenuItem.Visible = Not (SelectedItemObject.Kind = 1) And (SelectedItemObject.ItemLine > -1)
                 SelectedItemObject = Nothing
             Else
@@ -53,7 +53,7 @@ Partial Public NotInheritable Class MainForm
                 ContextRenameMenuItem.Visible = False
                 ContextPreviewMenuItem.Visible = False
                 ContextAddFolderMenuItem.Visible = False
-                GetMenuItemSlot14.Visible = False
+                ContextGoToMatchMenuItem.Visible = False
                 ContextClipboardMenuItem.Visible = False
                 ContextDeleteMenuItem.Visible = False
                 ContextCopyMenuItem.Visible = False
@@ -67,9 +67,9 @@ Partial Public NotInheritable Class MainForm
 
     Private Sub CopySelectedNames(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContextClipboardMenuItem.Click ' copy full path
         Try
-            If GetTreeListViewSlot1.SelectedObjects Is Nothing = False Then
+            If DuplicateFolderTree.SelectedObjects Is Nothing = False Then
                 Dim TextToAdd As String = String.Empty
-                For Each literationitemx As FileTreeHelper.FileNode In GetTreeListViewSlot1.SelectedObjects
+                For Each literationitemx As FileTreeHelper.FileNode In DuplicateFolderTree.SelectedObjects
                     ' Nodes of Kind 1 are left out, and the separator goes only between paths,
                     ' never before the first one.
                     If Not literationitemx.Kind = 1 Then
@@ -87,7 +87,7 @@ Partial Public NotInheritable Class MainForm
 
     Private Sub OpenItemFolder(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContextRenameMenuItem.Click
         Try
-            Dim SelectedItemObject As FileTreeHelper.FileNode = CType(GetTreeListViewSlot1.SelectedObject, FileTreeHelper.FileNode) ' find item in listview
+            Dim SelectedItemObject As FileTreeHelper.FileNode = CType(DuplicateFolderTree.SelectedObject, FileTreeHelper.FileNode) ' find item in listview
             If SelectedItemObject Is Nothing = False Then
                 AppUtils.StartProcess(SelectedItemObject.RawPath, False)
             End If
@@ -96,13 +96,13 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     'goto the item that matches this item
-    Private Sub NavigateToRelatedItem(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GetMenuItemSlot14.Click
+    Private Sub NavigateToRelatedItem(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContextGoToMatchMenuItem.Click
         Dim dbRead As SQLiteDataReader = Nothing
         Dim dbCom As SQLiteCommand = Nothing
         Dim item2 As Integer
         Dim FoundItemToSelect As Boolean
         Try
-            Dim SelectedItemObject As FileTreeHelper.FileNode = CType(GetTreeListViewSlot1.SelectedObject, FileTreeHelper.FileNode) ' find item in listview
+            Dim SelectedItemObject As FileTreeHelper.FileNode = CType(DuplicateFolderTree.SelectedObject, FileTreeHelper.FileNode) ' find item in listview
             If SelectedItemObject Is Nothing = False Then
                 dbCom = New SQLiteCommand()
                 dbCom = Database.MainConnection.CreateCommand()
@@ -144,27 +144,27 @@ Partial Public NotInheritable Class MainForm
                 FoundItemToSelect = False
                 ' The outer loop ends only after a top entry with a matching ItemLine has been
                 ' handled, so at most one top entry is expanded.
-                For Each LoopItem As FileTreeHelper.FileNode In GetTreeListViewSlot1.Objects
+                For Each LoopItem As FileTreeHelper.FileNode In DuplicateFolderTree.Objects
                     If LoopItem.ItemLine = item1 Then
 
                         ' The entry has to be expanded first, or GetChildren has nothing listed to
                         ' search.
-                        GetTreeListViewSlot1.Expand(LoopItem) 'expand to reveal item
+                        DuplicateFolderTree.Expand(LoopItem) 'expand to reveal item
 
                         'loop through children and find matching item
-                        For Each LoopChildItem As FileTreeHelper.FileNode In GetTreeListViewSlot1.GetChildren(LoopItem)
+                        For Each LoopChildItem As FileTreeHelper.FileNode In DuplicateFolderTree.GetChildren(LoopItem)
                             If LoopChildItem.Id = ItemLevel Then
-                                GetTreeListViewSlot1.Expand(LoopChildItem)
-                                GetTreeListViewSlot1.EnsureModelVisible(LoopChildItem)
+                                DuplicateFolderTree.Expand(LoopChildItem)
+                                DuplicateFolderTree.EnsureModelVisible(LoopChildItem)
 
-                                GetTreeListViewSlot1.SelectObject(LoopChildItem, True) ' select in listview
+                                DuplicateFolderTree.SelectObject(LoopChildItem, True) ' select in listview
                                 FoundItemToSelect = True
                             End If
                         Next
 
                         If FoundItemToSelect = False Then
-                            GetTreeListViewSlot1.EnsureModelVisible(LoopItem)
-                            GetTreeListViewSlot1.SelectObject(LoopItem, True) ' select in listview
+                            DuplicateFolderTree.EnsureModelVisible(LoopItem)
+                            DuplicateFolderTree.SelectObject(LoopItem, True) ' select in listview
                             FoundItemToSelect = True
                         End If
                     End If
@@ -182,7 +182,7 @@ Partial Public NotInheritable Class MainForm
 
     Private Sub ShowFileProperties()
         Try
-            Dim SelectedItemObject As FileTreeHelper.FileNode = CType(GetTreeListViewSlot1.SelectedObject, FileTreeHelper.FileNode) ' find item in listview
+            Dim SelectedItemObject As FileTreeHelper.FileNode = CType(DuplicateFolderTree.SelectedObject, FileTreeHelper.FileNode) ' find item in listview
             If SelectedItemObject Is Nothing = False Then
                 ' Any failure here, including a path the properties dialog cannot open, ends in
                 ' the same message box.
@@ -224,9 +224,9 @@ Partial Public NotInheritable Class MainForm
     ''' </summary>
     Private Sub EnableSelectedItems(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContextPreviewMenuItem.Click
         Try
-            For a As Integer = 0 To (GetTreeListViewSlot1.SelectedObjects.Count - 1)
-                If GetTreeListViewSlot1.SelectedObjects(a) Is Nothing = False Then
-                    FileTreeHelper.ApplyCheckState((CType(GetTreeListViewSlot1.SelectedObjects(a), FileTreeHelper.FileNode)), True, True)
+            For a As Integer = 0 To (DuplicateFolderTree.SelectedObjects.Count - 1)
+                If DuplicateFolderTree.SelectedObjects(a) Is Nothing = False Then
+                    FileTreeHelper.ApplyCheckState((CType(DuplicateFolderTree.SelectedObjects(a), FileTreeHelper.FileNode)), True, True)
                 End If
             Next
         Catch ex As Exception
@@ -240,9 +240,9 @@ Partial Public NotInheritable Class MainForm
     ''' </summary>
     Private Sub DisableSelectedItems(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContextRemoveMenuItem.Click
         Try
-            For a As Integer = 0 To (GetTreeListViewSlot1.SelectedObjects.Count - 1)
-                If GetTreeListViewSlot1.SelectedObjects(a) Is Nothing = False Then
-                    FileTreeHelper.ApplyCheckState((CType(GetTreeListViewSlot1.SelectedObjects(a), FileTreeHelper.FileNode)), False, True)
+            For a As Integer = 0 To (DuplicateFolderTree.SelectedObjects.Count - 1)
+                If DuplicateFolderTree.SelectedObjects(a) Is Nothing = False Then
+                    FileTreeHelper.ApplyCheckState((CType(DuplicateFolderTree.SelectedObjects(a), FileTreeHelper.FileNode)), False, True)
                 End If
             Next
         Catch ex As Exception
@@ -518,7 +518,7 @@ Partial Public NotInheritable Class MainForm
                 ' Order matters here: switch to Page2, run the startup script, clear the old
                 ' results, optionally load, then rebuild the list and show progress.
                 Cursor = Cursors.WaitCursor
-                GetVirtualListViewSlot1.Visible = False
+                ResultsListView.Visible = False
                 ChangeFormMode(ViewMode.Page2, False)
                 Database.RunStartupScript()
                 ResetState()
@@ -545,19 +545,19 @@ Partial Public NotInheritable Class MainForm
         ' Any exception stops the remaining resets at that point, and only the message is shown.
         Try
 
-            GetComboBoxSlot1.SelectedIndex = 0
+            DateFilterCombo.SelectedIndex = 0
             PrimaryCount = 0
             PrimarySize = 0
             SecondaryCount = 0
             SecondarySize = 0
             ItemCount = 0
             ErrorCount = 0
-            GetStatusLabelSlot1.Text = String.Empty
+            ListCountStatusLabel.Text = String.Empty
             ' Column widths are saved before Clear and Reset so the current layout survives the
             ' reset.
             FileTreeHelper.SaveColumnWidths()
-            GetTreeListViewSlot1.Clear()
-            GetTreeListViewSlot1.Reset()
+            DuplicateFolderTree.Clear()
+            DuplicateFolderTree.Reset()
             AppSettings.ShownItemCount = 0
             AppSettings.GreyedItemCount = 0
             AppSettings.ItemsFound = 0
@@ -570,7 +570,7 @@ Partial Public NotInheritable Class MainForm
 
             GetSubtitleLabel.Text = AppSettings.Translate(202, String.Empty, String.Empty)
             GetTitleLabel.Text = AppSettings.Translate(202, String.Empty, String.Empty)
-            GetLabelSlot5.Text = AppSettings.Translate(202, String.Empty, String.Empty)
+            MultiResultsCountLabel.Text = AppSettings.Translate(202, String.Empty, String.Empty)
 
         Catch ex As Exception
             MsgBox(StringDecoder.Decode(-151135828) & ex.Message)
@@ -649,11 +649,11 @@ Partial Public NotInheritable Class MainForm
     ''' FetchLatestVersion runs on the worker thread. The check that follows runs in
     ''' RunWorkerCompleted, after the fetch has finished.
     ''' </summary>
-    Private Sub CheckUpdates_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles GetWorkerSlot1.DoWork
+    Private Sub CheckUpdates_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles UpdateCheckWorker.DoWork
         UpdateChecker.FetchLatestVersion()
     End Sub
 
-    Private Sub CheckUpdates_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles GetWorkerSlot1.RunWorkerCompleted
+    Private Sub CheckUpdates_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles UpdateCheckWorker.RunWorkerCompleted
         UpdateChecker.CheckForUpdate(True)
     End Sub
 

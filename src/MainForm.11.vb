@@ -44,21 +44,21 @@ Partial Public NotInheritable Class MainForm
             ' Saves the selection before the sort. It is restored by the matching call with False
             ' in HandleAfterSorting.
             CatalogCommands.SaveOrRestoreSelection(True)
-            Dim vlist1 = CType(GetVirtualListViewSlot1.VirtualListDataSource, FileListSource)
-            If vlist1.NeedsRefresh Then
-                vlist1.NeedsRefresh = False
+            Dim resultsSource = CType(ResultsListView.VirtualListDataSource, FileListSource)
+            If resultsSource.NeedsRefresh Then
+                resultsSource.NeedsRefresh = False
                 ' A pending refresh replaces this sort with a reload. The flag is cleared first so
                 ' the next sort request is not cancelled as well.
                 e.Canceled = True
                 BeginLoad(False, False, False, False)
             End If
-            vlist1 = Nothing
+            resultsSource = Nothing
         Catch
         End Try
     End Sub
     Private Sub HandleAfterSorting(ByVal sender As Object, ByVal e As AfterSortingEventArgs) Handles objectListView.AfterSorting
         Try
-            If GetVirtualListViewSlot1.SelectedItems IsNot Nothing Then CatalogCommands.SaveOrRestoreSelection(False)
+            If ResultsListView.SelectedItems IsNot Nothing Then CatalogCommands.SaveOrRestoreSelection(False)
         Catch
         End Try
     End Sub
@@ -66,29 +66,29 @@ Partial Public NotInheritable Class MainForm
     Private Sub HandleFilterToggle(ByVal sender As Object, ByVal e As EventArgs) Handles chk_view.CheckedChanged
         If AutoRefresh Then
             ' Without grouping, the view checkbox decides SortByColumn before the reload.
-            If Not GroupingEnabled Then CType(GetVirtualListViewSlot1.VirtualListDataSource, FileListSource).SortByColumn = chk_view.Checked
+            If Not GroupingEnabled Then CType(ResultsListView.VirtualListDataSource, FileListSource).SortByColumn = chk_view.Checked
             BeginLoad(True, False, False, False)
         End If
     End Sub
 
-    Private Sub SuppressMouseEvent(ByVal sender As Object, ByVal e As MouseEventArgs) Handles GetComboBoxSlot1.MouseWheel
+    Private Sub SuppressMouseEvent(ByVal sender As Object, ByVal e As MouseEventArgs) Handles DateFilterCombo.MouseWheel
         ' The cast fails for any other argument type, so attach this only to events that raise
         ' HandledMouseEventArgs.
         CType(e, HandledMouseEventArgs).Handled = True
     End Sub
-    Private Sub RefreshAndFocusList(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GetComboBoxSlot1.SelectionChangeCommitted
+    Private Sub RefreshAndFocusList(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DateFilterCombo.SelectionChangeCommitted
         SaveSelectedIndex()
-        GetVirtualListViewSlot1.Focus()
+        ResultsListView.Focus()
     End Sub
     Public Sub SaveSelectedIndex()
         Try
-            If GetComboBoxSlot1.Enabled And AutoRefresh Then
-                Dim vlist1 = CType(GetVirtualListViewSlot1.VirtualListDataSource, FileListSource)
-                vlist1.NeedsRefresh = False
+            If DateFilterCombo.Enabled And AutoRefresh Then
+                Dim resultsSource = CType(ResultsListView.VirtualListDataSource, FileListSource)
+                resultsSource.NeedsRefresh = False
                 ' The combo index becomes the current level's DateFilter. The work is skipped
                 ' while the combo is disabled or the list is not loaded.
-                vlist1.DateFilter(vlist1.SortLevel) = GetComboBoxSlot1.SelectedIndex
-                vlist1 = Nothing
+                resultsSource.DateFilter(resultsSource.SortLevel) = DateFilterCombo.SelectedIndex
+                resultsSource = Nothing
                 BeginLoad(False, False, False, False)
             End If
         Catch ex As Exception
@@ -96,14 +96,14 @@ Partial Public NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub HandleSelectionSaved(ByVal sender As Object, ByVal e As EventArgs) Handles GetButtonSlot6.Click
+    Private Sub HandleSelectionSaved(ByVal sender As Object, ByVal e As EventArgs) Handles ApplyDateFilterButton.Click
         SaveSelectedIndex()
     End Sub
 
     Private Sub UpdateSelectionCountLabel(ByVal sender As Object, ByVal e As EventArgs) Handles objectListView.SelectedIndexChanged
-        Dim dlg = GetVirtualListViewSlot1.SelectedIndices.Count
-        If dlg > 0 Then
-            ProgressLabel.Text = AppSettings.Translate(278, CStr(dlg), String.Empty)
+        Dim selectionCount = ResultsListView.SelectedIndices.Count
+        If selectionCount > 0 Then
+            ProgressLabel.Text = AppSettings.Translate(278, CStr(selectionCount), String.Empty)
             ProgressLabel.Visible = True
         Else
             ProgressLabel.Visible = False
@@ -112,9 +112,9 @@ Partial Public NotInheritable Class MainForm
     Private Sub RenameFileOnEdit(ByVal sender As Object, ByVal e As CellEditEventArgs) Handles objectListView.CellEditFinishing
         Try
             Dim item As String = e.NewValue.ToString()
-            If GetVirtualListViewSlot1.FocusedItem Is Nothing Then
+            If ResultsListView.FocusedItem Is Nothing Then
                 e.Cancel = True
-            ElseIf item = GetVirtualListViewSlot1.FocusedItem.Text Then
+            ElseIf item = ResultsListView.FocusedItem.Text Then
                 e.Cancel = True
             End If
 
@@ -126,7 +126,7 @@ Partial Public NotInheritable Class MainForm
                 Dim oldname, newname As String
                 ' The paths come from the first selected entry. folder_name is joined to the name
                 ' with no separator, so it must already end with one.
-                Dim itemf = CType(GetVirtualListViewSlot1.SelectedObjects.Item(0), MediaEntry)
+                Dim itemf = CType(ResultsListView.SelectedObjects.Item(0), MediaEntry)
                 oldname = itemf.folder_name & itemf.filename
                 newname = itemf.folder_name & item
                 Try
@@ -145,7 +145,7 @@ Partial Public NotInheritable Class MainForm
                     ' The stored name is updated only after the file on disk has been renamed. A
                     ' failed move jumps to the catch, so the list never shows a name that is not
                     ' on disk.
-                    CType(GetVirtualListViewSlot1.VirtualListDataSource, FileListSource).SetDescription(itemf.Id, item)
+                    CType(ResultsListView.VirtualListDataSource, FileListSource).SetDescription(itemf.Id, item)
                 Catch ex As Exception
                     MsgBox(StringDecoder.Decode(-151136028) & ex.Message)
                     e.Cancel = True
@@ -168,26 +168,26 @@ Partial Public NotInheritable Class MainForm
         End If
         If e.KeyCode = Keys.A And e.Control Then
             e.SuppressKeyPress = True
-            Dim vlist1 = CType(GetVirtualListViewSlot1.VirtualListDataSource, FileListSource)
-            If Not vlist1.IsFullyLoaded Then
+            Dim resultsSource = CType(ResultsListView.VirtualListDataSource, FileListSource)
+            If Not resultsSource.IsFullyLoaded Then
                 ' When not every row is loaded, rows 0 to RowCount are requested before SelectAll.
                 ' The grouping provider is used instead when groups are on. This lets the
                 ' selection reach rows that were never displayed.
-                vlist1.NextLimit = -1
+                resultsSource.NextLimit = -1
                 If GroupingEnabled Then
-                    CType(GetVirtualListViewSlot1.GroupingStrategy, VirtualGroupProvider).CacheHint(0, 0, 0, vlist1.RowCount)
+                    CType(ResultsListView.GroupingStrategy, VirtualGroupProvider).CacheHint(0, 0, 0, resultsSource.RowCount)
                 Else
-                    vlist1.PrepareCache(0, vlist1.RowCount)
+                    resultsSource.PrepareCache(0, resultsSource.RowCount)
                 End If
             End If
-            GetVirtualListViewSlot1.SelectAll()
+            ResultsListView.SelectAll()
         End If
         ' Delete without Shift or Ctrl toggles the check of the single selected row. When zero or
         ' several rows are selected, SelectedItem is Nothing and the flags are updated in bulk.
         If e.KeyCode = Keys.Delete And Not (e.Shift Or e.Control) Then
             e.SuppressKeyPress = True
-            If GetVirtualListViewSlot1.SelectedItem IsNot Nothing Then
-                GetVirtualListViewSlot1.SelectedItem.Checked = Not GetVirtualListViewSlot1.SelectedItem.Checked
+            If ResultsListView.SelectedItem IsNot Nothing Then
+                ResultsListView.SelectedItem.Checked = Not ResultsListView.SelectedItem.Checked
             Else
                 CatalogCommands.UpdateSelectedFlags(True, False)
             End If
@@ -204,11 +204,11 @@ Partial Public NotInheritable Class MainForm
         If Control.IsKeyLocked(Keys.Scroll) Then
             If e.KeyCode = Keys.Down Then
                 e.SuppressKeyPress = True
-                GetVirtualListViewSlot1.TopItemIndex += 1
+                ResultsListView.TopItemIndex += 1
             End If
             If e.KeyCode = Keys.Up Then
                 e.SuppressKeyPress = True
-                If GetVirtualListViewSlot1.TopItemIndex > 0 Then GetVirtualListViewSlot1.TopItemIndex -= 1
+                If ResultsListView.TopItemIndex > 0 Then ResultsListView.TopItemIndex -= 1
             End If
         End If
         If e.Control And e.KeyCode = Keys.F Then
@@ -220,13 +220,13 @@ Partial Public NotInheritable Class MainForm
     Private Sub HandleMenuKeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles objectListView.KeyUp
         ' While a cell is being edited, nothing here runs, so _menuPending stays set until a later
         ' key or click.
-        If GetVirtualListViewSlot1.IsCellEditing Then 'cant alternate between controls while editing cell.
+        If ResultsListView.IsCellEditing Then 'cant alternate between controls while editing cell.
         Else
             ' In VB, And binds tighter than Or, so this reads as Apps, or Shift+F10, and only
             ' while AutoRefresh is set.
             If (e.KeyCode = Keys.Apps Or e.Shift And e.KeyCode = Keys.F10) AndAlso AutoRefresh Then
                 UpdateMenuEdit()
-                listContextMenu.Show(GetVirtualListViewSlot1, 0, 0)
+                listContextMenu.Show(ResultsListView, 0, 0)
             End If
             ' _menuPending is set by MarkMenuPending. Whichever comes first, the next key or
             ' mouse-down, clears it and runs SendForThumbnails once.
@@ -265,23 +265,23 @@ Partial Public NotInheritable Class MainForm
 #End Region
 
 #Region "Mouse Right-Click Group by Options"
-    Private Sub ToggleFilterFromMenu(sender As Object, e As EventArgs) Handles GetMenuItemSlot3.Click
+    Private Sub ToggleFilterFromMenu(sender As Object, e As EventArgs) Handles ExtensionFilterMenuItem.Click
         Try
             ' A missing focused item throws here, and the error is shown by the catch.
-            Dim gname = AppUtils.GetExtension(GetVirtualListViewSlot1.FocusedItem.Text)
+            Dim gname = AppUtils.GetExtension(ResultsListView.FocusedItem.Text)
             If gname <> String.Empty Then
-                Dim vlist1 = CType(GetVirtualListViewSlot1.VirtualListDataSource, FileListSource)
+                Dim resultsSource = CType(ResultsListView.VirtualListDataSource, FileListSource)
                 ' Choosing the active extension again clears it. Tag and keyword filters are
                 ' cleared in either case.
-                If gname = vlist1.TextFilter(vlist1.SortLevel) Then
-                    vlist1.TextFilter(vlist1.SortLevel) = String.Empty
+                If gname = resultsSource.TextFilter(resultsSource.SortLevel) Then
+                    resultsSource.TextFilter(resultsSource.SortLevel) = String.Empty
                 Else
-                    vlist1.TextFilter(vlist1.SortLevel) = gname
+                    resultsSource.TextFilter(resultsSource.SortLevel) = gname
                 End If
-                vlist1.TagFilter(vlist1.SortLevel) = String.Empty
-                vlist1.KeywordFilter(vlist1.SortLevel) = String.Empty
+                resultsSource.TagFilter(resultsSource.SortLevel) = String.Empty
+                resultsSource.KeywordFilter(resultsSource.SortLevel) = String.Empty
                 RefreshFilterLabel()
-                vlist1 = Nothing
+                resultsSource = Nothing
                 SaveSelectedIndex()
             End If
         Catch ex As Exception
@@ -289,22 +289,22 @@ Partial Public NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub OnSearchResetClicked(sender As Object, e As EventArgs) Handles GetButtonSlot5.Click, GetEditMenu.Click
+    Private Sub OnSearchResetClicked(sender As Object, e As EventArgs) Handles ClearFiltersButton.Click, GetEditMenu.Click
         ResetFilters()
     End Sub
     Public Sub ResetFilters()
         Try
             If AutoRefresh Then
-                Dim vlist1 = CType(GetVirtualListViewSlot1.VirtualListDataSource, FileListSource)
+                Dim resultsSource = CType(ResultsListView.VirtualListDataSource, FileListSource)
                 ' Every filter is indexed by SortLevel, so a reset affects only the current
                 ' level's filters.
-                vlist1.TextFilter(vlist1.SortLevel) = String.Empty
-                vlist1.NameFilter(vlist1.SortLevel) = String.Empty
-                vlist1.RatingFilter(vlist1.SortLevel) = 0
-                vlist1.RangeFilter(vlist1.SortLevel) = String.Empty
-                vlist1.TagFilter(vlist1.SortLevel) = String.Empty
-                vlist1.KeywordFilter(vlist1.SortLevel) = String.Empty
-                vlist1 = Nothing
+                resultsSource.TextFilter(resultsSource.SortLevel) = String.Empty
+                resultsSource.NameFilter(resultsSource.SortLevel) = String.Empty
+                resultsSource.RatingFilter(resultsSource.SortLevel) = 0
+                resultsSource.RangeFilter(resultsSource.SortLevel) = String.Empty
+                resultsSource.TagFilter(resultsSource.SortLevel) = String.Empty
+                resultsSource.KeywordFilter(resultsSource.SortLevel) = String.Empty
+                resultsSource = Nothing
             End If
             For Each child In GetAboutMenu.DropDownItems.OfType(Of ToolStripMenuItem)()
                 ' The item tagged "x0x0x" is the only one left checked after a reset.
@@ -321,24 +321,24 @@ Partial Public NotInheritable Class MainForm
         End Try
     End Sub
     Private Sub ToggleSeedFilter(sender As Object, e As EventArgs) Handles GroupFilterMenuItem.Click
-        Dim item As MediaEntry = CType(GetVirtualListViewSlot1.SelectedObject, MediaEntry)
+        Dim item As MediaEntry = CType(ResultsListView.SelectedObject, MediaEntry)
         If item IsNot Nothing Then
-            Dim vlist1 = CType(GetVirtualListViewSlot1.VirtualListDataSource, FileListSource)
+            Dim resultsSource = CType(ResultsListView.VirtualListDataSource, FileListSource)
             ' RatingFilter stores the row's GroupIndex, and 0 means off. Turning it on clears the
             ' folder filter, but turning it off leaves NameFilter as it is.
-            If vlist1.RatingFilter(vlist1.SortLevel) = 0 Then
-                vlist1.RatingFilter(vlist1.SortLevel) = item.GroupIndex
-                vlist1.NameFilter(vlist1.SortLevel) = String.Empty
+            If resultsSource.RatingFilter(resultsSource.SortLevel) = 0 Then
+                resultsSource.RatingFilter(resultsSource.SortLevel) = item.GroupIndex
+                resultsSource.NameFilter(resultsSource.SortLevel) = String.Empty
             Else
-                vlist1.RatingFilter(vlist1.SortLevel) = 0
+                resultsSource.RatingFilter(resultsSource.SortLevel) = 0
             End If
             RefreshFilterLabel()
-            vlist1 = Nothing
+            resultsSource = Nothing
             SaveSelectedIndex()
         End If
     End Sub
-    Private Sub OpenFolderFilter(ByVal sender As Object, ByVal e As EventArgs) Handles GetMenuItemSlot4.Click
-        Dim item As MediaEntry = CType(GetVirtualListViewSlot1.SelectedObject, MediaEntry)
+    Private Sub OpenFolderFilter(ByVal sender As Object, ByVal e As EventArgs) Handles FolderFilterMenuItem.Click
+        Dim item As MediaEntry = CType(ResultsListView.SelectedObject, MediaEntry)
         If item IsNot Nothing Then
             ToggleFolderFilter(item.folder_name)
         End If
@@ -349,14 +349,14 @@ Partial Public NotInheritable Class MainForm
     Private Sub ToggleFolderFilter(e As String)
         Try
             If e <> String.Empty Then
-                Dim vlist1 = CType(GetVirtualListViewSlot1.VirtualListDataSource, FileListSource)
-                If e = vlist1.NameFilter(vlist1.SortLevel) Then
-                    vlist1.NameFilter(vlist1.SortLevel) = String.Empty
+                Dim resultsSource = CType(ResultsListView.VirtualListDataSource, FileListSource)
+                If e = resultsSource.NameFilter(resultsSource.SortLevel) Then
+                    resultsSource.NameFilter(resultsSource.SortLevel) = String.Empty
                 Else
-                    vlist1.NameFilter(vlist1.SortLevel) = e
+                    resultsSource.NameFilter(resultsSource.SortLevel) = e
                 End If
                 RefreshFilterLabel()
-                vlist1 = Nothing
+                resultsSource = Nothing
                 SaveSelectedIndex()
             End If
         Catch
@@ -366,30 +366,30 @@ Partial Public NotInheritable Class MainForm
     Public Sub RefreshFilterLabel()
         Try
             If AutoRefresh Then
-                Dim vlist1 = CType(GetVirtualListViewSlot1.VirtualListDataSource, FileListSource)
+                Dim resultsSource = CType(ResultsListView.VirtualListDataSource, FileListSource)
                 ' KeywordFilter and DateFilter are not tested here. The keyword only counts
                 ' together with TagFilter, and the date filter is shown by the combo below.
-                If vlist1.NameFilter(vlist1.SortLevel) = String.Empty And vlist1.TextFilter(vlist1.SortLevel) = String.Empty And vlist1.RatingFilter(vlist1.SortLevel) < 1 And vlist1.TagFilter(vlist1.SortLevel) = String.Empty And vlist1.RangeFilter(vlist1.SortLevel) = String.Empty Then
-                    GetLabelSlot2.Text = AppSettings.Translate(368, String.Empty, String.Empty)
-                    GetButtonSlot5.Visible = False
+                If resultsSource.NameFilter(resultsSource.SortLevel) = String.Empty And resultsSource.TextFilter(resultsSource.SortLevel) = String.Empty And resultsSource.RatingFilter(resultsSource.SortLevel) < 1 And resultsSource.TagFilter(resultsSource.SortLevel) = String.Empty And resultsSource.RangeFilter(resultsSource.SortLevel) = String.Empty Then
+                    ActiveFilterLabel.Text = AppSettings.Translate(368, String.Empty, String.Empty)
+                    ClearFiltersButton.Visible = False
                 Else
                     Dim filterText As String = String.Empty
-                    If vlist1.TextFilter(vlist1.SortLevel) <> String.Empty Then
-                        filterText = filterText & AppSettings.Translate(59, String.Empty, String.Empty) & StringDecoder.Decode(-151136075) & vlist1.TextFilter(vlist1.SortLevel)
+                    If resultsSource.TextFilter(resultsSource.SortLevel) <> String.Empty Then
+                        filterText = filterText & AppSettings.Translate(59, String.Empty, String.Empty) & StringDecoder.Decode(-151136075) & resultsSource.TextFilter(resultsSource.SortLevel)
                     End If
-                    If vlist1.RatingFilter(vlist1.SortLevel) > 0 Then
+                    If resultsSource.RatingFilter(resultsSource.SortLevel) > 0 Then
                         If filterText <> String.Empty Then
                             filterText &= StringDecoder.Decode(-151136116)
                         End If
-                        filterText = filterText & AppSettings.Translate(61, String.Empty, String.Empty) & StringDecoder.Decode(-151136075) & CStr(vlist1.RatingFilter(vlist1.SortLevel))
+                        filterText = filterText & AppSettings.Translate(61, String.Empty, String.Empty) & StringDecoder.Decode(-151136075) & CStr(resultsSource.RatingFilter(resultsSource.SortLevel))
                     End If
-                    If vlist1.NameFilter(vlist1.SortLevel) <> String.Empty Then
+                    If resultsSource.NameFilter(resultsSource.SortLevel) <> String.Empty Then
                         If filterText <> String.Empty Then
                             filterText &= StringDecoder.Decode(-151136116)
                         End If
                         filterText &= AppSettings.Translate(56, String.Empty, String.Empty)
                     End If
-                    If vlist1.TagFilter(vlist1.SortLevel) <> String.Empty Then
+                    If resultsSource.TagFilter(resultsSource.SortLevel) <> String.Empty Then
                         Dim presetIndex As Integer = -1
                         If filterText <> String.Empty Then
                             filterText &= StringDecoder.Decode(-151136116)
@@ -398,7 +398,7 @@ Partial Public NotInheritable Class MainForm
                         ' wins. FilterKeywords and FilterNames must be at least as
                         ' long as FilterTags.
                         For i As Integer = 0 To AppSettings.FilterTags.Length - 1
-                            If vlist1.TagFilter(vlist1.SortLevel) = AppSettings.FilterTags(i) And vlist1.KeywordFilter(vlist1.SortLevel) = AppSettings.FilterKeywords(i) Then
+                            If resultsSource.TagFilter(resultsSource.SortLevel) = AppSettings.FilterTags(i) And resultsSource.KeywordFilter(resultsSource.SortLevel) = AppSettings.FilterKeywords(i) Then
                                 presetIndex = i
                             End If
                         Next
@@ -408,28 +408,28 @@ Partial Public NotInheritable Class MainForm
                             filterText = filterText & StringDecoder.Decode(-151136121) & AppSettings.Translate(483, String.Empty, String.Empty) & StringDecoder.Decode(-151136097)
                         End If
                     End If
-                    If vlist1.RangeFilter(vlist1.SortLevel) <> String.Empty Then
+                    If resultsSource.RangeFilter(resultsSource.SortLevel) <> String.Empty Then
                         If filterText <> String.Empty Then
                             filterText &= StringDecoder.Decode(-151136116)
                         End If
                         ' RangeFilter holds "start|end" as two integers, for example "10|20" gives
                         ' 10 and 20. A malformed value throws into the empty Catch before the
                         ' label is assigned.
-                        Dim parts As String() = vlist1.RangeFilter(vlist1.SortLevel).Split("|"c)
+                        Dim parts As String() = resultsSource.RangeFilter(resultsSource.SortLevel).Split("|"c)
                         Dim rangeStart As Integer = CInt(parts(0))
                         Dim rangeEnd As Integer = CInt(parts(1))
                         filterText &= FileSizeString(rangeStart, rangeEnd)
                     End If
-                    GetLabelSlot2.Text = filterText
-                    GetButtonSlot5.Visible = True
+                    ActiveFilterLabel.Text = filterText
+                    ClearFiltersButton.Visible = True
                     ' Keeps the clear button 8 pixels to the right of the label's current width.
-                    GetButtonSlot5.Left = GetLabelSlot2.Left + GetLabelSlot2.Width + 8
+                    ClearFiltersButton.Left = ActiveFilterLabel.Left + ActiveFilterLabel.Width + 8
                 End If
-                GetComboBoxSlot1.SelectedIndex = vlist1.DateFilter(vlist1.SortLevel)
-                vlist1 = Nothing
+                DateFilterCombo.SelectedIndex = resultsSource.DateFilter(resultsSource.SortLevel)
+                resultsSource = Nothing
             Else
-                GetLabelSlot2.Text = AppSettings.Translate(368, String.Empty, String.Empty)
-                GetButtonSlot5.Visible = False
+                ActiveFilterLabel.Text = AppSettings.Translate(368, String.Empty, String.Empty)
+                ClearFiltersButton.Visible = False
             End If
         Catch
         End Try
@@ -439,9 +439,9 @@ Partial Public NotInheritable Class MainForm
             Dim node = CType(e.Model, FileTreeHelper.FileNode)
             Select Case node.Kind
                 Case 1
-                    e.Item.Font = New Font(GetTreeListViewSlot1.Font, FontStyle.Bold)
+                    e.Item.Font = New Font(DuplicateFolderTree.Font, FontStyle.Bold)
                 Case 2
-                    e.Item.Font = New Font(GetTreeListViewSlot1.Font, FontStyle.Italic)
+                    e.Item.Font = New Font(DuplicateFolderTree.Font, FontStyle.Italic)
                     ' An empty node is greyed before the checked state is tested, so a checked
                     ' node with no files still shows grey.
                     If node.FileCount = 0 Then
@@ -476,19 +476,19 @@ Partial Public NotInheritable Class MainForm
     End Sub
     Private Sub ToggleCategoryFilter(sender As Object, e As EventArgs) Handles ContextAddFolderMenuItem.Click
         Try
-            Dim node = CType(GetTreeListViewSlot1.SelectedObject, FileTreeHelper.FileNode)
+            Dim node = CType(DuplicateFolderTree.SelectedObject, FileTreeHelper.FileNode)
             If node IsNot Nothing Then
                 ' The node's RawPath toggles the folder filter the same way ToggleFolderFilter
                 ' does.
                 Dim path As String = node.RawPath
-                Dim vlist1 = CType(GetVirtualListViewSlot1.VirtualListDataSource, FileListSource)
-                If path = vlist1.NameFilter(vlist1.SortLevel) Then
-                    vlist1.NameFilter(vlist1.SortLevel) = String.Empty
+                Dim resultsSource = CType(ResultsListView.VirtualListDataSource, FileListSource)
+                If path = resultsSource.NameFilter(resultsSource.SortLevel) Then
+                    resultsSource.NameFilter(resultsSource.SortLevel) = String.Empty
                 Else
-                    vlist1.NameFilter(vlist1.SortLevel) = path
+                    resultsSource.NameFilter(resultsSource.SortLevel) = path
                 End If
                 RefreshFilterLabel()
-                vlist1 = Nothing
+                resultsSource = Nothing
                 SaveSelectedIndex()
             End If
             ' Switches to the results view even when no tree node is selected.
@@ -517,8 +517,8 @@ Partial Public NotInheritable Class MainForm
 #End Region
 
 #Region "Scanning Form options"
-    Private Sub SyncFolderMenuEnabled(sender As Object, e As EventArgs) Handles GetCheckBoxSlot5.CheckedChanged
-        GetCheckBoxSlot6.Enabled = Not GetCheckBoxSlot5.Checked
+    Private Sub SyncFolderMenuEnabled(sender As Object, e As EventArgs) Handles MatchExtensionCheckBox.CheckedChanged
+        GetCheckBoxSlot6.Enabled = Not MatchExtensionCheckBox.Checked
     End Sub
     Private Sub SyncSeedMenuEnabled(sender As Object, e As EventArgs) Handles OptionsMenuItem2.CheckedChanged
         ArchiveCheckBox.Enabled = Not OptionsMenuItem2.Checked
@@ -529,12 +529,12 @@ Partial Public NotInheritable Class MainForm
     Private Sub SyncCategoryMenuEnabled(sender As Object, e As EventArgs) Handles RefreshMenuItem.CheckedChanged
         ApplyButton.Enabled = Not RefreshMenuItem.Checked
     End Sub
-    Private Sub ResetBlankNumberFirst(sender As Object, e As EventArgs) Handles GetNumericUpDown41.Leave
+    Private Sub ResetBlankNumberFirst(sender As Object, e As EventArgs) Handles MaxSizeUpDown.Leave
         ' An emptied box gets its text and Value reset to 0, so the control never holds blank
         ' text.
-        If GetNumericUpDown41.Text = String.Empty Then
-            GetNumericUpDown41.Text = StringDecoder.Decode(-151144256)
-            GetNumericUpDown41.Value = 0
+        If MaxSizeUpDown.Text = String.Empty Then
+            MaxSizeUpDown.Text = StringDecoder.Decode(-151144256)
+            MaxSizeUpDown.Value = 0
         End If
     End Sub
     Private Sub ResetBlankNumberSecond(sender As Object, e As EventArgs) Handles fuzzy_end.Leave

@@ -12,9 +12,9 @@ Partial Public NotInheritable Class MainForm
             ' With one item selected, the file entries depend on that item having a path and the
             ' folder entries on HasSubfolders. With several selected, only the open actions stay
             ' enabled.
-            Select Case GetTreeListView52.SelectedObjects.Count
+            Select Case FolderBrowserTree.SelectedObjects.Count
                 Case 1
-                    Dim SelectedStaticFile As FileEntry = GetTreeListView52.SelectedObjects.Item(0)
+                    Dim SelectedStaticFile As FileEntry = FolderBrowserTree.SelectedObjects.Item(0)
 
                     mnuOpenFileLocation.Enabled = Not (SelectedStaticFile.FullName = String.Empty)
                     mnuOpenFileScanner.Enabled = Not (SelectedStaticFile.FullName = String.Empty)
@@ -53,10 +53,10 @@ Partial Public NotInheritable Class MainForm
 
     Private Sub UpdateSelectionState(ByVal sender As Object, ByVal e As System.EventArgs) Handles secondTreeView.SelectedIndexChanged
         Try
-            Dim FirstOffSet As Integer = GetTreeListView52.SelectedObjects.Count
+            Dim FirstOffSet As Integer = FolderBrowserTree.SelectedObjects.Count
 
             If FirstOffSet = 1 Then
-                Dim SelectedStaticFile As FileEntry = GetTreeListView52.SelectedObject
+                Dim SelectedStaticFile As FileEntry = FolderBrowserTree.SelectedObject
                 txtCustomKeep.Text = SelectedStaticFile.FullName
             End If
 
@@ -132,11 +132,11 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     Private Sub OnBrowserCollapseAll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles treeMenuCollapseItem.Click
-        GetTreeListView52().CollapseAll()
+        FolderBrowserTree().CollapseAll()
     End Sub
 
     Private Sub OnBrowserExpandAll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles treeMenuExpandItem.Click
-        GetTreeListView52().ExpandAll()
+        FolderBrowserTree().ExpandAll()
     End Sub
 
     Private Sub OnSetFlatView(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -176,25 +176,25 @@ Partial Public NotInheritable Class MainForm
                     StatusLabel.Text = AppSettings.Translate(182, String.Empty, String.Empty)
 
                     ' -1 means no row is reselected after the reload.
-                    If SelectRefreshedObjects Then SFRefreshTerms.SelectedIndex = GetVirtualListViewSlot1.SelectedIndex Else SFRefreshTerms.SelectedIndex = -1
+                    If SelectRefreshedObjects Then SFRefreshTerms.SelectedIndex = ResultsListView.SelectedIndex Else SFRefreshTerms.SelectedIndex = -1
                     ProgressLabel.Text = String.Empty
-                    GetStatusLabelSlot1.Text = String.Empty
+                    ListCountStatusLabel.Text = String.Empty
 
-                    GetVirtualListViewSlot1.Enabled = False
+                    ResultsListView.Enabled = False
                     AppSettings.MustRefreshObjectList = False
 
                     ' The list view and the folder tree each keep their own scroll position. When
                     ' returning to the top, the stored value is left as it is.
-                    If CType(GetVirtualListViewSlot1.VirtualListDataSource, FileListSource).ShowAll Then
-                        GetPictureBoxSlot2.Image = ImageResources.Image117
+                    If CType(ResultsListView.VirtualListDataSource, FileListSource).ShowAll Then
+                        Button_ModeMultiResults.Image = ImageResources.Image117
                         If Not ReturnToTopOfList Then
                             '===If not returning to top of list after refresh, remember the selected index at the top===
-                            If SelectRefreshedObjects Then AppSettings.ScrollIndexList = GetVirtualListViewSlot1.TopItemIndex Else AppSettings.ScrollIndexList = 0
+                            If SelectRefreshedObjects Then AppSettings.ScrollIndexList = ResultsListView.TopItemIndex Else AppSettings.ScrollIndexList = 0
                         End If
                     Else
                         PreviewBox.Image = ImageResources.Image117
                         If Not ReturnToTopOfList Then
-                            If SelectRefreshedObjects Then AppSettings.ScrollIndexFolderTree = GetVirtualListViewSlot1.TopItemIndex Else AppSettings.ScrollIndexFolderTree = 0
+                            If SelectRefreshedObjects Then AppSettings.ScrollIndexFolderTree = ResultsListView.TopItemIndex Else AppSettings.ScrollIndexFolderTree = 0
                         End If
                     End If
 
@@ -217,7 +217,7 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     Private Sub LoadItems(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles LoadWorker.DoWork
-        Dim myObjFiles As FileListSource = GetVirtualListViewSlot1.VirtualListDataSource
+        Dim myObjFiles As FileListSource = ResultsListView.VirtualListDataSource
         Dim SFRefreshTerms As Import.ScanState = e.Argument
         Dim i As Integer
 
@@ -244,7 +244,7 @@ Partial Public NotInheritable Class MainForm
             Loop
         End If
 
-        GetVirtualListViewSlot1.BuildList()
+        ResultsListView.BuildList()
 
         myObjFiles.NeedsRefresh = False
         ' IsBuilding stays set while rows and groups are built and is cleared only after the count
@@ -253,11 +253,11 @@ Partial Public NotInheritable Class MainForm
         myObjFiles.LoadRows(0)
 
         If Me.GroupingEnabled Then
-            CType(GetVirtualListViewSlot1.GroupingStrategy, VirtualGroupProvider).BuildGroups()
-            GetVirtualListViewSlot1.ShowGroups = True
+            CType(ResultsListView.GroupingStrategy, VirtualGroupProvider).BuildGroups()
+            ResultsListView.ShowGroups = True
         End If
 
-        GetVirtualListViewSlot1.BuildList()
+        ResultsListView.BuildList()
 
         SFRefreshTerms.FileCount = myObjFiles.GetObjectCount
 
@@ -275,18 +275,18 @@ Partial Public NotInheritable Class MainForm
             Dim SFRefreshTerms As Import.ScanState = e.Result
 
             If IsFullyExpanded Then
-                GetVirtualListViewSlot1.View = View.LargeIcon
+                ResultsListView.View = View.LargeIcon
             End If
 
-            If CType(GetVirtualListViewSlot1.VirtualListDataSource, FileListSource).ShowAll Then
-                GetVirtualListViewSlot1.TopItemIndex = AppSettings.ScrollIndexList
+            If CType(ResultsListView.VirtualListDataSource, FileListSource).ShowAll Then
+                ResultsListView.TopItemIndex = AppSettings.ScrollIndexList
                 If CurrentMode = ViewMode.AutomarkList_BigList Then
-                    GetPictureBoxSlot2.Image = ImageResources.Image068
+                    Button_ModeMultiResults.Image = ImageResources.Image068
                 Else
-                    GetPictureBoxSlot2.Image = ImageResources.Image025
+                    Button_ModeMultiResults.Image = ImageResources.Image025
                 End If
             Else
-                GetVirtualListViewSlot1.TopItemIndex = AppSettings.ScrollIndexFolderTree
+                ResultsListView.TopItemIndex = AppSettings.ScrollIndexFolderTree
                 If CurrentMode = ViewMode.AutomarkList_FolderTree Then
                     PreviewBox.Image = ImageResources.Image067
                 Else
@@ -297,9 +297,9 @@ Partial Public NotInheritable Class MainForm
             ' The saved selection is restored only if it is still inside the reloaded list, which
             ' may have fewer rows now.
             If SFRefreshTerms.SelectedIndex > -1 Then
-                If SFRefreshTerms.SelectedIndex < GetVirtualListViewSlot1.Items.Count Then
-                    GetVirtualListViewSlot1.SelectedIndex = SFRefreshTerms.SelectedIndex
-                    GetVirtualListViewSlot1.FocusedObject = GetVirtualListViewSlot1.SelectedObject
+                If SFRefreshTerms.SelectedIndex < ResultsListView.Items.Count Then
+                    ResultsListView.SelectedIndex = SFRefreshTerms.SelectedIndex
+                    ResultsListView.FocusedObject = ResultsListView.SelectedObject
                 End If
             End If
 
@@ -309,12 +309,12 @@ Partial Public NotInheritable Class MainForm
                 _isClosing = False
                 BeginLoad(False, False, False, False)
             Else
-                Dim myStaticObjectListStorage As FileListSource = GetVirtualListViewSlot1.VirtualListDataSource
+                Dim myStaticObjectListStorage As FileListSource = ResultsListView.VirtualListDataSource
                 ' When not all rows are loaded, an extra prefix goes before the count.
                 If myStaticObjectListStorage.IsFullyLoaded Then
-                    GetStatusLabelSlot1.Text = AppSettings.Translate(377, CStr(SFRefreshTerms.FileCount), String.Empty)
+                    ListCountStatusLabel.Text = AppSettings.Translate(377, CStr(SFRefreshTerms.FileCount), String.Empty)
                 Else
-                    GetStatusLabelSlot1.Text = AppSettings.Translate(377, StringDecoder.Decode(-151148713) & CStr(SFRefreshTerms.FileCount), String.Empty)
+                    ListCountStatusLabel.Text = AppSettings.Translate(377, StringDecoder.Decode(-151148713) & CStr(SFRefreshTerms.FileCount), String.Empty)
                 End If
 
                 If SFRefreshTerms.RefreshTotals Then
@@ -326,8 +326,8 @@ Partial Public NotInheritable Class MainForm
 
                 StatusLabel.Text = AppSettings.Translate(5, String.Empty, String.Empty)
 
-                GetVirtualListViewSlot1.Enabled = True
-                GetVirtualListViewSlot1.Visible = True
+                ResultsListView.Enabled = True
+                ResultsListView.Visible = True
 
                 ' And binds tighter than Or. A pending scan runs when the duplicate form is
                 ' visible or that mode is active, and a deferred scan (_isLoaded) runs in any
@@ -335,7 +335,7 @@ Partial Public NotInheritable Class MainForm
                 If AppSettings.ScanPending And (AppContext.Forms.FindDuplicatesForm.Visible Or CurrentMode = ViewMode.FindDuplicates) Or _isLoaded Then
                     StartScan()
                 Else
-                    GetTreeListViewSlot1.Enabled = True
+                    DuplicateFolderTree.Enabled = True
                 End If
             End If
         Catch ex As Exception
@@ -350,7 +350,7 @@ Partial Public NotInheritable Class MainForm
             If Not (SaveWorker.IsBusy Or ExportWorker.IsBusy Or LoadWorker.IsBusy) Then
                 pbScanStatus.Image = ImageResources.Image117
                 LoadFolderListing(Nothing)
-                GetTreeListViewSlot1.Enabled = False
+                DuplicateFolderTree.Enabled = False
                 SaveWorker.RunWorkerAsync()
 
                 ' Cleared only after the worker has started, so a deferred scan keeps the flag.
@@ -385,21 +385,21 @@ Partial Public NotInheritable Class MainForm
         Try
             ' Frozen while the roots are set and expanded, so the tree is not redrawn after every
             ' node.
-            GetTreeListViewSlot1.Freeze()
+            DuplicateFolderTree.Freeze()
             FileTreeHelper.SetupColumns()
-            GetTreeListViewSlot1.Roots = HashCacheDatabase.LoadFileEntries()
+            DuplicateFolderTree.Roots = HashCacheDatabase.LoadFileEntries()
 
-            For Each RootNode As FileTreeHelper.FileNode In GetTreeListViewSlot1.Roots
+            For Each RootNode As FileTreeHelper.FileNode In DuplicateFolderTree.Roots
                 ' Only the first 1000 root nodes are expanded. TotalFiles counts root nodes and is
                 ' increased after this check.
                 If TotalFiles < 1000 Then
-                    GetTreeListViewSlot1.Expand(RootNode)
+                    DuplicateFolderTree.Expand(RootNode)
                 End If
                 TotalFiles += 1
             Next
 
-            GetTreeListViewSlot1.Unfreeze()
-            GetTreeListViewSlot1.Enabled = True
+            DuplicateFolderTree.Unfreeze()
+            DuplicateFolderTree.Enabled = True
 
             GetTitleLabel.Text = FormatNumber(TotalFiles, 0) & StringDecoder.Decode(-151145867) & AppSettings.Translate(339, String.Empty, String.Empty)
 
@@ -412,9 +412,9 @@ Partial Public NotInheritable Class MainForm
             ' The menu entry and the function panel are available only when at least one root node
             ' exists.
             If TotalFiles > 0 Then
-                GetMenuItemSlot16.Enabled = True
+                ContextExportFolderListMenuItem.Enabled = True
             Else
-                GetMenuItemSlot16.Enabled = False
+                ContextExportFolderListMenuItem.Enabled = False
             End If
 
             pnlFindDupesFuncs.Visible = (TotalFiles > 0)
@@ -502,9 +502,9 @@ Partial Public NotInheritable Class MainForm
             ' and the file list is reloaded, keeping the selection.
             If bpx.Processed Then
                 AppSettings.MustRefreshObjectList = True
-                GetTreeListViewSlot1.RebuildAll(True)
+                DuplicateFolderTree.RebuildAll(True)
 
-                GetTreeListViewSlot1.Enabled = True
+                DuplicateFolderTree.Enabled = True
 
                 pbScanStatus.Image = ImageResources.Image027
             Else
@@ -586,10 +586,10 @@ Partial Public NotInheritable Class MainForm
         HostLabel.BackColor = SystemColors.Window
         MainPanel.BackColor = SystemColors.Window
 
-        GetVirtualListViewSlot1.ForeColor = SystemColors.WindowText
-        GetVirtualListViewSlot1.BackColor = SystemColors.Window
-        GetTreeListViewSlot1.BackColor = SystemColors.Window
-        GetObjectListView53.BackColor = SystemColors.Window
+        ResultsListView.ForeColor = SystemColors.WindowText
+        ResultsListView.BackColor = SystemColors.Window
+        DuplicateFolderTree.BackColor = SystemColors.Window
+        ScanListView.BackColor = SystemColors.Window
 
         GetCheckBoxSlot6.ForeColor = SystemColors.WindowText
 
@@ -618,7 +618,7 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     Private Sub OnShowGroupsChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GetLoopCheck.CheckedChanged
-        GetObjectListView53.ShowGroups = GetLoopCheck.Checked
+        ScanListView.ShowGroups = GetLoopCheck.Checked
         RebuildList2()
     End Sub
 
@@ -632,7 +632,7 @@ Partial Public NotInheritable Class MainForm
             ' reused.
             _driveCache.Clear()
 
-            GetObjectListView53.BuildList(True)
+            ScanListView.BuildList(True)
         Catch
         End Try
     End Sub

@@ -33,8 +33,8 @@ Partial Public NotInheritable Class MainForm
                 GetZoomOutButton().Image = ImageResources.Image104()
 
             Else    'PLAYER STOPPED
-                If GetVirtualListViewSlot1().SelectedObjects.Count = 1 Then
-                    Dim en As MediaEntry = GetVirtualListViewSlot1().SelectedObject
+                If ResultsListView().SelectedObjects.Count = 1 Then
+                    Dim en As MediaEntry = ResultsListView().SelectedObject
                     If FileScanner.IsMediaFile(en.filename) Then
                         ' folder_name is joined directly to the file name, so it must already end
                         ' with a separator.
@@ -214,14 +214,14 @@ Partial Public NotInheritable Class MainForm
             ' _isBusy keeps the handler from being attached twice. A second attachment would run
             ' the tooltip handler twice per showing.
             If Not _isBusy Then
-                AddHandler GetVirtualListViewSlot1().CellToolTipShowing, AddressOf OnCellToolTipShowing
+                AddHandler ResultsListView().CellToolTipShowing, AddressOf OnCellToolTipShowing
                 _isBusy = True
             End If
 
         Else
             ' RemoveHandler does nothing when the handler is not attached, so this is safe to call
             ' repeatedly.
-            RemoveHandler GetVirtualListViewSlot1().CellToolTipShowing, AddressOf OnCellToolTipShowing
+            RemoveHandler ResultsListView().CellToolTipShowing, AddressOf OnCellToolTipShowing
             _isBusy = False
         End If
     End Sub
@@ -420,7 +420,7 @@ Partial Public NotInheritable Class MainForm
         Friend Sub RefreshItemObject()
             Try
                 Context.Item.RefreshDetails()
-                Context.Owner.GetTreeListView52().RefreshObject(Context.Item)
+                Context.Owner.FolderBrowserTree().RefreshObject(Context.Item)
             Catch
                 IsRefreshFailed = True
             End Try

@@ -94,7 +94,7 @@ Partial Public NotInheritable Class MainForm
                 FormLocalizer.ApplyLocalization()
                 FormLocalizer.FillPageCountItems(False, False)
 
-                GetComboBoxSlot1.SelectedIndex = 0
+                DateFilterCombo.SelectedIndex = 0
 
                 Me.Tag = StringDecoder.Decode(-151130889)
                 ' Tag holds the base caption plus the version, and the window title is taken from
@@ -114,11 +114,11 @@ Partial Public NotInheritable Class MainForm
                 RefreshFilterLabel()
                 InitializeColumns()
 
-                GetFlowPanelSlot1.SendToBack()
+                StartPageFlowPanel.SendToBack()
 
                 ProgressLabel.Text = String.Empty
                 TimeLabel.Text = String.Empty
-                GetStatusLabelSlot1.Text = String.Empty
+                ListCountStatusLabel.Text = String.Empty
 
                 ' New DateTime(1) is one tick past DateTime.MinValue, so an unset save date
                 ' (MinValue) never triggers a reload.
@@ -258,7 +258,7 @@ Partial Public NotInheritable Class MainForm
             End If
 
             If newErrorCount >= 0 Then
-                GetLabelSlot5.Text = AppSettings.Translate(401, FormatNumber(newErrorCount, 0), String.Empty)
+                MultiResultsCountLabel.Text = AppSettings.Translate(401, FormatNumber(newErrorCount, 0), String.Empty)
                 Me.ErrorCount = newErrorCount
             End If
 
@@ -282,12 +282,12 @@ Partial Public NotInheritable Class MainForm
             OpenToolButton.Image = OpenMenuItem.Image
             SaveToolButton.Image = SaveMenuItem.Image
             ExitToolButton.Image = ExitMenuItem.Image
-            GetButtonSlot5.Image = ImageResources.Image046
+            ClearFiltersButton.Image = ImageResources.Image046
             ForwardButton.Image = ImageResources.Image045
             CopyToolButton.Image = CopyMenuItem.Image
-            GetMenuItemSlot14.Image = PasteMenuItem.Image
+            ContextGoToMatchMenuItem.Image = PasteMenuItem.Image
 
-            With GetImageListSlot1.Images
+            With TabImages.Images
                 .Add(StringDecoder.Decode(-151137688), ImageResources.Image115)
                 .Add(StringDecoder.Decode(-151137694), ImageResources.Image116)
                 .Add(StringDecoder.Decode(-151137679), ImageResources.Image080)
@@ -362,7 +362,7 @@ Partial Public NotInheritable Class MainForm
                 If CurrentView = ViewMode.FileList Then
                     ' The data source must be a FileListSource. Any other type fails the
                     ' DirectCast and returns False through the catch.
-                    DirectCast(GetVirtualListViewSlot1.VirtualListDataSource, FileListSource).ShowAll = True
+                    DirectCast(ResultsListView.VirtualListDataSource, FileListSource).ShowAll = True
                 End If
                 BeginLoad(False, True, False, False)
                 Return True
@@ -394,7 +394,7 @@ Partial Public NotInheritable Class MainForm
             End If
 
             If AppSettings.CheckOnStart And Not AppSettings.IsCommandLineRun Then
-                GetWorkerSlot1.RunWorkerAsync()
+                UpdateCheckWorker.RunWorkerAsync()
             End If
 
             Randomize()
@@ -494,8 +494,8 @@ Partial Public NotInheritable Class MainForm
     Private Sub ResizeListColumn(sender As Object, e As EventArgs) Handles Me.Resize
         ToggleSidebar()
         ' Guards against a list with no columns. Column 0 then tracks the control's width.
-        If GetTreeListView52.Columns.Count > 0 Then
-            GetTreeListView52.Columns(0).Width = GetTreeListView52.Width
+        If FolderBrowserTree.Columns.Count > 0 Then
+            FolderBrowserTree.Columns(0).Width = FolderBrowserTree.Width
         End If
     End Sub
 

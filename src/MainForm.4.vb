@@ -18,10 +18,10 @@ Partial Public NotInheritable Class MainForm
                 ' because the old mode decides which setting receives it. Both modes read the same
                 ' virtual list.
                 If Me.CurrentMode = ViewMode.Results Then
-                    AppSettings.listGroupsScrollY = GetVirtualListViewSlot1.TopItemIndex
+                    AppSettings.listGroupsScrollY = ResultsListView.TopItemIndex
                 End If
                 If Me.CurrentMode = ViewMode.MultiResults Then
-                    AppSettings.listSourcesScrollY = GetVirtualListViewSlot1.TopItemIndex
+                    AppSettings.listSourcesScrollY = ResultsListView.TopItemIndex
                 End If
 
                 Me.CurrentMode = e
@@ -32,7 +32,7 @@ Partial Public NotInheritable Class MainForm
                 Select Case e
                     Case ViewMode.Start
 
-                        ' The PreviewBox and GetPictureBoxSlot2 images are left alone while
+                        ' The PreviewBox and Button_ModeMultiResults images are left alone while
                         ' LoadWorker or ExportWorker is busy, and the Button_ModeMultiManage image
                         ' while SaveWorker is busy. Every mode branch repeats these guards.
                         Button_ModeStart.Image = ImageResources.Image071()
@@ -43,7 +43,7 @@ Partial Public NotInheritable Class MainForm
                             Button_ModeMultiManage.Image = ImageResources.Image027()
                         Button_ModeFilesearchCards.Image = ImageResources.Image026()
                         If Not (LoadWorker.IsBusy Or ExportWorker.IsBusy) Then _
-                            GetPictureBoxSlot2.Image = ImageResources.Image025()
+                            Button_ModeMultiResults.Image = ImageResources.Image025()
 
                         ' In every branch the layout belonging to the active mode gets Image131,
                         ' or Image132 with UseAltBackground where the branch checks it, and the
@@ -72,7 +72,7 @@ Partial Public NotInheritable Class MainForm
                             PreviewBox.BackColor = Color.Transparent
                             Button_ModeMultiManage.BackColor = Color.Transparent
                             Button_ModeFilesearchCards.BackColor = Color.Transparent
-                            GetPictureBoxSlot2.BackColor = Color.Transparent
+                            Button_ModeMultiResults.BackColor = Color.Transparent
                         End If
 
                         'menu
@@ -92,7 +92,7 @@ Partial Public NotInheritable Class MainForm
                             Button_ModeMultiManage.Image = ImageResources.Image027()
                         Button_ModeFilesearchCards.Image = ImageResources.Image026()
                         If Not (LoadWorker.IsBusy Or ExportWorker.IsBusy) Then _
-                            GetPictureBoxSlot2.Image = ImageResources.Image025()
+                            Button_ModeMultiResults.Image = ImageResources.Image025()
 
                         Panel_Mode.BackgroundImage = ImageResources.Image134()
                         If UseAltBackground Then
@@ -114,7 +114,7 @@ Partial Public NotInheritable Class MainForm
                             PreviewBox.BackColor = Color.Transparent
                             Button_ModeMultiManage.BackColor = Color.Transparent
                             Button_ModeFilesearchCards.BackColor = Color.Transparent
-                            GetPictureBoxSlot2.BackColor = Color.Transparent
+                            Button_ModeMultiResults.BackColor = Color.Transparent
                         End If
 
                         'menu
@@ -154,7 +154,7 @@ Partial Public NotInheritable Class MainForm
                             Button_ModeMultiManage.Image = ImageResources.Image027()
                         Button_ModeFilesearchCards.Image = ImageResources.Image026()
                         If Not (LoadWorker.IsBusy Or ExportWorker.IsBusy) Then _
-                            GetPictureBoxSlot2.Image = ImageResources.Image025()
+                            Button_ModeMultiResults.Image = ImageResources.Image025()
 
                         Panel_Mode.BackgroundImage = ImageResources.Image134()
                         PreviewLayout.BackgroundImage = ImageResources.Image131()
@@ -176,7 +176,7 @@ Partial Public NotInheritable Class MainForm
                             PreviewBox.BackColor = Color.LightGreen
                             Button_ModeMultiManage.BackColor = Color.Transparent
                             Button_ModeFilesearchCards.BackColor = Color.Transparent
-                            GetPictureBoxSlot2.BackColor = Color.Transparent
+                            Button_ModeMultiResults.BackColor = Color.Transparent
                         End If
 
                         'menu
@@ -195,8 +195,8 @@ Partial Public NotInheritable Class MainForm
                                 ' The index was saved from this list when Results was last left,
                                 ' so it is restored only once the list has been switched back to
                                 ' the same view.
-                                GetVirtualListViewSlot1.TopItemIndex = AppSettings.listGroupsScrollY
-                                GetVirtualListViewSlot1.Focus()
+                                ResultsListView.TopItemIndex = AppSettings.listGroupsScrollY
+                                ResultsListView.Focus()
                             End If
                             UpdateMarkedCounts(False, False)
                             SideMenuPanel.ApplyVisibility()
@@ -212,7 +212,7 @@ Partial Public NotInheritable Class MainForm
                             Button_ModeMultiManage.Image = ImageResources.Image070()
                         Button_ModeFilesearchCards.Image = ImageResources.Image026()
                         If Not (LoadWorker.IsBusy Or ExportWorker.IsBusy) Then _
-                            GetPictureBoxSlot2.Image = ImageResources.Image025()
+                            Button_ModeMultiResults.Image = ImageResources.Image025()
 
                         Panel_Mode.BackgroundImage = ImageResources.Image134()
                         GetThumbnailLayout.BackgroundImage = ImageResources.Image131()
@@ -234,7 +234,7 @@ Partial Public NotInheritable Class MainForm
                             PreviewBox.BackColor = Color.Transparent
                             Button_ModeMultiManage.BackColor = Color.LightGreen
                             Button_ModeFilesearchCards.BackColor = Color.Transparent
-                            GetPictureBoxSlot2.BackColor = Color.Transparent
+                            Button_ModeMultiResults.BackColor = Color.Transparent
                         End If
 
                         'menu
@@ -245,14 +245,14 @@ Partial Public NotInheritable Class MainForm
                         Panel_Menu_Filesearch.Visible = False
 
                         If Not force Then
-                            GetStatusLabelSlot1.Text = String.Empty
+                            ListCountStatusLabel.Text = String.Empty
                             ProgressLabel.Text = String.Empty
                             ' The scan starts on entry only when SourceList is set; the status and
                             ' progress labels are cleared either way.
                             If AppSettings.SourceList Then
                                 StartScan()
                             End If
-                            GetTreeListViewSlot1.Focus()
+                            DuplicateFolderTree.Focus()
                             UpdateMarkedCounts(False, False)
                             SideMenuPanel.ApplyVisibility()
                         End If
@@ -267,7 +267,7 @@ Partial Public NotInheritable Class MainForm
                             Button_ModeMultiManage.Image = ImageResources.Image027()
                         Button_ModeFilesearchCards.Image = ImageResources.Image069()
                         If Not (LoadWorker.IsBusy Or ExportWorker.IsBusy) Then _
-                            GetPictureBoxSlot2.Image = ImageResources.Image025()
+                            Button_ModeMultiResults.Image = ImageResources.Image025()
 
                         If Me.HighlightSelected Then
                             Button_ModeStart.BackColor = Color.Transparent
@@ -275,7 +275,7 @@ Partial Public NotInheritable Class MainForm
                             PreviewBox.BackColor = Color.Transparent
                             Button_ModeMultiManage.BackColor = Color.Transparent
                             Button_ModeFilesearchCards.BackColor = Color.LightGreen
-                            GetPictureBoxSlot2.BackColor = Color.Transparent
+                            Button_ModeMultiResults.BackColor = Color.Transparent
                         End If
                         Panel_Mode.BackgroundImage = ImageResources.Image134()
                         If UseAltBackground Then
@@ -311,7 +311,7 @@ Partial Public NotInheritable Class MainForm
                             Button_ModeMultiManage.Image = ImageResources.Image027()
                         Button_ModeFilesearchCards.Image = ImageResources.Image026()
                         If Not (LoadWorker.IsBusy Or ExportWorker.IsBusy) Then _
-                            GetPictureBoxSlot2.Image = ImageResources.Image068()
+                            Button_ModeMultiResults.Image = ImageResources.Image068()
 
                         Panel_Mode.BackgroundImage = ImageResources.Image134()
                         GetFooterLayout.BackgroundImage = ImageResources.Image131()
@@ -333,7 +333,7 @@ Partial Public NotInheritable Class MainForm
                             PreviewBox.BackColor = Color.Transparent
                             Button_ModeMultiManage.BackColor = Color.Transparent
                             Button_ModeFilesearchCards.BackColor = Color.Transparent
-                            GetPictureBoxSlot2.BackColor = Color.LightGreen
+                            Button_ModeMultiResults.BackColor = Color.LightGreen
                         End If
 
                         'menu
@@ -350,8 +350,8 @@ Partial Public NotInheritable Class MainForm
                                 Changefrom_Views(True)
                                 ' Same rule as in Results, but with the position saved when
                                 ' MultiResults was last left.
-                                GetVirtualListViewSlot1.TopItemIndex = AppSettings.listSourcesScrollY
-                                GetTreeListViewSlot1.Focus()
+                                ResultsListView.TopItemIndex = AppSettings.listSourcesScrollY
+                                DuplicateFolderTree.Focus()
                             End If
                             UpdateMarkedCounts(False, False)
                             SideMenuPanel.ApplyVisibility()
@@ -375,7 +375,7 @@ Partial Public NotInheritable Class MainForm
     ''' </summary>
     Private Sub Changefrom_Views(change As Boolean)
         Try
-            Dim manager As FileListSource = GetVirtualListViewSlot1.VirtualListDataSource
+            Dim manager As FileListSource = ResultsListView.VirtualListDataSource
             If change Then
                 If Not manager.ShowAll Then
                     AppSettings.SourceTreeChange = True
@@ -431,7 +431,7 @@ Partial Public NotInheritable Class MainForm
         ChangeFormMode(ViewMode.MultiManage, False)
     End Sub
 
-    Private Sub Button_ModeMulti_Results_Click(sender As Object, e As EventArgs) Handles GetPictureBoxSlot2.Click, FooterLayout.Click
+    Private Sub Button_ModeMulti_Results_Click(sender As Object, e As EventArgs) Handles Button_ModeMultiResults.Click, FooterLayout.Click
         ChangeFormMode(ViewMode.MultiResults, False)
     End Sub
 
@@ -559,8 +559,8 @@ Partial Public NotInheritable Class MainForm
             menu_CopyNameToClipboard.Enabled = True
             GetMenuItemSlot13.Enabled = True
             UpdateMenuItem.Enabled = True
-            GetComboBoxSlot1.Enabled = True
-            GetButtonSlot6.Enabled = True
+            DateFilterCombo.Enabled = True
+            ApplyDateFilterButton.Enabled = True
             ' The source control stays disabled while GroupingEnabled is set, even when results
             ' exist.
             Control_Multi_Source.Enabled = Not GroupingEnabled
@@ -589,8 +589,8 @@ Partial Public NotInheritable Class MainForm
             Buttons_Results_DeleteSucessAY.Enabled = False
             Buttons_Results_DeletePercentOptionsX.Enabled = False
             Buttons_Results_DeletePercentOptionsY.Enabled = False
-            GetComboBoxSlot1.Enabled = False
-            GetButtonSlot6.Enabled = False
+            DateFilterCombo.Enabled = False
+            ApplyDateFilterButton.Enabled = False
             Control_Multi_Source.Enabled = False
         End If
         ToggleSidebar()

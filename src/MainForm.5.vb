@@ -22,24 +22,24 @@ Partial Public NotInheritable Class MainForm
                 Case 0
                     IsFullyExpanded = False
                     GroupingEnabled = False
-                    Me.GetVirtualListViewSlot1.ShowGroups = False
+                    Me.ResultsListView.ShowGroups = False
                     ' In the flat view, column sorting follows the menu option. Both grouped views
                     ' always sort by column.
-                    CType(Me.GetVirtualListViewSlot1.VirtualListDataSource, FileListSource).SortByColumn = GroupsmediaToolStripMenuItem.Checked
-                    Me.GetVirtualListViewSlot1.View = View.Details
+                    CType(Me.ResultsListView.VirtualListDataSource, FileListSource).SortByColumn = GroupsmediaToolStripMenuItem.Checked
+                    Me.ResultsListView.View = View.Details
                     BeginLoad(True, False, False, False)
                     _currentViewMode = 0
                 Case 1
                     IsFullyExpanded = False
                     GroupingEnabled = True
-                    CType(Me.GetVirtualListViewSlot1.VirtualListDataSource, FileListSource).SortByColumn = True
-                    Me.GetVirtualListViewSlot1.View = View.Details
+                    CType(Me.ResultsListView.VirtualListDataSource, FileListSource).SortByColumn = True
+                    Me.ResultsListView.View = View.Details
                     BeginLoad(True, False, False, False)
                     _currentViewMode = 1
                 Case 2
                     IsFullyExpanded = True
                     GroupingEnabled = True
-                    CType(Me.GetVirtualListViewSlot1.VirtualListDataSource, FileListSource).SortByColumn = True
+                    CType(Me.ResultsListView.VirtualListDataSource, FileListSource).SortByColumn = True
                     BeginLoad(True, False, False, False)
                     _currentViewMode = 2
             End Select
@@ -104,7 +104,7 @@ Partial Public NotInheritable Class MainForm
         MediaColumnVisibility(14, True)
         MediaColumnVisibility(16, True)
         MediaColumnVisibility(15, True)
-        Me.GetVirtualListViewSlot1.RebuildColumns()
+        Me.ResultsListView.RebuildColumns()
     End Sub
 
     Private Sub MediaSplitter_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CommandMediatoolstripbutton.Click
@@ -131,7 +131,7 @@ Partial Public NotInheritable Class MainForm
         For X As Integer = 1 To AppSettings.CustomColumnVisibility.Length - 1
             MediaColumnVisibility(X, AppSettings.CustomColumnVisibility(X))
         Next
-        Me.GetVirtualListViewSlot1.RebuildColumns()
+        Me.ResultsListView.RebuildColumns()
     End Sub
 
     Public Sub FolderSplitter()
@@ -152,7 +152,7 @@ Partial Public NotInheritable Class MainForm
         MediaColumnVisibility(14, True)
         MediaColumnVisibility(16, False)
         MediaColumnVisibility(15, False)
-        Me.GetVirtualListViewSlot1.RebuildColumns()
+        Me.ResultsListView.RebuildColumns()
     End Sub
 
     Public Sub MarksSizeDateSplitter()
@@ -173,7 +173,7 @@ Partial Public NotInheritable Class MainForm
         MediaColumnVisibility(14, False)
         MediaColumnVisibility(16, False)
         MediaColumnVisibility(15, False)
-        Me.GetVirtualListViewSlot1.RebuildColumns()
+        Me.ResultsListView.RebuildColumns()
     End Sub
 
     Public Sub DetailSplitter()
@@ -194,7 +194,7 @@ Partial Public NotInheritable Class MainForm
         MediaColumnVisibility(14, False)
         MediaColumnVisibility(16, True)
         MediaColumnVisibility(15, True)
-        Me.GetVirtualListViewSlot1.RebuildColumns()
+        Me.ResultsListView.RebuildColumns()
     End Sub
 
     ''' <summary>
@@ -204,7 +204,7 @@ Partial Public NotInheritable Class MainForm
     ''' </summary>
     Private Sub MediaColumnVisibility(ByVal status As Integer, ByVal visibility As Boolean)
         Try
-            For Each columnheader As OLVColumn In Me.GetVirtualListViewSlot1.AllColumns
+            For Each columnheader As OLVColumn In Me.ResultsListView.AllColumns
                 If CInt(columnheader.Tag) = status Then
                     columnheader.IsVisible = visibility
                 End If
@@ -233,8 +233,8 @@ Partial Public NotInheritable Class MainForm
                 ' Selecting the first row is best effort; an empty list or a list error leaves
                 ' nothing selected.
                 Try
-                    If Me.GetVirtualListViewSlot1.SelectedObject Is Nothing AndAlso Me.GetVirtualListViewSlot1.GetItemCount > 0 Then
-                        Me.GetVirtualListViewSlot1.SelectedIndex = 0
+                    If Me.ResultsListView.SelectedObject Is Nothing AndAlso Me.ResultsListView.GetItemCount > 0 Then
+                        Me.ResultsListView.SelectedIndex = 0
                     End If
                 Catch
                 End Try
@@ -265,7 +265,7 @@ Partial Public NotInheritable Class MainForm
     ''' ModeRadioButton.
     ''' </summary>
     Private Sub EnableTimeCheck()
-        GetNumericUpDown41.Enabled = Not EnableCheckBox.Checked
+        MaxSizeUpDown.Enabled = Not EnableCheckBox.Checked
         Minutes.Enabled = Not EnableCheckBox.Checked
         ExitMenuItem.Enabled = Not EnableCheckBox.Checked
         ArchiveCheckBox.Enabled = Not EnableCheckBox.Checked
@@ -298,8 +298,8 @@ Partial Public NotInheritable Class MainForm
     ''' uncounted, Cancel returns -1 at once. An empty or fully excluded list returns 0.
     ''' </summary>
     Private Function CheckTestPaths() As Integer
-        If GetObjectListView53.Items.Count > 0 Then
-            For Each item As ScanEntry In GetObjectListView53.Objects
+        If ScanListView.Items.Count > 0 Then
+            For Each item As ScanEntry In ScanListView.Objects
                 If item.included Then
                     If Not item.IsZipped Then
                         If item.testpath > 0 Then
@@ -329,8 +329,8 @@ Partial Public NotInheritable Class MainForm
     Private Function CheckForDuplicatedPaths() As String
         CheckForDuplicatedPaths = String.Empty
         Try
-            For Each item As ScanEntry In GetObjectListView53.Objects
-                For Each item2 As ScanEntry In GetObjectListView53.Objects
+            For Each item As ScanEntry In ScanListView.Objects
+                For Each item2 As ScanEntry In ScanListView.Objects
                     If Not item Is item2 And item.included And item2.included And Not item.ignore And Not item2.ignore Then
                         Dim Found As Boolean = False
                         If NativeFile.AreSameFile(item.pathname, item2.pathname) Then
@@ -408,7 +408,7 @@ Partial Public NotInheritable Class MainForm
 
             ' On the first tab, name detection needs at least one of its sub-options. Otherwise
             ' the scan would have no name rule to apply.
-            If MainTabs.SelectedIndex = 0 AndAlso (Include_Name_Detect.Checked And Not (GetCheckBoxSlot6.Checked Or SearchTitle.Checked Or GetCheckBoxSlot4.Checked Or GetCheckBoxSlot2.Checked Or GetCheckBoxSlot5.Checked Or GetCheckBox3.Checked Or GetCheckBoxSlot7.Checked)) Then
+            If MainTabs.SelectedIndex = 0 AndAlso (Include_Name_Detect.Checked And Not (GetCheckBoxSlot6.Checked Or SearchTitle.Checked Or MatchFirstDateCheckBox.Checked Or MatchSecondDateCheckBox.Checked Or MatchExtensionCheckBox.Checked Or MatchSizeCheckBox.Checked Or PrefixLengthCheckBox.Checked)) Then
                 ChangeFormMode(ViewMode.SearchCriteria, False)
                 MsgBox(AppSettings.Translate(177, String.Empty, String.Empty), MsgBoxStyle.Information, Caption)
                 Exit Sub
@@ -452,7 +452,7 @@ Partial Public NotInheritable Class MainForm
 
             ' The free-space test runs only when that option is checked, and it compares against
             ' AppSettings.MinimumFreeSpace.
-            If GetCheckBox57.Checked Then
+            If FreeSpaceCheckBox.Checked Then
                 If AppUtils.GetFreeDiskSpace() < AppSettings.MinimumFreeSpace Then
                     MsgBox(AppSettings.Translate(356, AppUtils.FormatByteSize(AppUtils.GetFreeDiskSpace()), String.Empty), MsgBoxStyle.Exclamation)
                     Exit Sub
@@ -506,10 +506,10 @@ Partial Public NotInheritable Class MainForm
     ''' settings dialog, whose run button (SettingsForm2.Button15) has the same caption, 321.
     ''' </summary>
     Private Sub External_Tools_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles toolsMenu.DropDownOpening
-        GetMenuItemSlot11.Enabled = AppSettings.g_AddToMyRatingPropertyValue <> String.Empty
+        RunExternalToolMenuItem.Enabled = AppSettings.g_AddToMyRatingPropertyValue <> String.Empty
     End Sub
 
-    Private Sub RunExternalTool_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles GetMenuItemSlot11.Click, optionCheck10.Click
+    Private Sub RunExternalTool_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RunExternalToolMenuItem.Click, optionCheck10.Click
         RunExternalTool()
     End Sub
 
@@ -542,7 +542,7 @@ Partial Public NotInheritable Class MainForm
         CatalogCommands.ExportCatalog(False, String.Empty, True)
     End Sub
 
-    Private Sub ExportFolderList_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExportMenuItem5.Click, GetMenuItemSlot16.Click
+    Private Sub ExportFolderList_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExportMenuItem5.Click, ContextExportFolderListMenuItem.Click
         CatalogCommands.ExportFolderList(True, String.Empty)
     End Sub
 
@@ -714,7 +714,7 @@ Partial Public NotInheritable Class MainForm
     ''' </summary>
     Private Sub EditSeletedFile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PreviewMenuItem.Click
         Try
-            If FileScanner.IsMediaFile(DirectCast(Me.GetVirtualListViewSlot1.SelectedObject, MediaEntry).filename) Then
+            If FileScanner.IsMediaFile(DirectCast(Me.ResultsListView.SelectedObject, MediaEntry).filename) Then
                 RefreshPreview(True)
             Else
                 CheckFileFolders()

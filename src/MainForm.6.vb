@@ -8,17 +8,17 @@ Partial Public NotInheritable Class MainForm
 
       Dim selectedCount As Integer = 0
 
-      selectedCount = GetVirtualListViewSlot1.SelectedIndices.Count
+      selectedCount = ResultsListView.SelectedIndices.Count
 
       Dim selectedEntry As MediaEntry
 
       Dim focusedText As String = String.Empty
       ' FocusedItem is read only when something is selected; otherwise focusedText stays empty.
       If selectedCount > 0 Then
-        focusedText = GetVirtualListViewSlot1.FocusedItem.Text
+        focusedText = ResultsListView.FocusedItem.Text
       End If
 
-      listSource = GetVirtualListViewSlot1.VirtualListDataSource
+      listSource = ResultsListView.VirtualListDataSource
 
       Dim markedCount As Integer
 
@@ -35,8 +35,8 @@ Partial Public NotInheritable Class MainForm
         ViewFileMenuItem.Text = AppSettings.Translate(248, String.Empty, String.Empty)
         NoDuplicatesMenuItem.Visible = False
         DuplicateDetailsMenuItem.Visible = False
-        GetMenuItemSlot3.Visible = False
-        GetMenuItemSlot4.Visible = False
+        ExtensionFilterMenuItem.Visible = False
+        FolderFilterMenuItem.Visible = False
         GroupFilterMenuItem.Visible = False
         PreviewMenuItem.Visible = False
 
@@ -47,11 +47,11 @@ Partial Public NotInheritable Class MainForm
         ToolsMenuItem.Visible = True
         NewMenuItem.Visible = True
         NoDuplicatesMenuItem.Visible = True
-        GetMenuItemSlot3.Visible = True
-        GetMenuItemSlot4.Visible = True
+        ExtensionFilterMenuItem.Visible = True
+        FolderFilterMenuItem.Visible = True
         DuplicateDetailsMenuItem.Visible = True
         GroupFilterMenuItem.Visible = True
-        selectedEntry = GetVirtualListViewSlot1.SelectedObject
+        selectedEntry = ResultsListView.SelectedObject
         ' An entry with a ZipIndex enables edit and compare and disables preview; otherwise the
         ' reverse.
         If selectedEntry.ZipIndex > -1 Then
@@ -83,25 +83,25 @@ Partial Public NotInheritable Class MainForm
         ' this entry's folder.
         If listSource.NameFilter(listSource.SortLevel) = String.Empty Or (listSource.NameFilter(listSource.SortLevel) <> selectedEntry.folder_name) Then
 
-          GetMenuItemSlot4.Text = AppSettings.Translate(371, String.Empty, String.Empty) & StringDecoder.Decode(-151145867) & AppSettings.Translate(56, String.Empty, String.Empty)
+          FolderFilterMenuItem.Text = AppSettings.Translate(371, String.Empty, String.Empty) & StringDecoder.Decode(-151145867) & AppSettings.Translate(56, String.Empty, String.Empty)
 
-          GetMenuItemSlot4.Image = ImageResources.Image045()
+          FolderFilterMenuItem.Image = ImageResources.Image045()
 
         Else
-          GetMenuItemSlot4.Text = AppSettings.Translate(372, String.Empty, String.Empty) & StringDecoder.Decode(-151145867) & AppSettings.Translate(56, String.Empty, String.Empty)
+          FolderFilterMenuItem.Text = AppSettings.Translate(372, String.Empty, String.Empty) & StringDecoder.Decode(-151145867) & AppSettings.Translate(56, String.Empty, String.Empty)
 
-          GetMenuItemSlot4.Image = ImageResources.Image046()
+          FolderFilterMenuItem.Image = ImageResources.Image046()
         End If
 
         If listSource.TextFilter(listSource.SortLevel) = String.Empty Then
 
-          GetMenuItemSlot3.Text = AppSettings.Translate(371, String.Empty, String.Empty) & StringDecoder.Decode(-151145867) & AppSettings.Translate(59, String.Empty, String.Empty) & StringDecoder.Decode(-151136956) & AppUtils.GetExtension(focusedText) & StringDecoder.Decode(-151150138)
+          ExtensionFilterMenuItem.Text = AppSettings.Translate(371, String.Empty, String.Empty) & StringDecoder.Decode(-151145867) & AppSettings.Translate(59, String.Empty, String.Empty) & StringDecoder.Decode(-151136956) & AppUtils.GetExtension(focusedText) & StringDecoder.Decode(-151150138)
 
-          GetMenuItemSlot3.Image = ImageResources.Image045()
+          ExtensionFilterMenuItem.Image = ImageResources.Image045()
         Else
-          GetMenuItemSlot3.Text = AppSettings.Translate(372, String.Empty, String.Empty) & StringDecoder.Decode(-151145867) & AppSettings.Translate(59, String.Empty, String.Empty) & StringDecoder.Decode(-151148780) & listSource.TextFilter(listSource.SortLevel) & StringDecoder.Decode(-151150138)
+          ExtensionFilterMenuItem.Text = AppSettings.Translate(372, String.Empty, String.Empty) & StringDecoder.Decode(-151145867) & AppSettings.Translate(59, String.Empty, String.Empty) & StringDecoder.Decode(-151148780) & listSource.TextFilter(listSource.SortLevel) & StringDecoder.Decode(-151150138)
 
-          GetMenuItemSlot3.Image = ImageResources.Image046()
+          ExtensionFilterMenuItem.Image = ImageResources.Image046()
         End If
 
         ' Texts are built only when groups are shown, because the item is hidden just below
@@ -142,8 +142,8 @@ Partial Public NotInheritable Class MainForm
         SaveModeMenuItem.Visible = False
         PreviewMenuItem.Visible = False
         FullScreenMenuItem.Enabled = False
-        GetMenuItemSlot3.Visible = False
-        GetMenuItemSlot4.Visible = False
+        ExtensionFilterMenuItem.Visible = False
+        FolderFilterMenuItem.Visible = False
         GroupFilterMenuItem.Visible = False
         ZoomOutMenuItem.Visible = False
         DuplicateDetailsMenuItem.Visible = False
@@ -225,24 +225,24 @@ Partial Public NotInheritable Class MainForm
     GetHelpMenu.DropDownItems.Clear()
 
     Dim e As Integer
-    Dim cx As FileListSource = GetVirtualListViewSlot1.VirtualListDataSource
+    Dim resultsSource As FileListSource = ResultsListView.VirtualListDataSource
 
-    Dim caj As Boolean = False
+    Dim anyChecked As Boolean = False
 
     If AppSettings.FilterNames IsNot Nothing Then
       For e = 0 To AppSettings.FilterNames.Length - 1
         If (AppSettings.FilterTags(e) <> StringDecoder.Decode(-151150163) And AppSettings.FilterTags(e) <> StringDecoder.Decode(-151148896)) Or AppSettings.FilterKeywords(e) <> String.Empty Then
-          Dim tmr As New ToolStripMenuItem(AppSettings.FilterNames(e), Nothing, AddressOf EventSortOrderSpecial)
+          Dim presetItem As New ToolStripMenuItem(AppSettings.FilterNames(e), Nothing, AddressOf EventSortOrderSpecial)
           ' The index is read back by EventSortOrderSpecial, so FilterTags and FilterKeywords must
           ' be at least as long as FilterNames.
-          tmr.Tag = e
+          presetItem.Tag = e
           ' A preset is checked only when both its tag and its keyword match the current sort
           ' level. Identical presets would all be checked.
-          If AppSettings.FilterTags(e) = cx.TagFilter(cx.SortLevel) And AppSettings.FilterKeywords(e) = cx.KeywordFilter(cx.SortLevel) Then
-            tmr.Checked = True
-            caj = True
+          If AppSettings.FilterTags(e) = resultsSource.TagFilter(resultsSource.SortLevel) And AppSettings.FilterKeywords(e) = resultsSource.KeywordFilter(resultsSource.SortLevel) Then
+            presetItem.Checked = True
+            anyChecked = True
           End If
-          GetHelpMenu.DropDownItems.Add(tmr)
+          GetHelpMenu.DropDownItems.Add(presetItem)
         End If
       Next
     End If
@@ -252,9 +252,9 @@ Partial Public NotInheritable Class MainForm
     Dim tmpItemSortOrder As New ToolStripMenuItem(AppSettings.Translate(483, String.Empty, String.Empty) & StringDecoder.Decode(-151157691), Nothing, AddressOf EventUserSortOrder)
 
     ' The custom item is checked only when no preset matched but a tag filter is still set.
-    If caj = False And cx.TagFilter(cx.SortLevel) <> String.Empty Then
+    If anyChecked = False And resultsSource.TagFilter(resultsSource.SortLevel) <> String.Empty Then
       tmpItemSortOrder.Checked = True
-      caj = True
+      anyChecked = True
     End If
     GetHelpMenu.DropDownItems.Add(tmpItemSortOrder)
 
@@ -262,7 +262,7 @@ Partial Public NotInheritable Class MainForm
     ' the top, and Tag -1 tells EventSortOrderSpecial to clear the filter.
     Dim tmpItemDefault As New ToolStripMenuItem(AppSettings.Translate(475, String.Empty, String.Empty), Nothing, AddressOf EventSortOrderSpecial)
     tmpItemDefault.Tag = -1
-    tmpItemDefault.Checked = Not caj
+    tmpItemDefault.Checked = Not anyChecked
     GetHelpMenu.DropDownItems.Insert(0, tmpItemDefault)
   End Sub
 
@@ -270,7 +270,7 @@ Partial Public NotInheritable Class MainForm
 
     Using tmpFormSortorder As New EntryEditor
 
-      Dim tmpSort As FileListSource = GetVirtualListViewSlot1.VirtualListDataSource
+      Dim tmpSort As FileListSource = ResultsListView.VirtualListDataSource
 
       With tmpFormSortorder
 
@@ -359,7 +359,7 @@ Partial Public NotInheritable Class MainForm
 
       Dim tempItem As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
 
-      Dim tmpSort As FileListSource = GetVirtualListViewSlot1.VirtualListDataSource
+      Dim tmpSort As FileListSource = ResultsListView.VirtualListDataSource
 
       ' Tag -1, or clicking the preset already in force, clears both tag and keyword, so clicking
       ' an active preset turns it off.
@@ -393,7 +393,7 @@ Partial Public NotInheritable Class MainForm
 
     Dim tempItem As ToolStripMenuItem = sender
 
-    Dim tmpSort As FileListSource = GetVirtualListViewSlot1.VirtualListDataSource
+    Dim tmpSort As FileListSource = ResultsListView.VirtualListDataSource
 
     Dim tag As String
 
@@ -595,9 +595,9 @@ Partial Public NotInheritable Class MainForm
   Public Sub SendForThumbnails()
     Try
       ' Runs only for exactly one selected object while the preview window is visible.
-      If GetVirtualListViewSlot1.SelectedObjects.Count = 1 And AppContext.Forms.PreviewForm.Visible = True Then
+      If ResultsListView.SelectedObjects.Count = 1 And AppContext.Forms.PreviewForm.Visible = True Then
 
-        Dim selectedEntry As MediaEntry = GetVirtualListViewSlot1.SelectedObject
+        Dim selectedEntry As MediaEntry = ResultsListView.SelectedObject
         Dim tmpPrevInfo As New SelectionManager.ItemDetails
         With tmpPrevInfo
           ' The parts are joined with nothing between them, so folder_name must already end with a

@@ -10,7 +10,7 @@ Partial Public NotInheritable Class MainForm
     Private Sub PopulateTree()
 
         Try
-            With GetTreeListView52()
+            With FolderBrowserTree()
 
                 ' Clears the selection and columns first, so running this again rebuilds the
                 ' single column instead of adding another one.
@@ -45,17 +45,17 @@ Partial Public NotInheritable Class MainForm
                 With colExcludeFiles
                     .ImageGetter = Function(e) CType(e, FileEntry).ImageKey
                     ' The width is set once from the tree's width at this moment.
-                    .Width = GetTreeListView52().Width
+                    .Width = FolderBrowserTree().Width
                 End With
 
-                GetTreeListView52().AllColumns.Add(colexcludeFiles)
-                GetTreeListView52().RebuildColumns()
+                FolderBrowserTree().AllColumns.Add(colexcludeFiles)
+                FolderBrowserTree().RebuildColumns()
 
-                GetTreeListView52().CanExpandGetter = Function(e) CType(e, FileEntry).HasSubfolders
+                FolderBrowserTree().CanExpandGetter = Function(e) CType(e, FileEntry).HasSubfolders
 
                 ' If isempty is set, the entry's own Children are returned. Otherwise a background
                 ' AddsubFolders is started and the tree gets only the placeholder for now.
-                GetTreeListView52().ChildrenGetter = Function(ChildModel)
+                FolderBrowserTree().ChildrenGetter = Function(ChildModel)
 
                                                          Try
                                                              With CType(ChildModel, FileEntry)
@@ -76,7 +76,7 @@ Partial Public NotInheritable Class MainForm
                                                                          ' Start the asynchronous operation.
                                                                          ' The tree keeps the placeholder until the branch is
                                                                          ' fetched again, once the subfolders are read.
-                                                                         Dim tree = GetTreeListView52()
+                                                                         Dim tree = FolderBrowserTree()
                                                                          Task.Factory.StartNew(Sub() .AddsubFolders()).ContinueWith(Sub(t) tree.BeginInvoke(New Action(Sub() tree.RefreshObject(ChildModel))))
 
                                                                      End If
@@ -114,7 +114,7 @@ Partial Public NotInheritable Class MainForm
 
                                                      End Function
 
-                With GetTreeListView52().TreeColumnRenderer
+                With FolderBrowserTree().TreeColumnRenderer
 
                     .LinePen = New Pen(Color.Firebrick, 0.5F)
                     .LinePen.DashStyle = Drawing2D.DashStyle.Dot
@@ -169,8 +169,8 @@ Partial Public NotInheritable Class MainForm
 
             ' Jumps to the first folder in the scan list, so that list must be filled before the
             ' tree is built.
-            If GetObjectListView53().Items.Count > 0 Then
-                NavigateToPath(GetObjectListView53().Items(0).Text)
+            If ScanListView().Items.Count > 0 Then
+                NavigateToPath(ScanListView().Items(0).Text)
 
             End If
         Catch ex As Exception
@@ -213,7 +213,7 @@ Partial Public NotInheritable Class MainForm
                                 ' The folder exists but could not be reached in the tree. A new
                                 ' top-level entry for its root is added, "D:\" for "D:\Data\x".
                                 ' Nothing is navigated to after adding it.
-                                GetTreeListView52().AddObject(New FileEntry(New DirectoryInfo(System.IO.Path.GetPathRoot(name)), String.Empty, String.Empty, False, String.Empty, False, False, False))
+                                FolderBrowserTree().AddObject(New FileEntry(New DirectoryInfo(System.IO.Path.GetPathRoot(name)), String.Empty, String.Empty, False, String.Empty, False, False, False))
 
                             End If
                         End If
@@ -234,25 +234,25 @@ Partial Public NotInheritable Class MainForm
 
     Private Sub OnBrowserExpandSelected(sender As Object, e As EventArgs) Handles MenuEntry56.Click
         Try
-            If GetTreeListView52().SelectedObjects.Count > 0 Then
+            If FolderBrowserTree().SelectedObjects.Count > 0 Then
 
-                GetTreeListView52().BeginUpdate()
+                FolderBrowserTree().BeginUpdate()
 
                 Dim aritems As New List(Of FileEntry)
 
                 ' Copies the selection first, so the loop uses a fixed list while Expand changes
                 ' the rows. BeginUpdate holds repainting until all are expanded.
-                For x1 As Integer = 0 To (GetTreeListView52().SelectedObjects.Count) - 1
-                    aritems.Add(GetTreeListView52().SelectedObjects(x1))
+                For x1 As Integer = 0 To (FolderBrowserTree().SelectedObjects.Count) - 1
+                    aritems.Add(FolderBrowserTree().SelectedObjects(x1))
                 Next
 
                 For X As Integer = 0 To aritems.Count - 1
 
-                    GetTreeListView52().Expand(aritems(X))
+                    FolderBrowserTree().Expand(aritems(X))
 
                 Next
 
-                GetTreeListView52().EndUpdate()
+                FolderBrowserTree().EndUpdate()
 
             End If
 
@@ -266,15 +266,15 @@ Partial Public NotInheritable Class MainForm
 
     Private Sub OnBrowserCollapseSelected(sender As Object, e As EventArgs) Handles MenuEntry57.Click
 
-        If GetTreeListView52().SelectedObjects.Count > 0 Then
+        If FolderBrowserTree().SelectedObjects.Count > 0 Then
 
             Dim folderinfoitem As FileEntry
 
-            For subfolders As Integer = 0 To (GetTreeListView52().SelectedObjects.Count - 1)
+            For subfolders As Integer = 0 To (FolderBrowserTree().SelectedObjects.Count - 1)
 
-                folderinfoitem = GetTreeListView52().SelectedObjects(subfolders)
+                folderinfoitem = FolderBrowserTree().SelectedObjects(subfolders)
 
-                GetTreeListView52().Collapse(folderinfoitem)
+                FolderBrowserTree().Collapse(folderinfoitem)
 
             Next
 
@@ -288,9 +288,9 @@ Partial Public NotInheritable Class MainForm
         Try
             ' Opens only when exactly one entry is selected. Any failure to start the process is
             ' ignored.
-            If GetTreeListView52().SelectedObjects.Count = 1 Then
+            If FolderBrowserTree().SelectedObjects.Count = 1 Then
 
-                AppUtils.StartProcess(CType(GetTreeListView52().SelectedObjects(0), FileEntry).FullName, False)
+                AppUtils.StartProcess(CType(FolderBrowserTree().SelectedObjects(0), FileEntry).FullName, False)
 
             End If
 
@@ -303,9 +303,9 @@ Partial Public NotInheritable Class MainForm
     Private Sub OnShowPropertiesClicked(sender As Object, e As EventArgs) Handles treeMenuPropertiesItem.Click
 
         Try
-            If GetTreeListView52().SelectedObjects.Count = 1 Then
+            If FolderBrowserTree().SelectedObjects.Count = 1 Then
 
-                Dim selectedItem As FileEntry = CType(GetTreeListView52().SelectedObjects(0), FileEntry)
+                Dim selectedItem As FileEntry = CType(FolderBrowserTree().SelectedObjects(0), FileEntry)
 
                 Dim hand As New IntPtr(Me.Handle.ToInt32)
 
@@ -382,15 +382,15 @@ Partial Public NotInheritable Class MainForm
                     Dim children As IEnumerable
 
                     If firstloop Then
-                        children = GetTreeListView52().Objects
+                        children = FolderBrowserTree().Objects
                     Else
-                        children = GetTreeListView52().GetChildren(objNetwrok)
+                        children = FolderBrowserTree().GetChildren(objNetwrok)
                     End If
 
                     For Each CurrentFolder As FileEntry In children
                         If networkpc And CurrentFolder.IsNetworkRoot Then
                             objNetwrok = CurrentFolder
-                            GetTreeListView52().Expand(CurrentFolder)
+                            FolderBrowserTree().Expand(CurrentFolder)
                             firstloop = False
                             Continue For
 
@@ -402,7 +402,7 @@ Partial Public NotInheritable Class MainForm
                             If AppUtils.AppendTrailingSeparator("\\" + CurrentFolder.Name.ToUpper) = targetfolder Then
 
                                 objNetwrok = CurrentFolder
-                                GetTreeListView52().Expand(CurrentFolder)
+                                FolderBrowserTree().Expand(CurrentFolder)
 
                             End If
 
@@ -421,7 +421,7 @@ Partial Public NotInheritable Class MainForm
                                 Else
 
                                     objNetwrok = CurrentFolder
-                                    GetTreeListView52().Expand(CurrentFolder)
+                                    FolderBrowserTree().Expand(CurrentFolder)
                                     firstloop = False
                                     foundval = True
                                     Exit For
@@ -441,9 +441,9 @@ Partial Public NotInheritable Class MainForm
 
             If foundval Then
 
-                GetTreeListView52().EnsureModelVisible(objNetwrok)
+                FolderBrowserTree().EnsureModelVisible(objNetwrok)
 
-                GetTreeListView52().SelectObject(objNetwrok)
+                FolderBrowserTree().SelectObject(objNetwrok)
 
             End If
 
@@ -461,7 +461,7 @@ Partial Public NotInheritable Class MainForm
     Private Sub ConfigureColumns()
 
         Try
-            With GetObjectListView53()
+            With ScanListView()
 
                 .ShowHeaderInAllViews = True
 
@@ -469,7 +469,7 @@ Partial Public NotInheritable Class MainForm
                 .AllColumns.Clear()
 
 
-                Dim overlay = GetObjectListView53().EmptyListMsgOverlay
+                Dim overlay = ScanListView().EmptyListMsgOverlay
                 CType(overlay, TextOverlay).TextColor = Color.White
                 CType(overlay, TextOverlay).BackColor = Color.IndianRed
                 CType(overlay, TextOverlay).BorderWidth = 0

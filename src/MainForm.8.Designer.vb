@@ -8,9 +8,9 @@ Partial Class MainForm
     Friend WithEvents CopyResultMenuItem, DeleteHardlinksMenuItem As New ToolStripMenuItem
     Friend WithEvents DirectoryChangerToolStripMenuItem, DuplicateDetailsMenuItem As New ToolStripMenuItem
     Friend WithEvents EditEntryMenuItem, ExportMenuItem, FolderMenuItem, FullScreenMenuItem As New ToolStripMenuItem
-    Friend WithEvents GetMenuItemSlot3, GetMenuItemSlot4, GetMenuItemSlot7, GetMenuItemSlot11 As New ToolStripMenuItem
-    Friend WithEvents GetMenuItemSlot13, GetMenuItemSlot14, GetMenuItemSlot16 As New ToolStripMenuItem
-    Friend WithEvents GetToolStripMenuItem64, GetToolStripMenuItem65, GroupFilterMenuItem As New ToolStripMenuItem
+    Friend WithEvents ExtensionFilterMenuItem, FolderFilterMenuItem, GetMenuItemSlot7, RunExternalToolMenuItem As New ToolStripMenuItem
+    Friend WithEvents GetMenuItemSlot13, ContextGoToMatchMenuItem, ContextExportFolderListMenuItem As New ToolStripMenuItem
+    Friend WithEvents EnableSeedMenuItem, EnableProtectMenuItem, GroupFilterMenuItem As New ToolStripMenuItem
     Friend WithEvents GroupsmediaToolStripMenuItem, ImportMenuItem, LanguageMenuItem As New ToolStripMenuItem
     Friend WithEvents MoveHardlinksMenuItem, MoveResultMenuItem, NewMenuItem2 As New ToolStripMenuItem
     Friend WithEvents NoDuplicatesMenuItem, PasteMenuItem2, PreviewMenuItem, PrintMenuItem2 As New ToolStripMenuItem
@@ -39,21 +39,21 @@ Partial Class MainForm
     Friend WithEvents GroupedViewButton, OpenToolButton, SaveToolButton, CopyToolButton As New ToolStripButton
     Friend WithEvents ExitToolButton, ForwardButton, ToolItem1, ToolItem2, ToolItem3, ToolItem4 As New ToolStripButton
     Friend WithEvents GetSeparatorSlot4 As New ToolStripSeparator
-    Friend WithEvents GetStatusLabelSlot1 As New ToolStripStatusLabel
+    Friend WithEvents ListCountStatusLabel As New ToolStripStatusLabel
     Friend WithEvents MenuStrip_SingleList As New MenuStrip
     Friend WithEvents ArchiveCheckBox, CheckBox_ResultViews_MarkFiles, EnableCheckBox, ExitMenuItem As New CheckBox
     Friend WithEvents HelpMenuItem, RefreshMenuItem, OptionsMenuItem2, ToolsMenuItem2, ViewMenuItem As New CheckBox
     Friend WithEvents ExtraCheck1, ExtraCheck2, ExtraCheck3, ExtraCheck4, ExtraCheck5, ExtraCheck6 As New CheckBox
-    Friend WithEvents ExtraCheck7, GetCheckBox3, GetCheckBox12, GetCheckBox14, GetCheckBox57 As New CheckBox
-    Friend WithEvents GetCheckBoxSlot1, GetCheckBoxSlot2, GetCheckBoxSlot4, GetCheckBoxSlot5 As New CheckBox
-    Friend WithEvents GetCheckBoxSlot6, GetCheckBoxSlot7, GetDependentOptionCheck As New CheckBox
+    Friend WithEvents ExtraCheck7, MatchSizeCheckBox, FirstDateOnlyCheckBox, SecondDateOnlyCheckBox, FreeSpaceCheckBox As New CheckBox
+    Friend WithEvents GetCheckBoxSlot1, MatchSecondDateCheckBox, MatchFirstDateCheckBox, MatchExtensionCheckBox As New CheckBox
+    Friend WithEvents GetCheckBoxSlot6, PrefixLengthCheckBox, GetDependentOptionCheck As New CheckBox
     Friend WithEvents GetExclusiveOptionCheck, GetLimitOptionCheck, GetLoopCheck, GetModeOptionCheck As New CheckBox
     Friend WithEvents GetShowSizeCheck, GetSubOptionCheck, GroupCheckBox, Include_Name_Detect As New CheckBox
     Friend WithEvents OptionCheck12, OptionCheck13, OptionCheck14, OptionCheck15, OptionCheck16 As New CheckBox
     Friend WithEvents OptionCheck17, OptionCheck18, OptionCheck19, OptionCheck20, OptionCheck21 As New CheckBox
     Friend WithEvents OptionCheck22, OptionCheck23, OptionCheck24, SearchTitle As New CheckBox
     Friend WithEvents ShowHiddenCheckBox, chkAutoFileSize, chk_view, SubfoldersOption, ShowAllOption As New CheckBox
-    Friend WithEvents ActionComboBox, ApplyButton, FilterComboBox, GetComboBoxSlot1 As New ComboBox
+    Friend WithEvents ActionComboBox, ApplyButton, FilterComboBox, DateFilterCombo As New ComboBox
     Friend WithEvents SortCombo3, SortComboBox, SortOrderCombo As New ComboBox
     Friend WithEvents ThemeCombo2, cmbSearchUsing, cmbSelectAction, cmbSelectConfirmAction As New ComboBox
     ' Other names of criteria controls; InitializeComponent points them at the controls.
@@ -61,15 +61,15 @@ Partial Class MainForm
     Friend WithEvents ShortAudio, StyleCombo, Same_Type, SameReadOnly, OrderCombo As ComboBox
     ' The size limits and the date filter, which FileScanner applies on every tab.
     Friend WithEvents SizeLimitPanel, DateFilterPanel As New FlowLayoutPanel
-    Friend WithEvents GetNumericUpDown4, GetNumericUpDown17, GetNumericUpDown18 As New NumericUpDown
-    Friend WithEvents GetNumericUpDown19, GetNumericUpDown20, GetNumericUpDown22 As New NumericUpDown
-    Friend WithEvents GetNumericUpDown24, GetNumericUpDown41, GetDependentControl1 As New NumericUpDown
+    Friend WithEvents GetNumericUpDown4, FirstDateHoursUpDown, FirstDateMinutesUpDown As New NumericUpDown
+    Friend WithEvents FirstDateSecondsUpDown, SecondDateHoursUpDown, SecondDateMinutesUpDown As New NumericUpDown
+    Friend WithEvents SecondDateSecondsUpDown, MaxSizeUpDown, GetDependentControl1 As New NumericUpDown
     Friend WithEvents GetDependentControl2, GetSubOptionControl, MatchPercentUpDown As New NumericUpDown
     Friend WithEvents MinSizeUpDown, ThresholdUpDown, ToleranceUpDown, fuzzy_end As New NumericUpDown
-    Friend WithEvents FooterLabel2, GetFolderPathLabel, GetFolderSizeLabel, GetLabel5, GetLabel6 As New Label
-    Friend WithEvents GetLabel13, GetLabel15, GetLabel16, GetLabel23, GetLabel27, GetLabel28, GetLabel36 As New Label
-    Friend WithEvents GetLabel47, GetLabel51, GetLabel60, GetLabel62, GetLabelSlot1, GetLabelSlot2 As New Label
-    Friend WithEvents GetLabelSlot3, GetLabelSlot4, GetLabelSlot5, GetLabelSlot6, GetNameLabel As New Label
+    Friend WithEvents FooterLabel2, GetFolderPathLabel, GetFolderSizeLabel, GetLabel5, FirstDateToleranceLabel As New Label
+    Friend WithEvents SecondDateToleranceLabel, GetLabel15, GetLabel16, GetLabel23, GetLabel27, GetLabel28, GetLabel36 As New Label
+    Friend WithEvents GetLabel47, GetLabel51, GetLabel60, GetLabel62, GetLabelSlot1, ActiveFilterLabel As New Label
+    Friend WithEvents GetLabelSlot3, GetLabelSlot4, MultiResultsCountLabel, MultiResultsCaptionLabel, GetNameLabel As New Label
     Friend WithEvents GetPageLabel, GetTitleLabel, GetZoomLabel, HintLabel1, HintLabel2, HintLabel3 As New Label
     Friend WithEvents Minutes, NameImageLabel, NameLabel, PathLabel, ProductVersionLabel, ProgressLabel As New Label
     Friend WithEvents TimeLabel, TitleLabel2, audio_scan_match_label, TextLabel1, TextLabel2, TextLabel3 As New Label
@@ -84,17 +84,17 @@ Partial Class MainForm
     Friend WithEvents ActionButton6, ActionButton7, ActionButton8, ActionButton9, ActionButton10 As New Button
     Friend WithEvents ActionButton11, Buttons_Results_DeleteSuccessB, Buttons_Results_DeleteSucessAX As New Button
     Friend WithEvents Buttons_Results_DeleteSucessAY, Buttons_Results_DeletePercentOptionsX As New Button
-    Friend WithEvents Buttons_Results_DeletePercentOptionsY, GetButtonSlot5, GetButtonSlot6 As New Button
+    Friend WithEvents Buttons_Results_DeletePercentOptionsY, ClearFiltersButton, ApplyDateFilterButton As New Button
     Friend WithEvents GetPrevButton, GetRefreshButton, GetRotateButton, GetZoomOutButton, btnAedExit As New Button
     Friend WithEvents btnAedHelp, btnStart As New Button
     Friend WithEvents Button_ModeStart, Button_ModeMultiManage, Button_ModeFilesearchCards As New PictureBox
-    Friend WithEvents GetPictureBoxSlot2, GetThumbPicture As New PictureBox
+    Friend WithEvents Button_ModeMultiResults, GetThumbPicture As New PictureBox
     Friend WithEvents Panel_Menu_Filesearch, Panel_Menu_Finish, Panel_Menu_Results, NoticePanel As New Panel
     Friend WithEvents WelcomePanel, TipsPanel, GetPlayerPanel, Control_Multi_Source, pnlAutoFill As New Panel
     Friend WithEvents pnlAutoMark, pnlFindDupesFuncs, pnlMusicAlbum, pnlRenameFind, pnlRenameReplace As New Panel
     Friend WithEvents pnlSearchPathInclude, pnlSelect As New Panel
     Friend WithEvents ButtonPanel, GetFlowLayoutPanel9, GetFlowLayoutPanel26 As New FlowLayoutPanel
-    Friend WithEvents GetFlowLayoutPanel33, GetFlowPanelSlot1 As New FlowLayoutPanel
+    Friend WithEvents GetFlowLayoutPanel33, StartPageFlowPanel As New FlowLayoutPanel
     Friend WithEvents Panel_Mode, GetThumbnailLayout, GetToolbarLayout, GetTableLayoutPanel37 As New TableLayoutPanel
     Friend WithEvents GetTableLayoutPanel40, GetTableLayoutPanel56, GetTableLayoutPanel58 As New TableLayoutPanel
     Friend WithEvents Group_FolderSearch_Multi_Targets As New GroupBox
@@ -102,15 +102,15 @@ Partial Class MainForm
     Friend WithEvents GetFolderListView As New ListView
     Friend WithEvents GetPathTextBox, txtCustomKeep, txtSearchPathInclude As New TextBox
     Friend WithEvents GetZoomTrack As New TrackBar
-    Friend WithEvents FileTypeImages, GetImageListSlot1, GetThumbnailImages, TypeImagesSmall As New ImageList
+    Friend WithEvents FileTypeImages, TabImages, GetThumbnailImages, TypeImagesSmall As New ImageList
     Friend WithEvents GetSlideTimer As New Timer
-    Friend WithEvents GetWorkerSlot1 As New System.ComponentModel.BackgroundWorker
+    Friend WithEvents UpdateCheckWorker As New System.ComponentModel.BackgroundWorker
     Friend WithEvents MarkOptionsMenu As New MarkOptions
     Friend WithEvents pnlCustomMark As New CustomMarkPanel
 
     ' Other names the code reaches controls by; InitializeComponent points them at the controls.
-    Friend WithEvents GetVirtualListViewSlot1 As BrightIdeasSoftware.VirtualObjectListView, GetObjectListView53 As BrightIdeasSoftware.ObjectListView
-    Friend WithEvents GetTreeListViewSlot1, FileTreeView, GetTreeListView52 As BrightIdeasSoftware.TreeListView
+    Friend WithEvents ResultsListView As BrightIdeasSoftware.VirtualObjectListView, ScanListView As BrightIdeasSoftware.ObjectListView
+    Friend WithEvents DuplicateFolderTree, FileTreeView, FolderBrowserTree As BrightIdeasSoftware.TreeListView
     Friend WithEvents GetMainLayout, GetFooterLayout, FirstPaneButton As TableLayoutPanel, GetSubtitleLabel, GetSizeLabel As Label
     Friend WithEvents pbScanStatus As PictureBox, ActionCombo As ComboBox, HintToolTip As ToolTip, BasicProgressBar As ToolStripProgressBar
     Friend WithEvents GetBrowseListView, ColumnsListView As ListView
@@ -133,11 +133,11 @@ Partial Class MainForm
     End Class
 
     Private Sub InitializeComponent()
-        GetVirtualListViewSlot1 = objectListView
-        GetObjectListView53 = secondListView
-        GetTreeListViewSlot1 = treeView
+        ResultsListView = objectListView
+        ScanListView = secondListView
+        DuplicateFolderTree = treeView
         FileTreeView = treeView
-        GetTreeListView52 = secondTreeView
+        FolderBrowserTree = secondTreeView
         GetMainLayout = MainLayout
         GetFooterLayout = FooterLayout
         FirstPaneButton = Panel_Mode
@@ -160,20 +160,20 @@ Partial Class MainForm
         fileMenu2.DropDownItems.AddRange({fileOpenItem, fileSaveItem, fileRecentItem, RecentMenuItem2, FileSeparator, FileSeparator2, ExportMenuItem, ExportMenuItem2, ExportMenuItem3, ExportMenuItem5, OpenSeparator, fileSettingsItem, HelpMenuItem2, MenuEntry1, MenuEntry2, MenuEntry3, MenuEntry4, MenuEntry5, MenuEntry6, MenuEntry7, MenuEntry8, MenuEntry9, fileMenuSeparator, fileCloseItem, ExitMenuItem2})
         ExportMenuItem2.DropDownItems.AddRange({MenuEntry44, MenuEntry45, MenuEntry46})
         ViewMenuItem2.DropDownItems.AddRange({AboutMenuItem, AssistantToolStripMenuItem, DirectoryChangerToolStripMenuItem, UndoMenuItem, LanguageMenuItem, ViewSeparator, PasteMenuItem2, AutoSelectMenuItem, GroupsmediaToolStripMenuItem, ZoomMenuItem, EditSeparator2, UndoMenuItem2, GetSeparatorSlot4, treeMenuSeparatorA, treeMenuItemA, treeMenuItemB})
-        toolsMenu.DropDownItems.AddRange({toolsScanItem, searchMenuItem, MenuEntry10, toolsSeparator, toolsImportItem, toolsExportItem, SortToolStripMenuItem, toolsRefreshItem, toolsOptionsItem, MarkOptionsMenu, optionMenuItem, optionMenuItem2, optionMenuItem3, optionMenuItem4, detailMenuItem, toolMenuItem, detailMenuSeparator, GetMenuItemSlot11, MenuEntry11, MenuEntry12, MenuEntry13, MenuEntry14, MenuEntry15, MenuEntry16, MenuEntry17, MenuEntry18, MenuEntry19, MenuEntry20})
+        toolsMenu.DropDownItems.AddRange({toolsScanItem, searchMenuItem, MenuEntry10, toolsSeparator, toolsImportItem, toolsExportItem, SortToolStripMenuItem, toolsRefreshItem, toolsOptionsItem, MarkOptionsMenu, optionMenuItem, optionMenuItem2, optionMenuItem3, optionMenuItem4, detailMenuItem, toolMenuItem, detailMenuSeparator, RunExternalToolMenuItem, MenuEntry11, MenuEntry12, MenuEntry13, MenuEntry14, MenuEntry15, MenuEntry16, MenuEntry17, MenuEntry18, MenuEntry19, MenuEntry20})
         MarkOptionsMenu.DropDownItems.AddRange({MarkOptionsMenu.IncludeChildrenItem, MarkOptionsMenu.SkipExistingItem, MarkOptionsMenu.MarkSelectionItem})
         optionMenuItem4.DropDownItems.AddRange({optionMenuItem5, optionMenuItem6, optionMenuItem7})
         helpMenu2.DropDownItems.AddRange({menuItem1, menuItem2, menuItem3, menuItem4, secondMenuItem1, secondMenuItem2, secondMenuItem3, scanMenuItem, scanMenuItem2, _menuItem15, scanMenuSeparator, secondMenuSeparator, SortMenuItem11, SortMenuItem12, SupportMenuItem, SortMenuItem3, MenuEntry21, MenuEntry22, MenuEntry23, MenuEntry61, helpSeparator, helpAboutItem})
         mainToolStrip.Items.AddRange({toolStripLabel1, OpenToolButton, SaveToolButton, CopyToolButton, ExitToolButton, FirstToolSeparator, toolStripButton1, toolStripButton2, toolStripButton3, toolStripButton4, SecondToolSeparator, toolStripLabel2, toolStripButton5, toolStripButton6, ThirdToolSeparator, toolStripLabel3, toolStripButton7, toolStripButton8, FourthToolSeparator, ForwardButton, ToolSeparator, NewButton, DeleteButton, RefreshButton, FifthToolSeparator, ToolLabel, ToolHintLabel})
-        statusStrip.Items.AddRange({statusLabel, GetStatusLabelSlot1, statusInfoLabel, statusCountLabel, scanStatusStripLabel, ProgressBar})
+        statusStrip.Items.AddRange({statusLabel, ListCountStatusLabel, statusInfoLabel, statusCountLabel, scanStatusStripLabel, ProgressBar})
 
         ' Context menus: result list, scan locations, folder browser, hash-cache tree
-        listContextMenu.Items.AddRange({ViewFileMenuItem, MenuEntry29, MenuEntry54, RenameMenuItem, PrintMenuItem2, PreviewMenuItem, listMenuSeparator1, FolderMenuItem, OptionsMenuItem, MenuEntry30, OpenMenuItem, SaveMenuItem, MenuEntry33, MenuEntry34, MenuEntry41, listMenuSeparator2, GetMenuItemSlot3, GetMenuItemSlot4, GroupFilterMenuItem, GetEditMenu, GetHelpMenu, GetAboutMenu, objectMenuSeparator, CopyMenuItem, PasteMenuItem, UnmarkMenuItem, RedoMenuItem, EditMenuItem, FileMenuItem, menu_CopyNameToClipboard, menu_CopyTo, menu_MoveToSelect, ZoomOutMenuItem, DeleteHardlinksMenuItem, MoveHardlinksMenuItem, MoveResultMenuItem, CopyResultMenuItem, SaveModeMenuItem, objectMenuItem, listMenuOpenItem, listMenuCopyItem, listMenuDeleteItem})
+        listContextMenu.Items.AddRange({ViewFileMenuItem, MenuEntry29, MenuEntry54, RenameMenuItem, PrintMenuItem2, PreviewMenuItem, listMenuSeparator1, FolderMenuItem, OptionsMenuItem, MenuEntry30, OpenMenuItem, SaveMenuItem, MenuEntry33, MenuEntry34, MenuEntry41, listMenuSeparator2, ExtensionFilterMenuItem, FolderFilterMenuItem, GroupFilterMenuItem, GetEditMenu, GetHelpMenu, GetAboutMenu, objectMenuSeparator, CopyMenuItem, PasteMenuItem, UnmarkMenuItem, RedoMenuItem, EditMenuItem, FileMenuItem, menu_CopyNameToClipboard, menu_CopyTo, menu_MoveToSelect, ZoomOutMenuItem, DeleteHardlinksMenuItem, MoveHardlinksMenuItem, MoveResultMenuItem, CopyResultMenuItem, SaveModeMenuItem, objectMenuItem, listMenuOpenItem, listMenuCopyItem, listMenuDeleteItem})
         objectMenuItem.DropDownItems.AddRange({objectMenuItem1, objectMenuItem2, objectMenuItem3, objectMenuItem4, RecentMenuItem, PrintMenuItem, ToolsMenuItem, NewMenuItem, NewMenuItem2, ResetZoomMenuItem, ZoomMenuItem2, HelpTopicMenuItem, GetMenuItemSlot7, NoDuplicatesMenuItem, DuplicateDetailsMenuItem, EditEntryMenuItem, CompareMenuItem, MenuEntry31, MenuEntry32, MenuEntry35, MenuEntry36, MenuEntry37, MenuEntry38, MenuEntry39, MenuEntry40, MenuEntry42, MenuEntry43})
         listMenuOpenItem.DropDownItems.AddRange({listMenuItem1, listMenuItem2, listMenuItem3, listMenuItem4, listMenuItem5, listMenuItem6, listMenuItem7, listMenuItem8, listMenuItem9, listMenuItem10})
-        searchContextMenu.Items.AddRange({ToolStripMenuItem12, ToolStripMenuItem13, ReportMenuItem, ToolStripMenuItem19, GetToolStripMenuItem65, ToolStripMenuItem21, GetToolStripMenuItem64, ToolStripMenuItem23, ToolStripMenuItem34, ToolStripMenuItem35, OpenMenuItem2, SaveMenuItem2, searchMenuSeparator, ImportMenuItem, ExportPdfMenuItem, ToolStripMenuItem32, searchMenuSeparator2, ClearMenuItem, ReportMenuItem2, RebuildMenuItem, searchMenuSeparator3, searchMenuItem1, searchMenuItem2, searchMenuItem3, searchMenuItem4, searchMenuItem5})
+        searchContextMenu.Items.AddRange({ToolStripMenuItem12, ToolStripMenuItem13, ReportMenuItem, ToolStripMenuItem19, EnableProtectMenuItem, ToolStripMenuItem21, EnableSeedMenuItem, ToolStripMenuItem23, ToolStripMenuItem34, ToolStripMenuItem35, OpenMenuItem2, SaveMenuItem2, searchMenuSeparator, ImportMenuItem, ExportPdfMenuItem, ToolStripMenuItem32, searchMenuSeparator2, ClearMenuItem, ReportMenuItem2, RebuildMenuItem, searchMenuSeparator3, searchMenuItem1, searchMenuItem2, searchMenuItem3, searchMenuItem4, searchMenuItem5})
         treeContextMenu.Items.AddRange({MenuEntry56, MenuEntry57, treeMenuExpandItem, treeMenuCollapseItem, treeMenuSeparator1, mnuOpenFileScanner, treeMenuSelectItem, treeMenuSeparator2, mnuOpenFileLocation, treeMenuOpenItem, treeMenuPropertiesItem, treeMenuSeparator3, mnuIgnoreFile, mnuUnignoreFile, mnuIgnoreFolder, mnuUnignoreFolder, treeMenuSeparator4, mnuShowGroups, treeMenuPasteItem, treeMenuDeleteItem, treeMenuRenameItem, treeMenuSeparator5, treeMenuRefreshItem, treeMenuCopyItem, treeMenuSeparator6, MenuEntry58, MenuEntry59, MenuEntry60})
-        ContextMenu.Items.AddRange({ContextCopyMenuItem, ContextPasteMenuItem, objectMenuItem8, objectMenuItem9, ContextSeparator2, ContextRenameMenuItem, ContextClipboardMenuItem, MenuEntry55, GetMenuItemSlot14, ContextAddFolderMenuItem, ContextPreviewMenuItem, ContextRemoveMenuItem, ContextDeleteMenuItem, ContextCaptionItem, GridMenuItem6, GetMenuItemSlot16, objectMenuItem5, objectMenuItem6, objectMenuItem7, MenuEntry47, MenuEntry48, MenuEntry49, MenuEntry50, MenuEntry51, MenuEntry52, MenuEntry53})
+        ContextMenu.Items.AddRange({ContextCopyMenuItem, ContextPasteMenuItem, objectMenuItem8, objectMenuItem9, ContextSeparator2, ContextRenameMenuItem, ContextClipboardMenuItem, MenuEntry55, ContextGoToMatchMenuItem, ContextAddFolderMenuItem, ContextPreviewMenuItem, ContextRemoveMenuItem, ContextDeleteMenuItem, ContextCaptionItem, GridMenuItem6, ContextExportFolderListMenuItem, objectMenuItem5, objectMenuItem6, objectMenuItem7, MenuEntry47, MenuEntry48, MenuEntry49, MenuEntry50, MenuEntry51, MenuEntry52, MenuEntry53})
         objectListView.ContextMenuStrip = listContextMenu
         secondListView.ContextMenuStrip = searchContextMenu
         secondTreeView.ContextMenuStrip = treeContextMenu
@@ -282,14 +282,14 @@ Partial Class MainForm
         MainLayout.Controls.AddRange({FooterPicture, FooterLabel})
         GetToolbarLayout.Controls.AddRange({Button_ModeFilesearchCards, HintLabel2})
         PreviewLayout.Controls.AddRange({PreviewBox, PreviewLabel, SubtitleLabel})
-        FooterLayout.Controls.AddRange({GetPictureBoxSlot2, GetLabelSlot6, GetLabelSlot5})
+        FooterLayout.Controls.AddRange({Button_ModeMultiResults, MultiResultsCaptionLabel, MultiResultsCountLabel})
         GetThumbnailLayout.Controls.AddRange({Button_ModeMultiManage, HintLabel3, GetTitleLabel})
         For Each pane As TableLayoutPanel In {Panel_Mode, MainLayout, GetToolbarLayout, PreviewLayout, FooterLayout, GetThumbnailLayout}
             pane.Size = New Size(120, 108)
             pane.ColumnCount = 1
             pane.BorderStyle = BorderStyle.FixedSingle
         Next
-        For Each picture As PictureBox In {Button_ModeStart, FooterPicture, Button_ModeFilesearchCards, PreviewBox, GetPictureBoxSlot2, Button_ModeMultiManage}
+        For Each picture As PictureBox In {Button_ModeStart, FooterPicture, Button_ModeFilesearchCards, PreviewBox, Button_ModeMultiResults, Button_ModeMultiManage}
             picture.Size = New Size(48, 48)
             picture.SizeMode = PictureBoxSizeMode.Zoom
         Next
@@ -297,8 +297,8 @@ Partial Class MainForm
         _controlsPanel.AutoSize = True
 
         ' Start page
-        Panel_Menu_Finish.Controls.Add(GetFlowPanelSlot1)
-        GetFlowPanelSlot1.Controls.AddRange({WelcomePanel, NoticePanel, TipsPanel, detailPanel, ProductVersionLabel, TitleLabel3, LogoBox, AvatarBox, GetThumbPicture, RunButton, CancelButton2, optionCheck1, optionCheck2, optionCheck3, optionCheck4, optionCheck5, optionCheck6, optionCheck7, optionCheck8, optionCheck9, optionCheck10, ActionButton1, ActionButton2, ActionButton3, ActionButton4, ActionButton5, ActionButton6, ActionButton7, ActionButton8, panel1, panel2, label1, picture1, picture2, picture3, check1, check2, button5, button6, button7, button8, button9, button10, listTitleLabel, listInfoLabel, listLabel, listPicture, listCheck1, listCheck2, listCheck3})
+        Panel_Menu_Finish.Controls.Add(StartPageFlowPanel)
+        StartPageFlowPanel.Controls.AddRange({WelcomePanel, NoticePanel, TipsPanel, detailPanel, ProductVersionLabel, TitleLabel3, LogoBox, AvatarBox, GetThumbPicture, RunButton, CancelButton2, optionCheck1, optionCheck2, optionCheck3, optionCheck4, optionCheck5, optionCheck6, optionCheck7, optionCheck8, optionCheck9, optionCheck10, ActionButton1, ActionButton2, ActionButton3, ActionButton4, ActionButton5, ActionButton6, ActionButton7, ActionButton8, panel1, panel2, label1, picture1, picture2, picture3, check1, check2, button5, button6, button7, button8, button9, button10, listTitleLabel, listInfoLabel, listLabel, listPicture, listCheck1, listCheck2, listCheck3})
         WelcomePanel.Controls.Add(flowPanel10)
         flowPanel10.Controls.AddRange({TitleLabel, DetailLabel, TextLabel10, TextLabel1, TextLabel2, TextLabel3, TextLabel4, TitleLabel2})
         NoticePanel.Controls.Add(flowPanel11)
@@ -322,16 +322,16 @@ Partial Class MainForm
         OrderCombo = SortCombo3
         ReadOnlyCheckBox = ExitMenuItem
         MainPanel.Controls.AddRange({MainTabs, SizeLimitPanel, DateFilterPanel, flowPanel7, ButtonPanel})
-        SizeLimitPanel.Controls.AddRange({EnableCheckBox, TextLabel7, MinSizeUpDown, TextLabel8, GetNumericUpDown41, Minutes, ModeCombo, ModeLabel})
+        SizeLimitPanel.Controls.AddRange({EnableCheckBox, TextLabel7, MinSizeUpDown, TextLabel8, MaxSizeUpDown, Minutes, ModeCombo, ModeLabel})
         DateFilterPanel.Controls.AddRange({ModeRadioButton, RightRadioButton, LeftRadioButton, TextLabel14, startDatePicker, TextLabel15, endDatePicker})
         For Each group As FlowLayoutPanel In {SizeLimitPanel, DateFilterPanel}
             group.Dock = DockStyle.Bottom
             group.AutoSize = True
         Next
         MainTabs.TabPages.AddRange({FirstTab, SecondTab, ThirdTab, DeletedFilesPage})
-        MainTabs.ImageList = GetImageListSlot1
+        MainTabs.ImageList = TabImages
         FirstTab.Controls.Add(flowPanel1)
-        flowPanel1.Controls.AddRange({Include_Name_Detect, GetCheckBoxSlot6, SearchTitle, GetCheckBoxSlot4, GetCheckBox12, GetLabel6, GetNumericUpDown17, GetNumericUpDown18, GetNumericUpDown19, GetLabel15, GetLabel16, GetCheckBoxSlot2, GetCheckBox14, GetLabel13, GetNumericUpDown20, GetNumericUpDown22, GetNumericUpDown24, GetLabel21, GetLabel23, GetCheckBoxSlot5, GetCheckBox3, GetCheckBoxSlot7, GetSubOptionCheck, GetSubOptionControl, GetExclusiveOptionCheck, GetModeOptionCheck, GetLimitOptionCheck, GetNumericUpDown4, GetLabel5, GetDependentOptionCheck, GetDependentControl1, GetDependentControl2, GetCheckBox57, SortComboBox, FilterComboBox, TextLabel5, TextLabel6, TextLabel9, OptionCheck12, OptionCheck13, OptionCheck14, GetLabel27, GetLabel28, GetLabel36, GetLabel51, GetLabel60, GetLabel62, MatchPercentUpDown, ThresholdUpDown, ToleranceUpDown, ExtraCheck1, ExtraCheck2, ExtraCheck3, ExtraCheck4, ExtraCheck5, ExtraCheck6, ExtraCheck7, SortOrderCombo, filterLabel1, filterLabel2, filterCheck1, filterCheck2, filterCheck3, sizeUnitLabel, sizeComboBox, unitComboBox, startDateCheck, startDateLabel, endDateLabel, flowPanel13})
+        flowPanel1.Controls.AddRange({Include_Name_Detect, GetCheckBoxSlot6, SearchTitle, MatchFirstDateCheckBox, FirstDateOnlyCheckBox, FirstDateToleranceLabel, FirstDateHoursUpDown, FirstDateMinutesUpDown, FirstDateSecondsUpDown, GetLabel15, GetLabel16, MatchSecondDateCheckBox, SecondDateOnlyCheckBox, SecondDateToleranceLabel, SecondDateHoursUpDown, SecondDateMinutesUpDown, SecondDateSecondsUpDown, GetLabel21, GetLabel23, MatchExtensionCheckBox, MatchSizeCheckBox, PrefixLengthCheckBox, GetSubOptionCheck, GetSubOptionControl, GetExclusiveOptionCheck, GetModeOptionCheck, GetLimitOptionCheck, GetNumericUpDown4, GetLabel5, GetDependentOptionCheck, GetDependentControl1, GetDependentControl2, FreeSpaceCheckBox, SortComboBox, FilterComboBox, TextLabel5, TextLabel6, TextLabel9, OptionCheck12, OptionCheck13, OptionCheck14, GetLabel27, GetLabel28, GetLabel36, GetLabel51, GetLabel60, GetLabel62, MatchPercentUpDown, ThresholdUpDown, ToleranceUpDown, ExtraCheck1, ExtraCheck2, ExtraCheck3, ExtraCheck4, ExtraCheck5, ExtraCheck6, ExtraCheck7, SortOrderCombo, filterLabel1, filterLabel2, filterCheck1, filterCheck2, filterCheck3, sizeUnitLabel, sizeComboBox, unitComboBox, startDateCheck, startDateLabel, endDateLabel, flowPanel13})
         flowPanel13.Controls.AddRange({ViewControl1, ViewControl2, ViewControl3, ViewControl4, ViewControl5, ViewControl6, ViewControl7, ViewControl8, ViewControl9, ViewControl10, ViewControl11, ViewControl12, ViewControl13, ViewControl14, ViewControl15, ViewControl16, ViewControl17, ViewControl18, ViewControl19, ViewControl20})
         SecondTab.Controls.Add(flowPanel2)
         flowPanel2.Controls.AddRange({FilterCombo, ThemeCombo, ThemeCombo2, ShowHiddenCheck, PageSizeUpDown, audio_scan_match_label, GetIntervalInput, ToolsMenuItem2, ViewMenuItem, GetCheckBoxSlot1, ViewLabel, ViewCombo, ColumnCombo, fuzzy_end, TextLabel12, TextLabel13, OptionCheck15, OptionCheck16, OptionCheck17, OptionCheck18, OptionCheck19, OptionCheck20, OptionCheck21, OptionCheck22, OptionCheck23, OptionCheck24})
@@ -373,7 +373,7 @@ Partial Class MainForm
         secondToolStrip.Items.AddRange({secondToolLabel1, CommandMediatoolstripbutton, FolderMediatoolstripbutton, MarksSizeDateTakenToolStripButton, CustomMediatoolstripbutton, ToolItem1, ToolItem2, ToolItem3, ToolItem4, secondToolLabel2, GetPrintButton, GroupedViewButton, ToolSaveButton, secondToolButton1, secondToolButton2, GetOpenButton, GetSaveButton, _exitButton})
         SidePanel.Controls.Add(SideToolStrip)
         SideToolStrip.Items.AddRange({SideLabel, SideHintLabel, PrevButton, NextButton, NavSeparator, SearchButton})
-        flowPanel6.Controls.AddRange({GetLabelSlot2, GetButtonSlot5, GetComboBoxSlot1, GetButtonSlot6, Control_Multi_Source, CheckBox_ResultViews_MarkFiles, TimeLabel, ProgressLabel, Buttons_Results_DeleteSuccessB, Buttons_Results_DeleteSucessAX, Buttons_Results_DeleteSucessAY, Buttons_Results_DeletePercentOptionsX, Buttons_Results_DeletePercentOptionsY, btnStart})
+        flowPanel6.Controls.AddRange({ActiveFilterLabel, ClearFiltersButton, DateFilterCombo, ApplyDateFilterButton, Control_Multi_Source, CheckBox_ResultViews_MarkFiles, TimeLabel, ProgressLabel, Buttons_Results_DeleteSuccessB, Buttons_Results_DeleteSucessAX, Buttons_Results_DeleteSucessAY, Buttons_Results_DeletePercentOptionsX, Buttons_Results_DeletePercentOptionsY, btnStart})
         GetFlowLayoutPanel33.Controls.Add(GetPageLabel)
         GetFlowLayoutPanel33.Size = New Size(120, 26)
         Control_Multi_Source.Controls.Add(objectFlowPanel)
@@ -427,7 +427,7 @@ Partial Class MainForm
 
         ' Window
         Controls.AddRange({Panel_Menu_Finish, MainPanel, Panel_Menu_Filesearch, Panel_Menu_Results, SecondPanel, SideMenuPanel, _controlsPanel, mainToolStrip, mainMenu, statusStrip})
-        For Each panel As Control In {Panel_Menu_Finish, GetFlowPanelSlot1, MainPanel, MainTabs, Panel_Menu_Filesearch, secondSplitContainer, secondTreeView, secondListView, Panel_Menu_Results, SecondPanel, mainSplitContainer, treeView, GetFolderListView}
+        For Each panel As Control In {Panel_Menu_Finish, StartPageFlowPanel, MainPanel, MainTabs, Panel_Menu_Filesearch, secondSplitContainer, secondTreeView, secondListView, Panel_Menu_Results, SecondPanel, mainSplitContainer, treeView, GetFolderListView}
             panel.Dock = DockStyle.Fill
         Next
         For Each panel As Control In {MainPanel, Panel_Menu_Filesearch, Panel_Menu_Results, SecondPanel}

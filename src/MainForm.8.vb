@@ -18,11 +18,11 @@ Partial Public NotInheritable Class MainForm
     ''' </summary>
     Private Sub UpdateOptionVisibility(sender As Object, e As CancelEventArgs) Handles searchContextMenu.Opening
 
-        If GetObjectListView53().SelectedObjects.Count > 0 Then
+        If ScanListView().SelectedObjects.Count > 0 Then
 
-            If GetObjectListView53().SelectedObjects.Count = 1 Then
+            If ScanListView().SelectedObjects.Count = 1 Then
 
-                Dim info As ScanEntry = GetObjectListView53().SelectedObject
+                Dim info As ScanEntry = ScanListView().SelectedObject
 
                 ' An entry that is not included gets no flag items apart from ToolStripMenuItem12.
                 If info.included = False Then
@@ -31,9 +31,9 @@ Partial Public NotInheritable Class MainForm
                     ToolStripMenuItem13.Visible = False
                     ReportMenuItem().Visible = False
                     ToolStripMenuItem19.Visible = False
-                    GetToolStripMenuItem65().Visible = False
+                    EnableProtectMenuItem().Visible = False
                     ToolStripMenuItem21.Visible = False
-                    GetToolStripMenuItem64().Visible = False
+                    EnableSeedMenuItem().Visible = False
                     ToolStripMenuItem23.Visible = False
                     ToolStripMenuItem34.Visible = False
                     ToolStripMenuItem35.Visible = False
@@ -54,18 +54,18 @@ Partial Public NotInheritable Class MainForm
                     End If
 
                     If info.protect = False Then
-                        GetToolStripMenuItem65().Visible = True
+                        EnableProtectMenuItem().Visible = True
                         ToolStripMenuItem21.Visible = False
                     Else
-                        GetToolStripMenuItem65().Visible = False
+                        EnableProtectMenuItem().Visible = False
                         ToolStripMenuItem21.Visible = True
                     End If
 
                     If info.IsSeed = False Then
-                        GetToolStripMenuItem64().Visible = True
+                        EnableSeedMenuItem().Visible = True
                         ToolStripMenuItem23.Visible = False
                     Else
-                        GetToolStripMenuItem64().Visible = False
+                        EnableSeedMenuItem().Visible = False
                         ToolStripMenuItem23.Visible = True
                     End If
 
@@ -98,15 +98,15 @@ Partial Public NotInheritable Class MainForm
 
             ' With several entries selected, their flags may differ, so both the enable and the
             ' disable item of every pair are shown.
-            If GetObjectListView53().SelectedObjects.Count > 1 Then
+            If ScanListView().SelectedObjects.Count > 1 Then
 
                 ToolStripMenuItem12.Visible = True
                 ToolStripMenuItem13.Visible = True
                 ReportMenuItem().Visible = True
                 ToolStripMenuItem19.Visible = True
-                GetToolStripMenuItem65().Visible = True
+                EnableProtectMenuItem().Visible = True
                 ToolStripMenuItem21.Visible = True
-                GetToolStripMenuItem64().Visible = True
+                EnableSeedMenuItem().Visible = True
                 ToolStripMenuItem23.Visible = True
                 ToolStripMenuItem34.Visible = True
                 ToolStripMenuItem35.Visible = True
@@ -126,9 +126,9 @@ Partial Public NotInheritable Class MainForm
             ToolStripMenuItem13.Visible = False
             ReportMenuItem().Visible = False
             ToolStripMenuItem19.Visible = False
-            GetToolStripMenuItem65().Visible = False
+            EnableProtectMenuItem().Visible = False
             ToolStripMenuItem21.Visible = False
-            GetToolStripMenuItem64().Visible = False
+            EnableSeedMenuItem().Visible = False
             ToolStripMenuItem23.Visible = False
             ToolStripMenuItem34.Visible = False
             ToolStripMenuItem35.Visible = False
@@ -152,9 +152,9 @@ Partial Public NotInheritable Class MainForm
         Try
 
             If e.ColumnToSort.Index = 0 And GetLoopCheck().Checked = True Then
-                GetObjectListView53().ShowGroups = True
+                ScanListView().ShowGroups = True
             Else
-                GetObjectListView53().ShowGroups = False
+                ScanListView().ShowGroups = False
             End If
 
         Catch
@@ -198,7 +198,7 @@ Partial Public NotInheritable Class MainForm
 
             ' Redrawing the row reruns the cell and row formatting, so the bold fonts and colours
             ' follow the new flag value.
-            GetObjectListView53().RefreshObject(info)
+            ScanListView().RefreshObject(info)
             RecalculateIgnoredFolders()
 
         Catch ex As Exception
@@ -235,7 +235,7 @@ Partial Public NotInheritable Class MainForm
 
             If info.IsSeed = True And info.included = True And info.ignore = False Then
 
-                e.SubItem.Font = New Font(GetObjectListView53().Font, FontStyle.Bold)
+                e.SubItem.Font = New Font(ScanListView().Font, FontStyle.Bold)
 
             End If
 
@@ -247,7 +247,7 @@ Partial Public NotInheritable Class MainForm
 
             If info.scan_subs = True Then
 
-                e.SubItem.Font = New Font(GetObjectListView53().Font, FontStyle.Bold)
+                e.SubItem.Font = New Font(ScanListView().Font, FontStyle.Bold)
 
             End If
 
@@ -259,7 +259,7 @@ Partial Public NotInheritable Class MainForm
 
             If info.protect = True Then
 
-                e.SubItem.Font = New Font(GetObjectListView53().Font, FontStyle.Bold)
+                e.SubItem.Font = New Font(ScanListView().Font, FontStyle.Bold)
 
             End If
 
@@ -273,7 +273,7 @@ Partial Public NotInheritable Class MainForm
 
             If info.IsSeed = True Then
 
-                e.SubItem.Font = New Font(GetObjectListView53().Font, FontStyle.Bold)
+                e.SubItem.Font = New Font(ScanListView().Font, FontStyle.Bold)
 
             End If
 
@@ -285,7 +285,7 @@ Partial Public NotInheritable Class MainForm
 
             If info.scan_self = True Then
 
-                e.SubItem.Font = New Font(GetObjectListView53().Font, FontStyle.Bold)
+                e.SubItem.Font = New Font(ScanListView().Font, FontStyle.Bold)
 
             End If
 
@@ -297,7 +297,7 @@ Partial Public NotInheritable Class MainForm
 
             If info.find_uniques = True Then
 
-                e.SubItem.Font = New Font(GetObjectListView53().Font, FontStyle.Bold)
+                e.SubItem.Font = New Font(ScanListView().Font, FontStyle.Bold)
 
             End If
 
@@ -337,7 +337,7 @@ Partial Public NotInheritable Class MainForm
 
         Try
 
-            GetTreeListView52().Expand(GetTreeListView52().SelectedObject)
+            FolderBrowserTree().Expand(FolderBrowserTree().SelectedObject)
 
         Catch
         End Try
@@ -352,7 +352,7 @@ Partial Public NotInheritable Class MainForm
 
         e.Effect = DragDropEffects.None
 
-        If e.SourceListView Is GetObjectListView53() Then
+        If e.SourceListView Is ScanListView() Then
 
             e.Effect = DragDropEffects.Move
 
@@ -368,13 +368,13 @@ Partial Public NotInheritable Class MainForm
 
         Try
 
-            If e.SourceListView Is GetObjectListView53() Then
+            If e.SourceListView Is ScanListView() Then
 
                 Dim info As ScanEntry
 
                 For i = 0 To e.SourceModels.Count - 1
                     info = e.SourceModels(i)
-                    GetObjectListView53().RemoveObject(info)
+                    ScanListView().RemoveObject(info)
                 Next
 
                 RecalculateIgnoredFolders()
@@ -397,7 +397,7 @@ Partial Public NotInheritable Class MainForm
 
             e.Effect = DragDropEffects.None
 
-            If e.SourceListView Is GetTreeListView52() Then
+            If e.SourceListView Is FolderBrowserTree() Then
 
                 For i = 0 To e.SourceModels.Count - 1
 
@@ -429,11 +429,11 @@ Partial Public NotInheritable Class MainForm
 
         Try
 
-            If e.SourceListView Is GetTreeListView52() Then
+            If e.SourceListView Is FolderBrowserTree() Then
 
                 ' Layout is suspended while many entries may be added, and resumed once at the
                 ' end.
-                GetObjectListView53().SuspendLayout()
+                ScanListView().SuspendLayout()
 
                 FilesNotAdded = String.Empty
 
@@ -458,7 +458,7 @@ Partial Public NotInheritable Class MainForm
 
                 Next
 
-                GetObjectListView53().ResumeLayout()
+                ScanListView().ResumeLayout()
 
                 If FilesNotAdded <> String.Empty Then
                     MsgBox(FilesNotAdded, MsgBoxStyle.Information)
@@ -539,7 +539,7 @@ Partial Public NotInheritable Class MainForm
 
         Try
 
-            If GetObjectListView53().SelectedObjects.Count > 0 Then
+            If ScanListView().SelectedObjects.Count > 0 Then
                 OkButton().Enabled = True
             Else
                 OkButton().Enabled = False
@@ -568,15 +568,15 @@ Partial Public NotInheritable Class MainForm
     ''' </summary>
     Private Sub ReportSelectedPaths(recursive As Boolean)
 
-        If GetTreeListView52().SelectedObjects.Count > 0 Then
+        If FolderBrowserTree().SelectedObjects.Count > 0 Then
 
             Dim FilesNotAdded As String = String.Empty
             Dim ReasonFailed As String
             Dim info As FileEntry
 
-            For i = 0 To GetTreeListView52().SelectedObjects.Count - 1
+            For i = 0 To FolderBrowserTree().SelectedObjects.Count - 1
 
-                info = GetTreeListView52().SelectedObjects(i)
+                info = FolderBrowserTree().SelectedObjects(i)
                 ReasonFailed = AddStartFolder(info.FullName, Not recursive)
 
                 If ReasonFailed <> String.Empty Then
@@ -623,8 +623,8 @@ Partial Public NotInheritable Class MainForm
 
         Try
 
-            GetObjectListView53().ClearObjects()
-            GetObjectListView53().BuildList()
+            ScanListView().ClearObjects()
+            ScanListView().BuildList()
 
         Catch
         End Try
@@ -685,56 +685,56 @@ Partial Public NotInheritable Class MainForm
 
             ' This checks only that the list is not empty. If nothing is selected, the loop does
             ' nothing, but RecalculateIgnoredFolders still runs.
-            If GetObjectListView53().Items.Count > 0 Then
+            If ScanListView().Items.Count > 0 Then
 
-                For i = 0 To GetObjectListView53().SelectedObjects.Count - 1
+                For i = 0 To ScanListView().SelectedObjects.Count - 1
 
                     If ChangeIncluded = True Then
-                        CType(GetObjectListView53().SelectedObjects(i), ScanEntry).included = True
+                        CType(ScanListView().SelectedObjects(i), ScanEntry).included = True
                     End If
 
                     If AddToScan = True Then
-                        CType(GetObjectListView53().SelectedObjects(i), ScanEntry).included = False
+                        CType(ScanListView().SelectedObjects(i), ScanEntry).included = False
                     End If
 
                     If ChangeSelfScan = True Then
-                        CType(GetObjectListView53().SelectedObjects(i), ScanEntry).scan_self = True
+                        CType(ScanListView().SelectedObjects(i), ScanEntry).scan_self = True
                     End If
 
                     If RemoveFromScan = True Then
-                        CType(GetObjectListView53().SelectedObjects(i), ScanEntry).scan_self = False
+                        CType(ScanListView().SelectedObjects(i), ScanEntry).scan_self = False
                     End If
 
                     If ChangeProtect = True Then
-                        CType(GetObjectListView53().SelectedObjects(i), ScanEntry).protect = True
+                        CType(ScanListView().SelectedObjects(i), ScanEntry).protect = True
                     End If
 
                     If UnProtect = True Then
-                        CType(GetObjectListView53().SelectedObjects(i), ScanEntry).protect = False
+                        CType(ScanListView().SelectedObjects(i), ScanEntry).protect = False
                     End If
 
                     If ChangeSeed = True Then
-                        CType(GetObjectListView53().SelectedObjects(i), ScanEntry).IsSeed = True
+                        CType(ScanListView().SelectedObjects(i), ScanEntry).IsSeed = True
                     End If
 
                     If RemoveSeed = True Then
-                        CType(GetObjectListView53().SelectedObjects(i), ScanEntry).IsSeed = False
+                        CType(ScanListView().SelectedObjects(i), ScanEntry).IsSeed = False
                     End If
 
                     If ChangeUserScan = True Then
-                        CType(GetObjectListView53().SelectedObjects(i), ScanEntry).scan_subs = True
+                        CType(ScanListView().SelectedObjects(i), ScanEntry).scan_subs = True
                     End If
 
                     If RemoveUserScan = True Then
-                        CType(GetObjectListView53().SelectedObjects(i), ScanEntry).scan_subs = False
+                        CType(ScanListView().SelectedObjects(i), ScanEntry).scan_subs = False
                     End If
 
                     If ChangeSearchUniques = True Then
-                        CType(GetObjectListView53().SelectedObjects(i), ScanEntry).find_uniques = True
+                        CType(ScanListView().SelectedObjects(i), ScanEntry).find_uniques = True
                     End If
 
                     If RemoveSearchUniques = True Then
-                        CType(GetObjectListView53().SelectedObjects(i), ScanEntry).find_uniques = False
+                        CType(ScanListView().SelectedObjects(i), ScanEntry).find_uniques = False
                     End If
 
                 Next
@@ -777,14 +777,14 @@ Partial Public NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub EnableSeed(sender As Object, e As System.EventArgs) Handles GetToolStripMenuItem64.Click
+    Private Sub EnableSeed(sender As Object, e As System.EventArgs) Handles EnableSeedMenuItem.Click
 
         'Add to seed
         ApplyScanOptionsToSelected(False, False, False, False, False, False, True, False, False, False, False, False)
 
     End Sub
 
-    Private Sub EnableProtect(sender As Object, e As System.EventArgs) Handles GetToolStripMenuItem65.Click
+    Private Sub EnableProtect(sender As Object, e As System.EventArgs) Handles EnableProtectMenuItem.Click
 
         'add user protect
         ApplyScanOptionsToSelected(False, False, False, False, True, False, False, False, False, False, False, False)
@@ -840,9 +840,9 @@ Partial Public NotInheritable Class MainForm
 
         Try
 
-            If GetObjectListView53().SelectedObjects.Count = 1 Then
+            If ScanListView().SelectedObjects.Count = 1 Then
 
-                Dim info As ScanEntry = GetObjectListView53().SelectedObjects(0)
+                Dim info As ScanEntry = ScanListView().SelectedObjects(0)
 
                 AppUtils.StartProcess(info.pathname, False)
 
@@ -864,7 +864,7 @@ Partial Public NotInheritable Class MainForm
     ''' </summary>
     Private Sub RemoveSelectedObjects()
 
-        GetObjectListView53().RemoveObjects(GetObjectListView53().SelectedObjects)
+        ScanListView().RemoveObjects(ScanListView().SelectedObjects)
 
         RecalculateIgnoredFolders()
 

@@ -32,8 +32,8 @@ Partial Public NotInheritable Class MainForm
                     itemPath = itemPath & StringDecoder.Decode(-151148849)
                 End If
                 Dim blAdd As Boolean = True
-                If GetObjectListView53().Items.Count > 0 Then
-                    For Each t As ScanEntry In GetObjectListView53().Objects
+                If ScanListView().Items.Count > 0 Then
+                    For Each t As ScanEntry In ScanListView().Objects
                         ' The comparison ignores case, so the same folder typed in a different
                         ' case counts as the same entry.
                         If itemPath.ToUpper = t.pathname.ToUpper Then
@@ -51,7 +51,7 @@ Partial Public NotInheritable Class MainForm
                 End If
                 ' The cap applies only to paths not already listed, so toggling an existing entry
                 ' still works at 10000 entries.
-                If GetObjectListView53().Items.Count >= 10000 And Not blExists Then
+                If ScanListView().Items.Count >= 10000 And Not blExists Then
                     err_Out = AppSettings.Translate(71, String.Empty, String.Empty) & StringDecoder.Decode(-151148780) & AppSettings.Translate(485, String.Empty, String.Empty) & StringDecoder.Decode(-151150138)
                     blExists = True
                 End If
@@ -93,7 +93,7 @@ Partial Public NotInheritable Class MainForm
     Public Sub AddStartFolderEntry(path As String, add As Boolean, sub_scan As Boolean, is_file As Boolean, seed As Boolean, in_cloud As Boolean, include_also As Boolean, check_update As Boolean, url As Integer)
         ' The ScanEntry constructor receives Not sub_scan in its fourth position.
         Dim Entry As New ScanEntry(path, add, is_file, Not sub_scan, in_cloud, seed, include_also, check_update, url)
-        GetObjectListView53().AddObject(Entry)
+        ScanListView().AddObject(Entry)
     End Sub
 
     ''' <summary>
@@ -105,19 +105,19 @@ Partial Public NotInheritable Class MainForm
         Try
             ' With an empty list nothing below runs: HasSeedPaths keeps its previous value and the
             ' view is not rebuilt.
-            If GetObjectListView53().Items.Count > 0 Then
+            If ScanListView().Items.Count > 0 Then
                 ' All flags are cleared first because the pairwise rules below only set or clear
                 ' flags for covered paths. Stale flags from a removed or toggled parent would
                 ' otherwise remain.
-                For Each li As ScanEntry In GetObjectListView53().Objects
+                For Each li As ScanEntry In ScanListView().Objects
                     li.ignore = False
                 Next
 
                 ' Every entry that scans subfolders is compared with every other entry. At the
                 ' 10000 entry cap that is up to 10000 × 9999, about 100 million comparisons.
-                For Each li As ScanEntry In GetObjectListView53().Objects
+                For Each li As ScanEntry In ScanListView().Objects
                     If li.scan_subs Then
-                        For Each t As ScanEntry In GetObjectListView53().Objects
+                        For Each t As ScanEntry In ScanListView().Objects
                             If li IsNot t Then
                                 ' InStr finds the parent path anywhere inside the other path, not
                                 ' only at its start, and ignores case as the duplicate test in
@@ -163,7 +163,7 @@ Partial Public NotInheritable Class MainForm
                 HasSeedPaths = False
 
                 'Done calculating ignores - check for active seed folders
-                For Each tag As ScanEntry In GetObjectListView53().Objects
+                For Each tag As ScanEntry In ScanListView().Objects
                     ' A seed counts only if it is included and was not ignored by the pass above,
                     ' so this loop must run after the ignore flags are final.
                     If tag.ignore = False And tag.included = True And tag.IsSeed = True Then HasSeedPaths = True
@@ -171,7 +171,7 @@ Partial Public NotInheritable Class MainForm
 
                 ' BuildList(True) rebuilds the view while keeping its selection and scroll state,
                 ' so the new ignore flags show up.
-                GetObjectListView53().BuildList(True)
+                ScanListView().BuildList(True)
             End If
         Catch ex As Exception
             MsgBox(StringDecoder.Decode(-151135357) & ex.Message)
@@ -194,11 +194,11 @@ Partial Public NotInheritable Class MainForm
     ''' <remarks></remarks>
     Private Sub OpenSelectedFiles()
         'Get the file name
-        If GetVirtualListViewSlot1().SelectedObjects.Count > 0 Then
+        If ResultsListView().SelectedObjects.Count > 0 Then
             Dim Filename As String = String.Empty
 
             Try
-                For Each file_card As MediaEntry In GetVirtualListViewSlot1().SelectedObjects
+                For Each file_card As MediaEntry In ResultsListView().SelectedObjects
                     ' A ZipIndex of -1 or less means a plain file on disk. Otherwise the entry is
                     ' extracted from the archive first and the returned path is opened.
                     If file_card.ZipIndex > -1 Then
@@ -226,8 +226,8 @@ Partial Public NotInheritable Class MainForm
 
     Private Sub OnRunSelectedFile(sender As Object, e As System.EventArgs) Handles MenuEntry54.Click
         Try
-            If GetVirtualListViewSlot1().SelectedObjects.Count = 1 Then
-                Dim entry As MediaEntry = DirectCast(GetVirtualListViewSlot1().SelectedObject, MediaEntry)
+            If ResultsListView().SelectedObjects.Count = 1 Then
+                Dim entry As MediaEntry = DirectCast(ResultsListView().SelectedObject, MediaEntry)
 
                 AppUtils.StartProcess(entry.folder_name & entry.filename, True)
             End If
@@ -246,8 +246,8 @@ Partial Public NotInheritable Class MainForm
     ''' <remarks></remarks>
     Private Sub ShowSelectedFileProperties()
         Try
-            If GetVirtualListViewSlot1().SelectedObjects.Count = 1 Then
-                Dim entry As MediaEntry = DirectCast(GetVirtualListViewSlot1().SelectedObject, MediaEntry)
+            If ResultsListView().SelectedObjects.Count = 1 Then
+                Dim entry As MediaEntry = DirectCast(ResultsListView().SelectedObject, MediaEntry)
                 Dim path As [String] = entry.folder_name & entry.filename
 
                 If path <> String.Empty Then
@@ -286,8 +286,8 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     Private Sub OnRenameSelected(sender As Object, e As EventArgs) Handles RenameMenuItem.Click
-        If GetVirtualListViewSlot1().SelectedObjects.Count = 1 Then
-            GetVirtualListViewSlot1().StartCellEdit(GetVirtualListViewSlot1().FocusedItem, 0)
+        If ResultsListView().SelectedObjects.Count = 1 Then
+            ResultsListView().StartCellEdit(ResultsListView().FocusedItem, 0)
         End If
     End Sub
 
@@ -344,33 +344,33 @@ Partial Public NotInheritable Class MainForm
         CatalogCommands.ExportSelectedItem((1 = 0), ItemMarkingTasks.MarkScope.PT_EXCLUDE_FILES)
     End Sub
     Private Sub OnOpenFolderOption1(sender As Object, e As System.EventArgs) Handles OpenMenuItem.Click, OpenToolButton.Click
-        If GetVirtualListViewSlot1().SelectedObjects.Count > 0 Then
-            CatalogCommands.LaunchFile(DirectCast(GetVirtualListViewSlot1().SelectedObjects(0), MediaEntry).folder_name, False, True, False, False)
+        If ResultsListView().SelectedObjects.Count > 0 Then
+            CatalogCommands.LaunchFile(DirectCast(ResultsListView().SelectedObjects(0), MediaEntry).folder_name, False, True, False, False)
         End If
     End Sub
     Private Sub OnOpenFolderOption2(sender As Object, e As System.EventArgs) Handles SaveMenuItem.Click, SaveToolButton.Click
-        If GetVirtualListViewSlot1().SelectedObjects.Count > 0 Then
-            CatalogCommands.LaunchFile(DirectCast(GetVirtualListViewSlot1().SelectedObjects(0), MediaEntry).folder_name, True, True, False, False)
+        If ResultsListView().SelectedObjects.Count > 0 Then
+            CatalogCommands.LaunchFile(DirectCast(ResultsListView().SelectedObjects(0), MediaEntry).folder_name, True, True, False, False)
         End If
     End Sub
     Private Sub OnOpenFolderOption3(sender As Object, e As System.EventArgs) Handles MenuEntry33.Click
-        If GetVirtualListViewSlot1().SelectedObjects.Count > 0 Then
-            CatalogCommands.LaunchFile(DirectCast(GetVirtualListViewSlot1().SelectedObjects(0), MediaEntry).folder_name, False, True, False, True)
+        If ResultsListView().SelectedObjects.Count > 0 Then
+            CatalogCommands.LaunchFile(DirectCast(ResultsListView().SelectedObjects(0), MediaEntry).folder_name, False, True, False, True)
         End If
     End Sub
     Private Sub OnOpenFolderOption4(sender As Object, e As System.EventArgs) Handles MenuEntry34.Click
-        If GetVirtualListViewSlot1().SelectedObjects.Count > 0 Then
-            CatalogCommands.LaunchFile(DirectCast(GetVirtualListViewSlot1().SelectedObjects(0), MediaEntry).folder_name, True, True, False, True)
+        If ResultsListView().SelectedObjects.Count > 0 Then
+            CatalogCommands.LaunchFile(DirectCast(ResultsListView().SelectedObjects(0), MediaEntry).folder_name, True, True, False, True)
         End If
     End Sub
     Private Sub OnOpenFolderOption5(sender As Object, e As System.EventArgs) Handles OptionsMenuItem.Click
-        If GetVirtualListViewSlot1().SelectedObjects.Count > 0 Then
-            CatalogCommands.LaunchFile(DirectCast(GetVirtualListViewSlot1().SelectedObjects(0), MediaEntry).folder_name, False, False, False, False)
+        If ResultsListView().SelectedObjects.Count > 0 Then
+            CatalogCommands.LaunchFile(DirectCast(ResultsListView().SelectedObjects(0), MediaEntry).folder_name, False, False, False, False)
         End If
     End Sub
     Private Sub OnOpenFolderOption6(sender As Object, e As System.EventArgs) Handles MenuEntry30.Click
-        If GetVirtualListViewSlot1().SelectedObjects.Count > 0 Then
-            CatalogCommands.LaunchFile(DirectCast(GetVirtualListViewSlot1().SelectedObjects(0), MediaEntry).folder_name, True, False, False, False)
+        If ResultsListView().SelectedObjects.Count > 0 Then
+            CatalogCommands.LaunchFile(DirectCast(ResultsListView().SelectedObjects(0), MediaEntry).folder_name, True, False, False, False)
         End If
     End Sub
 
@@ -378,7 +378,7 @@ Partial Public NotInheritable Class MainForm
         Try
             ' ObjectListView's SelectedObject is Nothing unless exactly one row is selected, so
             ' the check below also covers multiple selection.
-            Dim file_card As MediaEntry = DirectCast(GetVirtualListViewSlot1().SelectedObject, MediaEntry)
+            Dim file_card As MediaEntry = DirectCast(ResultsListView().SelectedObject, MediaEntry)
 
             If file_card IsNot Nothing Then
                 Dim filename As String = file_card.folder_name & file_card.filename
@@ -387,7 +387,7 @@ Partial Public NotInheritable Class MainForm
                     If NativeFile.BreakHardLinks(filename) Then
                         ' After the links are broken, the item's rating in the data source is reset to
                         ' 0.
-                        DirectCast(GetVirtualListViewSlot1().VirtualListDataSource, FileListSource).SetRating(file_card.Id, 0)
+                        DirectCast(ResultsListView().VirtualListDataSource, FileListSource).SetRating(file_card.Id, 0)
                     End If
                 End If
             End If
@@ -405,17 +405,17 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     Private Sub SelectAdjacentCheckedItem(up As Boolean)
-        If GetVirtualListViewSlot1().Items.Count > 0 Then
+        If ResultsListView().Items.Count > 0 Then
             Dim count As Integer
             ' With no selection the search starts from index 0.
-            If GetVirtualListViewSlot1().SelectedIndices.Count = 0 Then
+            If ResultsListView().SelectedIndices.Count = 0 Then
                 count = 0
             Else
-                count = GetVirtualListViewSlot1().SelectedIndices(0)
+                count = ResultsListView().SelectedIndices(0)
             End If
 
             ' The selection is cleared first, so only the item found below ends up selected.
-            GetVirtualListViewSlot1().SelectedIndices.Clear()
+            ResultsListView().SelectedIndices.Clear()
             Dim first_value As Integer = count
             Do
                 If up Then
@@ -427,15 +427,15 @@ Partial Public NotInheritable Class MainForm
                 ' which ends the loop. For example, with 5 items, moving down from index 4 tries
                 ' 5, resets to 4 and stops.
                 If count = -1 Then count = first_value
-                If count = GetVirtualListViewSlot1().Items.Count Then count = first_value
-            Loop While GetVirtualListViewSlot1().Items(count).Checked = False AndAlso count <> first_value
+                If count = ResultsListView().Items.Count Then count = first_value
+            Loop While ResultsListView().Items(count).Checked = False AndAlso count <> first_value
 
             ' When no other checked item is found, the start item is reselected even if it is
             ' unchecked.
-            GetVirtualListViewSlot1().Items(count).Selected = True
+            ResultsListView().Items(count).Selected = True
 
-            GetVirtualListViewSlot1().FocusedItem = GetVirtualListViewSlot1().Items(count)
-            GetVirtualListViewSlot1().Items(count).EnsureVisible()
+            ResultsListView().FocusedItem = ResultsListView().Items(count)
+            ResultsListView().Items(count).EnsureVisible()
         End If
     End Sub
 
@@ -462,33 +462,33 @@ Partial Public NotInheritable Class MainForm
             ' The value fields are enabled only when the slot checkbox is checked and its paired
             ' checkbox is not. Disabling the paired checkbox keeps its Checked state, and that
             ' state takes effect again when the slot is rechecked.
-            GetCheckBox12().Enabled = GetCheckBoxSlot4().Checked
+            FirstDateOnlyCheckBox().Enabled = MatchFirstDateCheckBox().Checked
 
-            If GetCheckBox12().Checked Then
+            If FirstDateOnlyCheckBox().Checked Then
                 action = False
 
             End If
-            If Not GetCheckBoxSlot4().Checked Then
+            If Not MatchFirstDateCheckBox().Checked Then
                 action = False
             End If
 
-            GetLabel6().Enabled = action
-            GetNumericUpDown17().Enabled = action
-            GetNumericUpDown18().Enabled = action
-            GetNumericUpDown19().Enabled = action
+            FirstDateToleranceLabel().Enabled = action
+            FirstDateHoursUpDown().Enabled = action
+            FirstDateMinutesUpDown().Enabled = action
+            FirstDateSecondsUpDown().Enabled = action
             GetLabel16().Enabled = action
             GetLabel15().Enabled = action
 
             action = True
 
-            GetCheckBox14().Enabled = GetCheckBoxSlot2().Checked
-            If GetCheckBox14().Checked Then action = False
-            If Not GetCheckBoxSlot2().Checked Then action = False
+            SecondDateOnlyCheckBox().Enabled = MatchSecondDateCheckBox().Checked
+            If SecondDateOnlyCheckBox().Checked Then action = False
+            If Not MatchSecondDateCheckBox().Checked Then action = False
 
-            GetLabel13().Enabled = action
-            GetNumericUpDown20().Enabled = action
-            GetNumericUpDown22().Enabled = action
-            GetNumericUpDown24().Enabled = action
+            SecondDateToleranceLabel().Enabled = action
+            SecondDateHoursUpDown().Enabled = action
+            SecondDateMinutesUpDown().Enabled = action
+            SecondDateSecondsUpDown().Enabled = action
             GetLabel23().Enabled = action
             GetLabel21().Enabled = action
         Catch
@@ -496,7 +496,7 @@ Partial Public NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub OnRangeOptionChanged1(sender As Object, e As System.EventArgs) Handles GetCheckBoxSlot4.CheckedChanged, GetCheckBox12.CheckedChanged, GetCheckBoxSlot2.CheckedChanged, GetCheckBox14.CheckedChanged
+    Private Sub OnRangeOptionChanged1(sender As Object, e As System.EventArgs) Handles MatchFirstDateCheckBox.CheckedChanged, FirstDateOnlyCheckBox.CheckedChanged, MatchSecondDateCheckBox.CheckedChanged, SecondDateOnlyCheckBox.CheckedChanged
         UpdateRangeControls()
     End Sub
     Private Sub OnRangeOptionChanged2(sender As Object, e As System.EventArgs)
@@ -524,22 +524,22 @@ Partial Public NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub OnCheckSlot7Changed(sender As Object, e As System.EventArgs) Handles GetCheckBoxSlot7.CheckedChanged
+    Private Sub OnCheckSlot7Changed(sender As Object, e As System.EventArgs) Handles PrefixLengthCheckBox.CheckedChanged
         ' The sub option control needs slot 7 checked and the sub option unchecked.
         ' OnSubOptionChanged applies the same rule, so both must change together.
-        GetSubOptionControl().Enabled = GetCheckBoxSlot7().Checked And Not GetSubOptionCheck().Checked
-        GetSubOptionCheck().Enabled = GetCheckBoxSlot7().Checked
+        GetSubOptionControl().Enabled = PrefixLengthCheckBox().Checked And Not GetSubOptionCheck().Checked
+        GetSubOptionCheck().Enabled = PrefixLengthCheckBox().Checked
         ' Slot 7 and the exclusive option lock each other: checking either one disables the other,
         ' as OnExclusiveOptionChanged does in reverse.
-        GetExclusiveOptionCheck().Enabled = Not GetCheckBoxSlot7().Checked
+        GetExclusiveOptionCheck().Enabled = Not PrefixLengthCheckBox().Checked
     End Sub
 
     Private Sub OnSubOptionChanged(sender As Object, e As System.EventArgs) Handles GetSubOptionCheck.CheckedChanged
-        GetSubOptionControl().Enabled = GetCheckBoxSlot7().Checked And Not GetSubOptionCheck().Checked
+        GetSubOptionControl().Enabled = PrefixLengthCheckBox().Checked And Not GetSubOptionCheck().Checked
     End Sub
 
     Private Sub OnExclusiveOptionChanged(sender As Object, e As System.EventArgs) Handles GetExclusiveOptionCheck.CheckedChanged
-        GetCheckBoxSlot7().Enabled = Not GetExclusiveOptionCheck().Checked
+        PrefixLengthCheckBox().Enabled = Not GetExclusiveOptionCheck().Checked
     End Sub
 
     Private Sub OnLimitOptionChanged(sender As Object, e As System.EventArgs) Handles GetLimitOptionCheck.CheckedChanged
@@ -549,8 +549,8 @@ Partial Public NotInheritable Class MainForm
     Private Sub ExpandRecursive(data As FileTreeHelper.FileNode)
         ' Recursion depth equals the depth of the tree below the node.
         If data.HasChildren = True Then
-            GetTreeListViewSlot1().Expand(data)
-            For Each newdata As FileTreeHelper.FileNode In GetTreeListViewSlot1().GetChildren(data)
+            DuplicateFolderTree().Expand(data)
+            For Each newdata As FileTreeHelper.FileNode In DuplicateFolderTree().GetChildren(data)
                 ExpandRecursive(newdata)
             Next
         End If
@@ -560,12 +560,12 @@ Partial Public NotInheritable Class MainForm
 
         Try
             ' BeginUpdate and EndUpdate batch the redraw over all the expansions.
-            GetTreeListViewSlot1().BeginUpdate()
+            DuplicateFolderTree().BeginUpdate()
 
-            For Each t As FileTreeHelper.FileNode In GetTreeListViewSlot1().SelectedObjects
+            For Each t As FileTreeHelper.FileNode In DuplicateFolderTree().SelectedObjects
                 ExpandRecursive(t)
             Next
-            GetTreeListViewSlot1().EndUpdate()
+            DuplicateFolderTree().EndUpdate()
         Catch
             MsgBox(StringDecoder.Decode(-151135730))
         End Try
@@ -573,9 +573,9 @@ Partial Public NotInheritable Class MainForm
 
     Private Sub OnCollapseSelected(sender As Object, e As System.EventArgs) Handles ContextPasteMenuItem.Click
         Try
-            For Each t As FileTreeHelper.FileNode In GetTreeListViewSlot1().SelectedObjects
+            For Each t As FileTreeHelper.FileNode In DuplicateFolderTree().SelectedObjects
                 If t IsNot Nothing Then
-                    GetTreeListViewSlot1().Collapse(t)
+                    DuplicateFolderTree().Collapse(t)
                 End If
             Next
         Catch
@@ -584,11 +584,11 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     Private Sub OnExpandAll(sender As Object, e As System.EventArgs) Handles objectMenuItem8.Click
-        GetTreeListViewSlot1().ExpandAll()
+        DuplicateFolderTree().ExpandAll()
     End Sub
 
     Private Sub OnCollapseAll(sender As Object, e As System.EventArgs) Handles objectMenuItem9.Click
-        GetTreeListViewSlot1().CollapseAll()
+        DuplicateFolderTree().CollapseAll()
     End Sub
 
     Private Sub OnLockAndScan(sender As Object, e As System.EventArgs) Handles objectMenuItem5.Click
@@ -611,23 +611,23 @@ Partial Public NotInheritable Class MainForm
             ' With nothing selected, SelectedItems(0) throws and the Catch shows the message.
             Dim s As String = GetBrowseListView().SelectedItems(0).Name
             If s <> String.Empty Then
-                Dim select_item As FileTreeHelper.FileNode = DirectCast(GetTreeListViewSlot1().SelectedObject, FileTreeHelper.FileNode)
+                Dim select_item As FileTreeHelper.FileNode = DirectCast(DuplicateFolderTree().SelectedObject, FileTreeHelper.FileNode)
 
                 ' Up button has been selected
                 If s = StringDecoder.Decode(-151144330) Then
-                    Dim go_up As FileTreeHelper.FileNode = DirectCast(GetTreeListViewSlot1().GetParent(select_item), FileTreeHelper.FileNode)
+                    Dim go_up As FileTreeHelper.FileNode = DirectCast(DuplicateFolderTree().GetParent(select_item), FileTreeHelper.FileNode)
 
-                    Me.GetTreeListViewSlot1().SelectObject(go_up, True)
+                    Me.DuplicateFolderTree().SelectObject(go_up, True)
                 Else
                     ' Expand/Contract drive subdirectory was selected
-                    GetTreeListViewSlot1().Expand(select_item)
-                    For Each branch As FileTreeHelper.FileNode In GetTreeListViewSlot1().GetChildren(select_item)
+                    DuplicateFolderTree().Expand(select_item)
+                    For Each branch As FileTreeHelper.FileNode In DuplicateFolderTree().GetChildren(select_item)
                         ' Each browse item's Name holds the child node's Id as text. Val reads the
                         ' leading number, so "12" gives 12 and non-numeric text gives 0. Only the
                         ' first matching child is selected.
                         If branch.Id = Val(s) Then
-                            Me.GetTreeListViewSlot1().SelectObject(branch, True)
-                            GetTreeListViewSlot1().Expand(branch)
+                            Me.DuplicateFolderTree().SelectObject(branch, True)
+                            DuplicateFolderTree().Expand(branch)
                             Exit For
                         End If
                     Next
@@ -641,7 +641,7 @@ Partial Public NotInheritable Class MainForm
     Private Sub ExpandSelectedTreeNode(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles treeView.MouseDoubleClick
         Try
             ' Any exception here, such as one raised with nothing selected, is ignored silently.
-            GetTreeListViewSlot1().Expand(GetTreeListViewSlot1().SelectedObject)
+            DuplicateFolderTree().Expand(DuplicateFolderTree().SelectedObject)
         Catch
 
         End Try
@@ -655,7 +655,7 @@ Partial Public NotInheritable Class MainForm
             ' The list is cleared first, so it stays empty if loading fails.
             GetBrowseListView().Items.Clear()
 
-            Dim selectedItem As FileTreeHelper.FileNode = DirectCast(GetTreeListViewSlot1().SelectedObject, FileTreeHelper.FileNode)
+            Dim selectedItem As FileTreeHelper.FileNode = DirectCast(DuplicateFolderTree().SelectedObject, FileTreeHelper.FileNode)
             If selectedItem IsNot Nothing Then
                 ' A negative Id is treated like no selection, and the top level is loaded instead.
                 If selectedItem.Id >= 0 Then

@@ -7,19 +7,19 @@ Partial Public NotInheritable Class MainForm
     ''' The four list views ConfigureFileList picks from ListViewMode 0 to 3.
     ''' </summary>
     Public Sub ShowDetailsView()
-        GetVirtualListViewSlot1.View = View.Details
+        ResultsListView.View = View.Details
     End Sub
 
     Public Sub ShowSmallIconsView()
-        GetVirtualListViewSlot1.View = View.SmallIcon
+        ResultsListView.View = View.SmallIcon
     End Sub
 
     Public Sub ShowLargeIconsView()
-        GetVirtualListViewSlot1.View = View.LargeIcon
+        ResultsListView.View = View.LargeIcon
     End Sub
 
     Public Sub ShowTileView()
-        GetVirtualListViewSlot1.View = View.Tile
+        ResultsListView.View = View.Tile
     End Sub
 
     ''' <summary>
@@ -27,11 +27,11 @@ Partial Public NotInheritable Class MainForm
     ''' first. A list without that column is left as it is.
     ''' </summary>
     Private Sub SortByName()
-        GetVirtualListViewSlot1.Sort(GetVirtualListViewSlot1.AllColumns.FirstOrDefault(Function(c) CInt(c.Tag) = AppSettings.ColumnKey.File), SortOrder.Ascending)
+        ResultsListView.Sort(ResultsListView.AllColumns.FirstOrDefault(Function(c) CInt(c.Tag) = AppSettings.ColumnKey.File), SortOrder.Ascending)
     End Sub
 
     Private Sub SortBySize()
-        GetVirtualListViewSlot1.Sort(GetVirtualListViewSlot1.AllColumns.FirstOrDefault(Function(c) CInt(c.Tag) = AppSettings.ColumnKey.Size), SortOrder.Descending)
+        ResultsListView.Sort(ResultsListView.AllColumns.FirstOrDefault(Function(c) CInt(c.Tag) = AppSettings.ColumnKey.Size), SortOrder.Descending)
     End Sub
 
     ''' <summary>

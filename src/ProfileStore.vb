@@ -73,7 +73,7 @@ Module ProfileStore
             AppSettings.PlaySounds = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151165664)))
             AppSettings.SkipArchives = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151165689)))
 
-            AppContext.Forms.MainForm.GetCheckBox57.Checked = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151165590)))
+            AppContext.Forms.MainForm.FreeSpaceCheckBox.Checked = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151165590)))
             If configA.ContainsKey(StringDecoder.Decode(-151165617)) Then
                 AppContext.Forms.MainForm.GetAutoPlayCheck.Checked = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151165617)))
             End If
@@ -184,7 +184,7 @@ Module ProfileStore
             ' NumericUpDown.Value throws when the stored value is outside the control's
             ' Minimum–Maximum, and that aborts the whole load.
             AppContext.Forms.MainForm.MinSizeUpDown.Value = configA(StringDecoder.Decode(-151164220))
-            AppContext.Forms.MainForm.GetNumericUpDown41.Value = configA(StringDecoder.Decode(-151164202))
+            AppContext.Forms.MainForm.MaxSizeUpDown.Value = configA(StringDecoder.Decode(-151164202))
 
             AppContext.Forms.MainForm.ModeCombo.SelectedIndex = System.Convert.ToInt32(configA(StringDecoder.Decode(-151164232)))
 
@@ -202,13 +202,13 @@ Module ProfileStore
             AppContext.Forms.MainForm.StartDatePicker.Value = AppUtils.FromUnixTime(configA(StringDecoder.Decode(-151164261)))
             AppContext.Forms.MainForm.EndDatePicker.Value = AppUtils.FromUnixTime(configA(StringDecoder.Decode(-151164567)))
 
-            AppContext.Forms.MainForm.GetCheckBoxSlot2.Checked = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151164664)))
-            AppContext.Forms.MainForm.GetCheckBoxSlot4.Checked = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151164641)))
+            AppContext.Forms.MainForm.MatchSecondDateCheckBox.Checked = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151164664)))
+            AppContext.Forms.MainForm.MatchFirstDateCheckBox.Checked = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151164641)))
             AppContext.Forms.MainForm.ExtraCheck1.Checked = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151164853)))
             AppContext.Forms.MainForm.GetCheckBoxSlot6.Checked = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151164838)))
-            AppContext.Forms.MainForm.GetCheckBoxSlot5.Checked = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151164883)))
-            AppContext.Forms.MainForm.GetCheckBox3.Checked = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151164917)))
-            AppContext.Forms.MainForm.GetCheckBoxSlot7.Checked = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151164898)))
+            AppContext.Forms.MainForm.MatchExtensionCheckBox.Checked = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151164883)))
+            AppContext.Forms.MainForm.MatchSizeCheckBox.Checked = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151164917)))
+            AppContext.Forms.MainForm.PrefixLengthCheckBox.Checked = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151164898)))
             AppContext.Forms.MainForm.ThresholdUpDown.Value = configA(StringDecoder.Decode(-151164701))
             AppContext.Forms.MainForm.ExtraCheck2.Checked = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151164726)))
 
@@ -222,15 +222,15 @@ Module ProfileStore
             AppContext.Forms.MainForm.GetNumericUpDown4.Value = configA(StringDecoder.Decode(-151164787))
             AppContext.Forms.MainForm.ExtraCheck5.Checked = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151164569)))
 
-            AppContext.Forms.MainForm.GetCheckBox14.Checked = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151164441)))
-            AppContext.Forms.MainForm.GetCheckBox12.Checked = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151164477)))
-            AppContext.Forms.MainForm.GetNumericUpDown17.Value = configA(StringDecoder.Decode(-151164500))
+            AppContext.Forms.MainForm.SecondDateOnlyCheckBox.Checked = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151164441)))
+            AppContext.Forms.MainForm.FirstDateOnlyCheckBox.Checked = System.Convert.ToBoolean(configA(StringDecoder.Decode(-151164477)))
+            AppContext.Forms.MainForm.FirstDateHoursUpDown.Value = configA(StringDecoder.Decode(-151164500))
             AppContext.Forms.MainForm.ToleranceUpDown.Value = configA(StringDecoder.Decode(-151164483))
-            AppContext.Forms.MainForm.GetNumericUpDown19.Value = configA(StringDecoder.Decode(-151164534))
-            AppContext.Forms.MainForm.GetNumericUpDown20.Value = configA(StringDecoder.Decode(-151164517))
+            AppContext.Forms.MainForm.FirstDateSecondsUpDown.Value = configA(StringDecoder.Decode(-151164534))
+            AppContext.Forms.MainForm.SecondDateHoursUpDown.Value = configA(StringDecoder.Decode(-151164517))
 
-            AppContext.Forms.MainForm.GetNumericUpDown22.Value = configA(StringDecoder.Decode(-151164821))
-            AppContext.Forms.MainForm.GetNumericUpDown24.Value = configA(StringDecoder.Decode(-151164805))
+            AppContext.Forms.MainForm.SecondDateMinutesUpDown.Value = configA(StringDecoder.Decode(-151164821))
+            AppContext.Forms.MainForm.SecondDateSecondsUpDown.Value = configA(StringDecoder.Decode(-151164805))
 
             ' Stored values above 99 are capped, so 100 is restored as 99.
             If configA(StringDecoder.Decode(-151164605)) > 99 Then 'Bugfix
@@ -545,7 +545,7 @@ Module ProfileStore
             SaveValue(StringDecoder.Decode(-151165283), 0, AppSettings.StoredPath)
 
             SaveValue(StringDecoder.Decode(-151211642), AppContext.Forms.MainForm.CurrentMode, Nothing)
-            SaveValue(StringDecoder.Decode(-151165590), CInt(AppContext.Forms.MainForm.GetCheckBox57.Checked), Nothing)
+            SaveValue(StringDecoder.Decode(-151165590), CInt(AppContext.Forms.MainForm.FreeSpaceCheckBox.Checked), Nothing)
 
             SaveValue(StringDecoder.Decode(-151165572), CInt(AppSettings.ConfirmDelete), Nothing)
             SaveValue(StringDecoder.Decode(-151165617), CInt(AppContext.Forms.MainForm.GetAutoPlayCheck.Checked), Nothing)
@@ -620,11 +620,11 @@ Module ProfileStore
 
             '--- Remember last position
             If AppContext.Forms.MainForm.CurrentMode = MainForm.ViewMode.scan_self Then
-                AppSettings.SelfTopIndex = AppContext.Forms.MainForm.GetVirtualListViewSlot1.TopItemIndex
+                AppSettings.SelfTopIndex = AppContext.Forms.MainForm.ResultsListView.TopItemIndex
             End If
 
             If AppContext.Forms.MainForm.CurrentMode = MainForm.ViewMode.scan_dupes Then
-                AppSettings.DupesTopIndex = AppContext.Forms.MainForm.GetVirtualListViewSlot1.TopItemIndex
+                AppSettings.DupesTopIndex = AppContext.Forms.MainForm.ResultsListView.TopItemIndex
             End If
 
             SaveValue(StringDecoder.Decode(-151163921), AppSettings.SelfTopIndex, Nothing)
@@ -645,7 +645,7 @@ Module ProfileStore
 
             SaveValue(StringDecoder.Decode(-151164174), CInt(AppContext.Forms.MainForm.EnableCheckBox.Checked), Nothing)
             SaveValue(StringDecoder.Decode(-151164220), System.Convert.ToInt32(AppContext.Forms.MainForm.MinSizeUpDown.Value), Nothing)
-            SaveValue(StringDecoder.Decode(-151164202), System.Convert.ToInt32(AppContext.Forms.MainForm.GetNumericUpDown41.Value), Nothing)
+            SaveValue(StringDecoder.Decode(-151164202), System.Convert.ToInt32(AppContext.Forms.MainForm.MaxSizeUpDown.Value), Nothing)
             SaveValue(StringDecoder.Decode(-151164232), AppContext.Forms.MainForm.ModeCombo.SelectedIndex, Nothing)
 
 
@@ -656,21 +656,21 @@ Module ProfileStore
             SaveValue(StringDecoder.Decode(-151164261), AppUtils.ToUnixTime(AppContext.Forms.MainForm.StartDatePicker.Value), AppContext.Forms.MainForm.StartDatePicker.Value.ToString)
             SaveValue(StringDecoder.Decode(-151164567), AppUtils.ToUnixTime(AppContext.Forms.MainForm.EndDatePicker.Value), AppContext.Forms.MainForm.EndDatePicker.Value.ToString)
 
-            SaveValue(StringDecoder.Decode(-151164664), CInt(AppContext.Forms.MainForm.GetCheckBoxSlot2.Checked), Nothing)
-            SaveValue(StringDecoder.Decode(-151164641), CInt(AppContext.Forms.MainForm.GetCheckBoxSlot4.Checked), Nothing)
-            SaveValue(StringDecoder.Decode(-151164441), CInt(AppContext.Forms.MainForm.GetCheckBox14.Checked), Nothing)
-            SaveValue(StringDecoder.Decode(-151164477), CInt(AppContext.Forms.MainForm.GetCheckBox12.Checked), Nothing)
-            SaveValue(StringDecoder.Decode(-151164500), System.Convert.ToInt32(AppContext.Forms.MainForm.GetNumericUpDown17.Value), Nothing)
+            SaveValue(StringDecoder.Decode(-151164664), CInt(AppContext.Forms.MainForm.MatchSecondDateCheckBox.Checked), Nothing)
+            SaveValue(StringDecoder.Decode(-151164641), CInt(AppContext.Forms.MainForm.MatchFirstDateCheckBox.Checked), Nothing)
+            SaveValue(StringDecoder.Decode(-151164441), CInt(AppContext.Forms.MainForm.SecondDateOnlyCheckBox.Checked), Nothing)
+            SaveValue(StringDecoder.Decode(-151164477), CInt(AppContext.Forms.MainForm.FirstDateOnlyCheckBox.Checked), Nothing)
+            SaveValue(StringDecoder.Decode(-151164500), System.Convert.ToInt32(AppContext.Forms.MainForm.FirstDateHoursUpDown.Value), Nothing)
             SaveValue(StringDecoder.Decode(-151164483), System.Convert.ToInt32(AppContext.Forms.MainForm.ToleranceUpDown.Value), Nothing)
-            SaveValue(StringDecoder.Decode(-151164534), System.Convert.ToInt32(AppContext.Forms.MainForm.GetNumericUpDown19.Value), Nothing)
-            SaveValue(StringDecoder.Decode(-151164517), System.Convert.ToInt32(AppContext.Forms.MainForm.GetNumericUpDown20.Value), Nothing)
-            SaveValue(StringDecoder.Decode(-151164821), System.Convert.ToInt32(AppContext.Forms.MainForm.GetNumericUpDown22.Value), Nothing)
-            SaveValue(StringDecoder.Decode(-151164805), System.Convert.ToInt32(AppContext.Forms.MainForm.GetNumericUpDown24.Value), Nothing)
+            SaveValue(StringDecoder.Decode(-151164534), System.Convert.ToInt32(AppContext.Forms.MainForm.FirstDateSecondsUpDown.Value), Nothing)
+            SaveValue(StringDecoder.Decode(-151164517), System.Convert.ToInt32(AppContext.Forms.MainForm.SecondDateHoursUpDown.Value), Nothing)
+            SaveValue(StringDecoder.Decode(-151164821), System.Convert.ToInt32(AppContext.Forms.MainForm.SecondDateMinutesUpDown.Value), Nothing)
+            SaveValue(StringDecoder.Decode(-151164805), System.Convert.ToInt32(AppContext.Forms.MainForm.SecondDateSecondsUpDown.Value), Nothing)
             SaveValue(StringDecoder.Decode(-151164853), CInt(AppContext.Forms.MainForm.ExtraCheck1.Checked), Nothing)
             SaveValue(StringDecoder.Decode(-151164838), CInt(AppContext.Forms.MainForm.GetCheckBoxSlot6.Checked), Nothing)
-            SaveValue(StringDecoder.Decode(-151164883), CInt(AppContext.Forms.MainForm.GetCheckBoxSlot5.Checked), Nothing)
-            SaveValue(StringDecoder.Decode(-151164917), CInt(AppContext.Forms.MainForm.GetCheckBox3.Checked), Nothing)
-            SaveValue(StringDecoder.Decode(-151164898), CInt(AppContext.Forms.MainForm.GetCheckBoxSlot7.Checked), Nothing)
+            SaveValue(StringDecoder.Decode(-151164883), CInt(AppContext.Forms.MainForm.MatchExtensionCheckBox.Checked), Nothing)
+            SaveValue(StringDecoder.Decode(-151164917), CInt(AppContext.Forms.MainForm.MatchSizeCheckBox.Checked), Nothing)
+            SaveValue(StringDecoder.Decode(-151164898), CInt(AppContext.Forms.MainForm.PrefixLengthCheckBox.Checked), Nothing)
             SaveValue(StringDecoder.Decode(-151164701), System.Convert.ToInt32(AppContext.Forms.MainForm.ThresholdUpDown.Value), Nothing)
             SaveValue(StringDecoder.Decode(-151164726), CInt(AppContext.Forms.MainForm.ExtraCheck2.Checked), Nothing)
 
@@ -771,27 +771,27 @@ Module ProfileStore
             SaveValue(StringDecoder.Decode(-151164348), AppSettings.SplitterPosition, Nothing)
             '-----------------------------------------------------------
 
-            For Each itmp As BrightIdeasSoftware.OLVColumn In AppContext.Forms.MainForm.GetVirtualListViewSlot1.AllColumns
+            For Each itmp As BrightIdeasSoftware.OLVColumn In AppContext.Forms.MainForm.ResultsListView.AllColumns
                 ' Zero-width columns are not written. CStr of a Nothing Tag gives an empty suffix,
                 ' which no load index matches.
                 If itmp.Width > 0 Then SaveValue(StringDecoder.Decode(-151210158) & CStr(itmp.Tag), itmp.Width, Nothing)
             Next
 
-            For Each itmp As ColumnHeader In AppContext.Forms.MainForm.GetObjectListView53.Columns
+            For Each itmp As ColumnHeader In AppContext.Forms.MainForm.ScanListView.Columns
                 SaveValue(StringDecoder.Decode(-151210179) & itmp.Index, itmp.Width, Nothing)
             Next
 
-            For Each itmp As BrightIdeasSoftware.OLVColumn In AppContext.Forms.MainForm.GetTreeListViewSlot1.AllColumns
+            For Each itmp As BrightIdeasSoftware.OLVColumn In AppContext.Forms.MainForm.DuplicateFolderTree.AllColumns
                 If itmp.Width > 0 Then SaveValue(StringDecoder.Decode(-151210236) & itmp.Index, itmp.Width, Nothing)
             Next
 
             '----------------------------------------- SAVE TARGETS
 
-            If AppContext.Forms.MainForm.GetObjectListView53.Items.Count > 0 Then
+            If AppContext.Forms.MainForm.ScanListView.Items.Count > 0 Then
                 Dim counter As Integer = 0
                 ' The objects must all be ScanEntry, and the flag order here must match the split
                 ' indexes in LoadProfile.
-                For Each bkm As ScanEntry In AppContext.Forms.MainForm.GetObjectListView53.Objects
+                For Each bkm As ScanEntry In AppContext.Forms.MainForm.ScanListView.Objects
                     SaveValue(StringDecoder.Decode(-151211861) & counter, 0, bkm.pathname)
                     SaveValue(StringDecoder.Decode(-151211811) & counter, 0, CInt(bkm.included) & StringDecoder.Decode(-151187792) & CInt(bkm.IsZipped) & StringDecoder.Decode(-151187792) & CInt(bkm.scan_self) & StringDecoder.Decode(-151187792) & CInt(bkm.IsSeed) & StringDecoder.Decode(-151187792) & CInt(bkm.protect) & StringDecoder.Decode(-151187792) & CInt(bkm.scan_subs) & StringDecoder.Decode(-151187792) & CInt(bkm.find_uniques) & StringDecoder.Decode(-151187792) & bkm.testpath)
                     counter += 1
@@ -926,7 +926,7 @@ Module ProfileStore
 
             ' Hashtable values are strings converted implicitly in the current culture. A missing
             ' key gives Nothing, which converts to False or 0.
-            AppContext.Forms.MainForm.GetCheckBox57.Checked = buggy(StringDecoder.Decode(-151210933))
+            AppContext.Forms.MainForm.FreeSpaceCheckBox.Checked = buggy(StringDecoder.Decode(-151210933))
             AppContext.Forms.MainForm.GetAutoPlayCheck.Checked = buggy(StringDecoder.Decode(-151165617))
             AppContext.Forms.MainForm.AboutMenuItem.Checked = buggy(StringDecoder.Decode(-151165572))
             AppSettings.KeepLog = buggy(StringDecoder.Decode(-151165645))
@@ -946,7 +946,7 @@ Module ProfileStore
 
             AppContext.Forms.MainForm.EnableCheckBox.Checked = buggy(StringDecoder.Decode(-151164174))
             AppContext.Forms.MainForm.MinSizeUpDown.Value = buggy(StringDecoder.Decode(-151164220))
-            AppContext.Forms.MainForm.GetNumericUpDown41.Value = buggy(StringDecoder.Decode(-151164202))
+            AppContext.Forms.MainForm.MaxSizeUpDown.Value = buggy(StringDecoder.Decode(-151164202))
 
             If Bugfix Then
                 AppContext.Forms.MainForm.ModeCombo.SelectedIndex = 1
@@ -963,11 +963,11 @@ Module ProfileStore
             AppContext.Forms.MainForm.StartDatePicker.Value = buggy(StringDecoder.Decode(-151164261))
             AppContext.Forms.MainForm.EndDatePicker.Value = buggy(StringDecoder.Decode(-151164567))
 
-            AppContext.Forms.MainForm.GetCheckBoxSlot2.Checked = buggy(StringDecoder.Decode(-151164664))
-            AppContext.Forms.MainForm.GetCheckBoxSlot4.Checked = buggy(StringDecoder.Decode(-151164641))
+            AppContext.Forms.MainForm.MatchSecondDateCheckBox.Checked = buggy(StringDecoder.Decode(-151164664))
+            AppContext.Forms.MainForm.MatchFirstDateCheckBox.Checked = buggy(StringDecoder.Decode(-151164641))
             AppContext.Forms.MainForm.ExtraCheck1.Checked = buggy(StringDecoder.Decode(-151164853))
             AppContext.Forms.MainForm.GetCheckBoxSlot6.Checked = buggy(StringDecoder.Decode(-151164838))
-            AppContext.Forms.MainForm.GetCheckBoxSlot5.Checked = buggy(StringDecoder.Decode(-151164883))
+            AppContext.Forms.MainForm.MatchExtensionCheckBox.Checked = buggy(StringDecoder.Decode(-151164883))
 
             AppContext.Forms.MainForm.ExtraCheck4.Checked = buggy(StringDecoder.Decode(-151164742))
             AppContext.Forms.MainForm.ExtraCheck5.Checked = buggy(StringDecoder.Decode(-151164569))
@@ -1020,17 +1020,17 @@ Module ProfileStore
             AppContext.Forms.MainForm.SortOrderCombo.SelectedIndex = sortchoice
 
             If Bugfix = False Then
-                AppContext.Forms.MainForm.GetCheckBox3.Checked = buggy(StringDecoder.Decode(-151210775))
-                AppContext.Forms.MainForm.GetCheckBoxSlot7.Checked = buggy(StringDecoder.Decode(-151210757))
+                AppContext.Forms.MainForm.MatchSizeCheckBox.Checked = buggy(StringDecoder.Decode(-151210775))
+                AppContext.Forms.MainForm.PrefixLengthCheckBox.Checked = buggy(StringDecoder.Decode(-151210757))
                 AppContext.Forms.MainForm.GetNumericUpDown4.Value = CInt(buggy(StringDecoder.Decode(-151210806)))
-                AppContext.Forms.MainForm.GetCheckBox12.Checked = buggy(StringDecoder.Decode(-151210788))
-                AppContext.Forms.MainForm.GetNumericUpDown17.Value = CInt(buggy(StringDecoder.Decode(-151131686)))
+                AppContext.Forms.MainForm.FirstDateOnlyCheckBox.Checked = buggy(StringDecoder.Decode(-151210788))
+                AppContext.Forms.MainForm.FirstDateHoursUpDown.Value = CInt(buggy(StringDecoder.Decode(-151131686)))
                 AppContext.Forms.MainForm.ToleranceUpDown.Value = CInt(buggy(StringDecoder.Decode(-151132051)))
-                AppContext.Forms.MainForm.GetNumericUpDown19.Value = CInt(buggy(StringDecoder.Decode(-151132124)))
-                AppContext.Forms.MainForm.GetCheckBox14.Checked = buggy(StringDecoder.Decode(-151210847))
-                AppContext.Forms.MainForm.GetNumericUpDown20.Value = CInt(buggy(StringDecoder.Decode(-151131973)))
-                AppContext.Forms.MainForm.GetNumericUpDown22.Value = CInt(buggy(StringDecoder.Decode(-151130249)))
-                AppContext.Forms.MainForm.GetNumericUpDown24.Value = CInt(buggy(StringDecoder.Decode(-151130365)))
+                AppContext.Forms.MainForm.FirstDateSecondsUpDown.Value = CInt(buggy(StringDecoder.Decode(-151132124)))
+                AppContext.Forms.MainForm.SecondDateOnlyCheckBox.Checked = buggy(StringDecoder.Decode(-151210847))
+                AppContext.Forms.MainForm.SecondDateHoursUpDown.Value = CInt(buggy(StringDecoder.Decode(-151131973)))
+                AppContext.Forms.MainForm.SecondDateMinutesUpDown.Value = CInt(buggy(StringDecoder.Decode(-151130249)))
+                AppContext.Forms.MainForm.SecondDateSecondsUpDown.Value = CInt(buggy(StringDecoder.Decode(-151130365)))
                 ' Threshold and page size values of 0 or less are raised to 1, so a stored 0 is
                 ' restored as 1.
                 AppContext.Forms.MainForm.ThresholdUpDown.Value = CInt(IIf(CInt(buggy(StringDecoder.Decode(-151210827))) > 0, buggy(StringDecoder.Decode(-151210827)), 1))
@@ -1077,8 +1077,8 @@ Module ProfileStore
                 ' Without AppendTargets the imported targets replace the current list; with it
                 ' they are added after the existing entries.
                 If AppSettings.AppendTargets = False Then
-                    AppContext.Forms.MainForm.GetObjectListView53.ClearObjects()
-                    AppContext.Forms.MainForm.GetObjectListView53.BuildList()
+                    AppContext.Forms.MainForm.ScanListView.ClearObjects()
+                    AppContext.Forms.MainForm.ScanListView.BuildList()
                 End If
                 saveElements = oXmlDoc.SelectNodes(StringDecoder.Decode(-151209209))
 
@@ -1153,20 +1153,20 @@ Module ProfileStore
             ' per-tab checkbox keys apply only to the tab chosen from the profile's tab flags
             ' above.
             If Bugfix Then
-                AppContext.Forms.MainForm.GetCheckBox3.Checked = True
-                AppContext.Forms.MainForm.GetCheckBox12.Checked = False
-                AppContext.Forms.MainForm.GetCheckBox14.Checked = False
-                AppContext.Forms.MainForm.GetCheckBoxSlot7.Checked = False
+                AppContext.Forms.MainForm.MatchSizeCheckBox.Checked = True
+                AppContext.Forms.MainForm.FirstDateOnlyCheckBox.Checked = False
+                AppContext.Forms.MainForm.SecondDateOnlyCheckBox.Checked = False
+                AppContext.Forms.MainForm.PrefixLengthCheckBox.Checked = False
                 If AppContext.Forms.MainForm.MainTabs.SelectedIndex > 0 Then
                     AppContext.Forms.MainForm.ExtraCheck4.Checked = False
-                    AppContext.Forms.MainForm.GetCheckBox3.Checked = False
+                    AppContext.Forms.MainForm.MatchSizeCheckBox.Checked = False
                 End If
 
                 If AppContext.Forms.MainForm.MainTabs.SelectedIndex = 1 Then
                     AppContext.Forms.MainForm.GetCheckBoxSlot6.Checked = buggy(StringDecoder.Decode(-151209362))
-                    AppContext.Forms.MainForm.GetCheckBoxSlot4.Checked = buggy(StringDecoder.Decode(-151209354))
-                    AppContext.Forms.MainForm.GetCheckBoxSlot2.Checked = buggy(StringDecoder.Decode(-151209392))
-                    AppContext.Forms.MainForm.GetCheckBoxSlot5.Checked = buggy(StringDecoder.Decode(-151209411))
+                    AppContext.Forms.MainForm.MatchFirstDateCheckBox.Checked = buggy(StringDecoder.Decode(-151209354))
+                    AppContext.Forms.MainForm.MatchSecondDateCheckBox.Checked = buggy(StringDecoder.Decode(-151209392))
+                    AppContext.Forms.MainForm.MatchExtensionCheckBox.Checked = buggy(StringDecoder.Decode(-151209411))
                     AppContext.Forms.MainForm.ThemeCombo.SelectedIndex = 0
                     AppContext.Forms.MainForm.StyleCombo.SelectedIndex = 0
                     AppContext.Forms.MainForm.ShowHiddenCheck.Checked = False
@@ -1174,9 +1174,9 @@ Module ProfileStore
 
                 If AppContext.Forms.MainForm.MainTabs.SelectedIndex = 2 Then
                     AppContext.Forms.MainForm.GetCheckBoxSlot6.Checked = buggy(StringDecoder.Decode(-151209444))
-                    AppContext.Forms.MainForm.GetCheckBoxSlot4.Checked = buggy(StringDecoder.Decode(-151209241))
-                    AppContext.Forms.MainForm.GetCheckBoxSlot2.Checked = buggy(StringDecoder.Decode(-151209280))
-                    AppContext.Forms.MainForm.GetCheckBoxSlot5.Checked = buggy(StringDecoder.Decode(-151209300))
+                    AppContext.Forms.MainForm.MatchFirstDateCheckBox.Checked = buggy(StringDecoder.Decode(-151209241))
+                    AppContext.Forms.MainForm.MatchSecondDateCheckBox.Checked = buggy(StringDecoder.Decode(-151209280))
+                    AppContext.Forms.MainForm.MatchExtensionCheckBox.Checked = buggy(StringDecoder.Decode(-151209300))
                     AppContext.Forms.MainForm.SortCombo.SelectedIndex = 0
                     AppContext.Forms.MainForm.GroupCombo.SelectedIndex = 0
                     AppContext.Forms.MainForm.OrderCombo.SelectedIndex = 0
@@ -1258,7 +1258,7 @@ Module ProfileStore
             writer.WriteStartElement(StringDecoder.Decode(-151209611))
             WriteSetting(StringDecoder.Decode(-151165297), AppInfo.VersionText, writer)
 
-            WriteSetting(StringDecoder.Decode(-151210933), AppContext.Forms.MainForm.GetCheckBox57.Checked, writer)
+            WriteSetting(StringDecoder.Decode(-151210933), AppContext.Forms.MainForm.FreeSpaceCheckBox.Checked, writer)
             WriteSetting(StringDecoder.Decode(-151165617), AppContext.Forms.MainForm.GetAutoPlayCheck.Checked, writer)
 
             WriteSetting(StringDecoder.Decode(-151165572), AppSettings.ConfirmDelete, writer)
@@ -1275,7 +1275,7 @@ Module ProfileStore
 
             WriteSetting(StringDecoder.Decode(-151164174), AppContext.Forms.MainForm.EnableCheckBox.Checked, writer)
             WriteSetting(StringDecoder.Decode(-151164220), AppContext.Forms.MainForm.MinSizeUpDown.Value, writer)
-            WriteSetting(StringDecoder.Decode(-151164202), AppContext.Forms.MainForm.GetNumericUpDown41.Value, writer)
+            WriteSetting(StringDecoder.Decode(-151164202), AppContext.Forms.MainForm.MaxSizeUpDown.Value, writer)
             WriteSetting(StringDecoder.Decode(-151164232), AppContext.Forms.MainForm.ModeCombo.SelectedIndex, writer)
 
             If AppContext.Forms.MainForm.ModeRadioButton.Checked Then
@@ -1293,11 +1293,11 @@ Module ProfileStore
             WriteSetting(StringDecoder.Decode(-151164261), AppContext.Forms.MainForm.StartDatePicker.Value, writer)
             WriteSetting(StringDecoder.Decode(-151164567), AppContext.Forms.MainForm.EndDatePicker.Value, writer)
 
-            WriteSetting(StringDecoder.Decode(-151164664), AppContext.Forms.MainForm.GetCheckBoxSlot2.Checked, writer)
-            WriteSetting(StringDecoder.Decode(-151164641), AppContext.Forms.MainForm.GetCheckBoxSlot4.Checked, writer)
+            WriteSetting(StringDecoder.Decode(-151164664), AppContext.Forms.MainForm.MatchSecondDateCheckBox.Checked, writer)
+            WriteSetting(StringDecoder.Decode(-151164641), AppContext.Forms.MainForm.MatchFirstDateCheckBox.Checked, writer)
             WriteSetting(StringDecoder.Decode(-151164853), AppContext.Forms.MainForm.ExtraCheck1.Checked, writer)
             WriteSetting(StringDecoder.Decode(-151164838), AppContext.Forms.MainForm.GetCheckBoxSlot6.Checked, writer)
-            WriteSetting(StringDecoder.Decode(-151164883), AppContext.Forms.MainForm.GetCheckBoxSlot5.Checked, writer)
+            WriteSetting(StringDecoder.Decode(-151164883), AppContext.Forms.MainForm.MatchExtensionCheckBox.Checked, writer)
             WriteSetting(StringDecoder.Decode(-151164742), AppContext.Forms.MainForm.ExtraCheck4.Checked, writer)
             WriteSetting(StringDecoder.Decode(-151164569), AppContext.Forms.MainForm.ExtraCheck5.Checked, writer)
             WriteSetting(StringDecoder.Decode(-151164605), AppContext.Forms.MainForm.MatchPercentUpDown.Value, writer)
@@ -1333,17 +1333,17 @@ Module ProfileStore
             WriteSetting(StringDecoder.Decode(-151163608), AppContext.Forms.MainForm.SortComboBox.Text, writer)
             WriteSetting(StringDecoder.Decode(-151163597), AppContext.Forms.MainForm.FilterComboBox.Text, writer)
 
-            WriteSetting(StringDecoder.Decode(-151210775), AppContext.Forms.MainForm.GetCheckBox3.Checked, writer)
-            WriteSetting(StringDecoder.Decode(-151210757), AppContext.Forms.MainForm.GetCheckBoxSlot7.Checked, writer)
+            WriteSetting(StringDecoder.Decode(-151210775), AppContext.Forms.MainForm.MatchSizeCheckBox.Checked, writer)
+            WriteSetting(StringDecoder.Decode(-151210757), AppContext.Forms.MainForm.PrefixLengthCheckBox.Checked, writer)
             WriteSetting(StringDecoder.Decode(-151210806), AppContext.Forms.MainForm.GetNumericUpDown4.Value, writer)
-            WriteSetting(StringDecoder.Decode(-151210788), AppContext.Forms.MainForm.GetCheckBox12.Checked, writer)
-            WriteSetting(StringDecoder.Decode(-151131686), AppContext.Forms.MainForm.GetNumericUpDown17.Value, writer)
+            WriteSetting(StringDecoder.Decode(-151210788), AppContext.Forms.MainForm.FirstDateOnlyCheckBox.Checked, writer)
+            WriteSetting(StringDecoder.Decode(-151131686), AppContext.Forms.MainForm.FirstDateHoursUpDown.Value, writer)
             WriteSetting(StringDecoder.Decode(-151132051), AppContext.Forms.MainForm.ToleranceUpDown.Value, writer)
-            WriteSetting(StringDecoder.Decode(-151132124), AppContext.Forms.MainForm.GetNumericUpDown19.Value, writer)
-            WriteSetting(StringDecoder.Decode(-151210847), AppContext.Forms.MainForm.GetCheckBox14.Checked, writer)
-            WriteSetting(StringDecoder.Decode(-151131973), AppContext.Forms.MainForm.GetNumericUpDown20.Value, writer)
-            WriteSetting(StringDecoder.Decode(-151130249), AppContext.Forms.MainForm.GetNumericUpDown22.Value, writer)
-            WriteSetting(StringDecoder.Decode(-151130365), AppContext.Forms.MainForm.GetNumericUpDown24.Value, writer)
+            WriteSetting(StringDecoder.Decode(-151132124), AppContext.Forms.MainForm.FirstDateSecondsUpDown.Value, writer)
+            WriteSetting(StringDecoder.Decode(-151210847), AppContext.Forms.MainForm.SecondDateOnlyCheckBox.Checked, writer)
+            WriteSetting(StringDecoder.Decode(-151131973), AppContext.Forms.MainForm.SecondDateHoursUpDown.Value, writer)
+            WriteSetting(StringDecoder.Decode(-151130249), AppContext.Forms.MainForm.SecondDateMinutesUpDown.Value, writer)
+            WriteSetting(StringDecoder.Decode(-151130365), AppContext.Forms.MainForm.SecondDateSecondsUpDown.Value, writer)
             WriteSetting(StringDecoder.Decode(-151210827), AppContext.Forms.MainForm.ThresholdUpDown.Value, writer)
             WriteSetting(StringDecoder.Decode(-151210873), AppContext.Forms.MainForm.ExtraCheck2.Checked, writer)
             WriteSetting(StringDecoder.Decode(-151163617), AppContext.Forms.MainForm.ExtraCheck7.Checked, writer)
@@ -1363,9 +1363,9 @@ Module ProfileStore
 
             writer.WriteStartElement(StringDecoder.Decode(-151209714))
 
-            If AppContext.Forms.MainForm.GetObjectListView53.GetItemCount() > 0 Then
+            If AppContext.Forms.MainForm.ScanListView.GetItemCount() > 0 Then
                 Dim all As String
-                For Each item As ScanEntry In AppContext.Forms.MainForm.GetObjectListView53.Objects
+                For Each item As ScanEntry In AppContext.Forms.MainForm.ScanListView.Objects
                     writer.WriteStartElement(StringDecoder.Decode(-151209710))
 
                     If item.included Then

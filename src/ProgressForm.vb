@@ -33,7 +33,7 @@ Public NotInheritable Class ProgressForm
         ' EnableCheckBox lifts the size limits; the combo gives the unit as a power of 1024.
         If Not frm.EnableCheckBox.Checked Then
             options.MinSize = frm.MinSizeUpDown.Value * CDec(1024 ^ frm.ModeCombo.SelectedIndex)
-            If frm.GetNumericUpDown41.Value > 0 Then options.MaxSize = frm.GetNumericUpDown41.Value * CDec(1024 ^ frm.ModeCombo.SelectedIndex)
+            If frm.MaxSizeUpDown.Value > 0 Then options.MaxSize = frm.MaxSizeUpDown.Value * CDec(1024 ^ frm.ModeCombo.SelectedIndex)
         End If
         ' The date radio buttons are saved as 0, 1 and 2, the values of DateFilterMode.
         options.DateFilterMode = If(frm.CenterRadioButton.Checked, 1, If(frm.LeftRadioButton.Checked, 2, 0))
@@ -54,20 +54,20 @@ Public NotInheritable Class ProgressForm
                 ' alone the extension. The extension box disables the name box (MainForm.11.vb).
                 options.MatchKeyA = frm.GetCheckBoxSlot6.Checked And frm.GetCheckBoxSlot6.Enabled
                 options.MatchName = options.MatchKeyA
-                options.MatchKeyB = frm.GetCheckBoxSlot5.Checked
+                options.MatchKeyB = frm.MatchExtensionCheckBox.Checked
                 options.MatchExtension = options.MatchKeyB
                 ' MatchDuration keys on the size column.
-                options.MatchDuration = frm.GetCheckBox3.Checked
+                options.MatchDuration = frm.MatchSizeCheckBox.Checked
                 ' The name's first characters, as many as the value box this box enables.
-                options.UsePrefixLength = frm.GetCheckBoxSlot7.Checked And frm.GetCheckBoxSlot7.Enabled
+                options.UsePrefixLength = frm.PrefixLengthCheckBox.Checked And frm.PrefixLengthCheckBox.Enabled
                 options.PrefixLength = frm.GetSubOptionControl.Value
-                options.MatchFirstDate = frm.GetCheckBoxSlot4.Checked
-                options.FirstDateOnly = frm.GetCheckBox12.Checked
-                options.FirstDateTolerance = New TimeSpan(frm.GetNumericUpDown17.Value, frm.GetNumericUpDown18.Value, frm.GetNumericUpDown19.Value)
+                options.MatchFirstDate = frm.MatchFirstDateCheckBox.Checked
+                options.FirstDateOnly = frm.FirstDateOnlyCheckBox.Checked
+                options.FirstDateTolerance = New TimeSpan(frm.FirstDateHoursUpDown.Value, frm.FirstDateMinutesUpDown.Value, frm.FirstDateSecondsUpDown.Value)
                 options.UseFirstDateTolerance = options.FirstDateTolerance > TimeSpan.Zero
-                options.MatchSecondDate = frm.GetCheckBoxSlot2.Checked
-                options.SecondDateOnly = frm.GetCheckBox14.Checked
-                options.SecondDateTolerance = New TimeSpan(frm.GetNumericUpDown20.Value, frm.GetNumericUpDown22.Value, frm.GetNumericUpDown24.Value)
+                options.MatchSecondDate = frm.MatchSecondDateCheckBox.Checked
+                options.SecondDateOnly = frm.SecondDateOnlyCheckBox.Checked
+                options.SecondDateTolerance = New TimeSpan(frm.SecondDateHoursUpDown.Value, frm.SecondDateMinutesUpDown.Value, frm.SecondDateSecondsUpDown.Value)
                 options.UseSecondDateTolerance = options.SecondDateTolerance > TimeSpan.Zero
             Case 1
                 options.IncludeImages = True
@@ -127,7 +127,7 @@ Public NotInheritable Class ProgressForm
         options.PartialTextB = options.CustomField3
 
         AppSettings.ScanFolders.Clear()
-        For Each entry As ScanEntry In frm.GetObjectListView53().Objects
+        For Each entry As ScanEntry In frm.ScanListView().Objects
             If Not entry.included Then
                 excluded.Add(entry.pathname.ToLower)
             ElseIf Not entry.ignore Then

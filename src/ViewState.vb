@@ -19,13 +19,13 @@ Module ViewState
                 .GetBackPicture.Visible = True
                 .ViewControl4.Visible = True
                 .ViewControl5.Visible = False
-                .GetMenuItemSlot16.Visible = False
+                .ContextExportFolderListMenuItem.Visible = False
                 .GetSeparatorSlot4.Visible = False
                 .ViewControl6.Visible = False
                 .GetTitleLabel.Visible = False
                 .ViewControl7.Visible = False
                 .ViewControl8.Visible = False
-                .GetCheckBox57.Visible = False
+                .FreeSpaceCheckBox.Visible = False
                 ' Unchecked before hiding so the option is not left on while invisible.
                 .GetAutoPlayCheck.Checked = False
                 .GetAutoPlayCheck.Visible = False
@@ -36,31 +36,31 @@ Module ViewState
                 ' Moves ViewControl12 up into the place of the now hidden ViewControl9.
                 .ViewControl12.Top = .ViewControl9.Top
                 .DetailLabel.Visible = False
-                .GetCheckBoxSlot5.Visible = False
+                .MatchExtensionCheckBox.Visible = False
                 .GetNumericUpDown4.Visible = False
                 .GetLabel5.Visible = False
-                .GetCheckBoxSlot7.Visible = False
+                .PrefixLengthCheckBox.Visible = False
                 .ViewControl13.Visible = False
                 .ViewControl14.Visible = False
                 .ViewControl15.Visible = False
-                .GetLabel6.Visible = False
-                .GetNumericUpDown17.Visible = False
+                .FirstDateToleranceLabel.Visible = False
+                .FirstDateHoursUpDown.Visible = False
                 .ViewControl16.Visible = False
-                .GetNumericUpDown19.Visible = False
+                .FirstDateSecondsUpDown.Visible = False
                 .GetLabel16.Visible = False
                 .GetLabel15.Visible = False
-                .GetLabel13.Visible = False
-                .GetNumericUpDown20.Visible = False
-                .GetNumericUpDown22.Visible = False
-                .GetNumericUpDown24.Visible = False
+                .SecondDateToleranceLabel.Visible = False
+                .SecondDateHoursUpDown.Visible = False
+                .SecondDateMinutesUpDown.Visible = False
+                .SecondDateSecondsUpDown.Visible = False
                 .GetLabel23.Visible = False
                 .GetLabel21.Visible = False
                 .FooterLayout.Visible = False
                 .ReportMenuItem.Visible = False
                 .GetPageLabel.Visible = False
                 .ZoomOutMenuItem.Visible = False
-                .GetMenuItemSlot4.Visible = False
-                .GetMenuItemSlot3.Visible = False
+                .FolderFilterMenuItem.Visible = False
+                .ExtensionFilterMenuItem.Visible = False
                 .GetSizeLabel.Visible = False
                 .GetZoomLabel.Visible = False
                 .GetCaptionLabel.Visible = False
@@ -68,7 +68,7 @@ Module ViewState
                 .ViewControl18.Visible = False
                 .ViewControl19.Visible = False
                 .ViewControl20.Visible = False
-                .GetTreeListViewSlot1.Enabled = False
+                .DuplicateFolderTree.Enabled = False
             End With
         Catch
 

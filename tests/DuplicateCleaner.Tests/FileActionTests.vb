@@ -19,8 +19,8 @@ Public Class FileActionTests
             File.WriteAllText(dir & name, name)
         Next
         Dim main = Driver.OpenMain()
-        Dim source As New FileListSource(main.GetVirtualListViewSlot1, False, False, False, False, False)
-        main.GetVirtualListViewSlot1.VirtualListDataSource = source
+        Dim source As New FileListSource(main.ResultsListView, False, False, False, False, False)
+        main.ResultsListView.VirtualListDataSource = source
         source.Table = Driver.ResultTable()
         For Each row In rows
             source.Table.Rows.Add(False, row.Marked, 0, row.Name, dir, row.Group, 0D, Date.Now, Date.Now, -1, False, False)

@@ -15,7 +15,7 @@ Public Class MainWindowTests
         main.ItemCount = 5
         main.ErrorCount = 1
         Driver.Run(AddressOf main.fileCloseItem.PerformClick)
-        Assert.Empty(main.GetObjectListView53.Objects)
+        Assert.Empty(main.ScanListView.Objects)
         Assert.Equal({0, 0, 0, 0}, {main.PrimaryCount, main.SecondaryCount, main.ItemCount, main.ErrorCount})
     End Sub
 
@@ -25,7 +25,7 @@ Public Class MainWindowTests
     ' other tests.
     <Fact>
     Public Sub FolderLayout_ShowsItsPresetColumns()
-        Dim main = Driver.OpenMain(), results = main.GetVirtualListViewSlot1
+        Dim main = Driver.OpenMain(), results = main.ResultsListView
         FileListColumns.ConfigureFileList(New Import.ScanOptions With {.UseByteHash = True, .UseAudioTags = True})
         main.AutoRefresh = False
         main.FolderMediatoolstripbutton.PerformClick()

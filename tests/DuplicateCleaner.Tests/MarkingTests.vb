@@ -11,7 +11,7 @@ Public Class MarkingTests
     ''' </summary>
     Private Shared Function Listed() As MainForm
         Dim main = Driver.OpenMain()
-        Dim list = main.GetVirtualListViewSlot1
+        Dim list = main.ResultsListView
         Dim source As New FileListSource(list, False, False, False, False, False) With {.Table = Driver.ResultTable(), .RowCount = 1}
         source.Table.Rows.Add(False, False, 0, "photo.jpg", "C:\data\", 1, 0, Date.Now, Date.Now, -1, False, False)
         list.VirtualListDataSource = source

@@ -52,7 +52,7 @@ Public Class ResultJobTests
     ''' </summary>
     Private Function List(names As String(), ParamArray selected As Integer()) As VirtualObjectListView
         Driver.Run(Sub() FileListColumns.ConfigureFileList(New Import.ScanOptions))
-        Dim rows = main.GetVirtualListViewSlot1
+        Dim rows = main.ResultsListView
         Dim source = DirectCast(rows.VirtualListDataSource, FileListSource)
         source.Table = Driver.ResultTable()
         For i = 0 To names.Length - 1
@@ -140,7 +140,7 @@ Public Class ResultJobTests
         main.GetType().GetMethod("InitializeColumns", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main, Nothing)
         OpenDatabase("CREATE TABLE results (scanid INTEGER, filename TEXT, keeper INTEGER)", "CREATE TABLE scans (scanid INTEGER, filenameid INTEGER, bestitemid INTEGER)",
                      "CREATE TABLE fileitem (scanid INTEGER, filename TEXT, size INTEGER, itemid INTEGER)", "INSERT INTO results VALUES (3, 'a.txt', 0)", "INSERT INTO scans VALUES (3, -1, -1)")
-        Dim tree = main.GetTreeListViewSlot1, listing = main.GetFolderListView
+        Dim tree = main.DuplicateFolderTree, listing = main.GetFolderListView
         tree.Roots = {New FileTreeHelper.FileNode(False, 3, dir, 0, 6D, 1, 0, False, False, 1)}
         ' Both lists select and sort once they have their windows, as they do when shown.
         tree.Handle.ToString()

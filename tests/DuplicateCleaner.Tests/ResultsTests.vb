@@ -80,7 +80,7 @@ Public Class ResultsTests
     ' getter, whose database query fails here.
     <Fact>
     Public Sub ResultsList_CheckedRowRepaints_NoErrorBox()
-        Dim main = Driver.OpenMain(), list = main.GetVirtualListViewSlot1
+        Dim main = Driver.OpenMain(), list = main.ResultsListView
         Assert.Empty(Driver.Run(Sub() FileListColumns.ConfigureFileList(AppSettings.ScanInfo)))
         main.ChangeFormMode(MainForm.ViewMode.Results, False)
         main.CommandMediatoolstripbutton.PerformClick()

@@ -8,7 +8,7 @@ Public Class ScanCriteriaTests
         Dim frm = AppContext.Forms.MainForm
         Driver.Run(Sub() FormLocalizer.ApplyLocalization())
         frm.MainTabs.SelectedIndex = tab
-        frm.GetObjectListView53().ClearObjects()
+        frm.ScanListView().ClearObjects()
         setCriteria(frm)
         Driver.Run(Sub() AppContext.Forms.ProgressForm.PrepareScan())
         Return AppSettings.ScanInfo
@@ -21,9 +21,9 @@ Public Class ScanCriteriaTests
     Public Sub PrepareScan_FilesTab_CriteriaReachSearchKeys()
         Dim options = Prepare(0, Sub(frm)
                                      frm.GetCheckBoxSlot6.Checked = True
-                                     frm.GetCheckBoxSlot5.Checked = True
-                                     frm.GetCheckBox3.Checked = True
-                                     frm.GetCheckBoxSlot7.Checked = True
+                                     frm.MatchExtensionCheckBox.Checked = True
+                                     frm.MatchSizeCheckBox.Checked = True
+                                     frm.PrefixLengthCheckBox.Checked = True
                                      frm.GetSubOptionControl.Value = 5
                                      frm.CenterRadioButton.Checked = True
                                      frm.LeftRadioButton.Checked = True

@@ -25,7 +25,7 @@ Public Class ScanJobTests
         main.FilterComboBox.Text = String.Empty
         main.SearchTitle.Checked = True
         main.EnableCheckBox.Checked = True
-        main.GetObjectListView53().ClearObjects()
+        main.ScanListView().ClearObjects()
         ' An accepted archive is listed as a file entry, as AddStartFolder adds it.
         main.AddStartFolderEntry(zipPath & Path.DirectorySeparatorChar, True, False, True, False, False, True, False, 0)
         Driver.Run(AddressOf progress.PrepareScan)

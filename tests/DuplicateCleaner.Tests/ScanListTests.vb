@@ -24,7 +24,7 @@ Public Class ScanListTests
         Using f As New MainForm
             Dim folder = NewFolder(), given = folder
             Assert.Equal("", f.AddStartFolder(given, False))
-            Dim entry = f.GetObjectListView53.Objects.Cast(Of ScanEntry).Single()
+            Dim entry = f.ScanListView.Objects.Cast(Of ScanEntry).Single()
             Assert.True(entry.included And entry.scan_subs And Not entry.ignore)
             Assert.Equal(given & StringDecoder.Decode(-151148849), entry.pathname)
             Assert.NotEqual("", f.AddStartFolder((folder), False))
@@ -33,7 +33,7 @@ Public Class ScanListTests
             Assert.False(entry.included)
             Assert.NotEqual("", f.AddStartFolder(folder & "-missing", False))
             Assert.Equal("", f.AddStartFolder("", False))
-            Assert.Single(f.GetObjectListView53.Objects.Cast(Of ScanEntry))
+            Assert.Single(f.ScanListView.Objects.Cast(Of ScanEntry))
         End Using
     End Sub
 
@@ -43,10 +43,10 @@ Public Class ScanListTests
     <Fact>
     Public Sub ScanList_RowShowsPathAndFlags()
         Using f = StartedMainForm()
-            Dim list = f.GetObjectListView53
+            Dim list = f.ScanListView
             f.AddStartFolder(NewFolder(), False)
             list.SelectObject(list.Objects(0))
-            f.GetToolStripMenuItem65.PerformClick()
+            f.EnableProtectMenuItem.PerformClick()
             f.MenuEntry28.PerformClick()
             Dim yes = AppSettings.Translate(301, "", ""), no = AppSettings.Translate(302, "", "")
             Dim texts = list.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(c) c.Text)
@@ -60,7 +60,7 @@ Public Class ScanListTests
     <Fact>
     Public Sub ScanList_DropFromTreeAddsAndBackRemoves()
         Using f = StartedMainForm()
-            Dim list = f.GetObjectListView53, tree = f.GetTreeListView52
+            Dim list = f.ScanListView, tree = f.FolderBrowserTree
             Dim drag = Sub(target As Control, source As BrightIdeasSoftware.ObjectListView, model As Object)
                            Dim data As New DataObject(GetType(BrightIdeasSoftware.DragModels).FullName, New BrightIdeasSoftware.DragModels(source, {model}))
                            Dim e As New DragEventArgs(data, 0, 0, 0, DragDropEffects.All, DragDropEffects.None)
@@ -84,7 +84,7 @@ Public Class ScanListTests
     <Fact>
     Public Sub AddStartFolder_CapAt10000()
         Using f As New MainForm
-            Dim list = f.GetObjectListView53, listed = NewFolder()
+            Dim list = f.ScanListView, listed = NewFolder()
             Dim pad = Sub() list.Items.AddRange(Enumerable.Range(0, 10000 - list.Items.Count).Select(Function(i) New ListViewItem(CStr(i))).ToArray())
             f.AddStartFolder((listed), False)
             pad()
@@ -102,7 +102,7 @@ Public Class ScanListTests
     <Fact>
     Public Sub ScanFlags_FromMenuAndIgnoreRules()
         Using f As New MainForm
-            Dim list = f.GetObjectListView53
+            Dim list = f.ScanListView
             For Each p In {"/a/b/", "/a/", "/ab/", "/C/", "/c/d/"}
                 f.AddStartFolderEntry(p, True, False, False, False, False, True, False, 0)
             Next
@@ -123,12 +123,12 @@ Public Class ScanListTests
             Assert.True(parent.included And child.ignore)
             click(parent, f.ToolStripMenuItem35)
             Assert.False(parent.scan_subs Or child.ignore)
-            click(child, f.GetToolStripMenuItem64)
+            click(child, f.EnableSeedMenuItem)
             Assert.True(child.IsSeed And f.HasSeedPaths)
             click(parent, f.ToolStripMenuItem34)
             Assert.True(child.ignore)
             Assert.False(f.HasSeedPaths)
-            click(child, f.GetToolStripMenuItem65)
+            click(child, f.EnableProtectMenuItem)
             Assert.True(child.protect)
             Assert.False(parent.protect)
         End Using
@@ -139,7 +139,7 @@ Public Class ScanListTests
     ' button, answered Yes, empties the list.
     <Fact>
     Public Sub RemoveSelected_AndClearList()
-        Dim main = Driver.OpenMain(), list = main.GetObjectListView53
+        Dim main = Driver.OpenMain(), list = main.ScanListView
         main.ChangeFormMode(MainForm.ViewMode.ScanLocation, False)
         list.ClearObjects()
         For Each p In {"/a/", "/a/b/", "/c/"}
@@ -161,7 +161,7 @@ Public Class ScanListTests
     ' drive expanded from the tree menu shows its subfolders, by name, once they are read.
     <Fact>
     Public Sub FolderTree_RootsAndExpandedDrive()
-        Dim main = Driver.OpenMain(), tree = main.GetTreeListView52
+        Dim main = Driver.OpenMain(), tree = main.FolderBrowserTree
         main.ChangeFormMode(MainForm.ViewMode.ScanLocation, False)
         main.treeMenuRefreshItem.PerformClick()
         Dim roots = tree.Roots.Cast(Of FileEntry).ToList()

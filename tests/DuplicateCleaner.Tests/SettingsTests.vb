@@ -105,7 +105,7 @@ Public Class SettingsTests
     ' A profile file that cannot be read is reported, and the scan list stays as it was.
     <Fact>
     Public Sub ImportProfile_UnreadableFileReported()
-        Dim list = AppContext.Forms.MainForm.GetObjectListView53
+        Dim list = AppContext.Forms.MainForm.ScanListView
         list.ClearObjects()
         AppContext.Forms.MainForm.AddStartFolderEntry("/a/", True, False, False, False, False, True, False, 0)
         Assert.Single(Driver.Run(Sub() ProfileStore.ImportProfileFile(Path.Combine(Temp(), "missing.xml"))))
@@ -123,7 +123,7 @@ Public Class SettingsTests
         Process.Start("chmod", "+x " & tool).WaitForExit()
         AppSettings.g_AddToMyRatingPropertyValue = ""
         main.toolsMenu.ShowDropDown()
-        Assert.False(main.GetMenuItemSlot11.Enabled)
+        Assert.False(main.RunExternalToolMenuItem.Enabled)
         main.toolsMenu.HideDropDown()
         Using d As New SettingsForm2
             d.Show()
@@ -131,8 +131,8 @@ Public Class SettingsTests
             Assert.Empty(Driver.Run(AddressOf d.Button2.PerformClick))
         End Using
         main.toolsMenu.ShowDropDown()
-        Assert.True(main.GetMenuItemSlot11.Enabled)
-        Assert.Empty(Driver.Run(AddressOf main.GetMenuItemSlot11.PerformClick))
+        Assert.True(main.RunExternalToolMenuItem.Enabled)
+        Assert.Empty(Driver.Run(AddressOf main.RunExternalToolMenuItem.PerformClick))
         main.toolsMenu.HideDropDown()
         AppSettings.g_AddToMyRatingPropertyValue = ""
         Assert.True(Threading.SpinWait.SpinUntil(Function() File.Exists(ran), 5000))

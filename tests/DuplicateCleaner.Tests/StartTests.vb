@@ -73,7 +73,7 @@ Public Class StartTests
     <Fact>
     Public Sub MainForm_ControlsCreated_MenuClickReachesHandler()
         Dim main = AppContext.Forms.MainForm
-        Assert.Same(main, main.GetVirtualListViewSlot1.FindForm())
+        Assert.Same(main, main.ResultsListView.FindForm())
         Assert.Same(main.mainMenu, main.MainMenuStrip)
         Assert.Equal(4, main.MainTabs.TabPages.Count)
         Dim before = main.UndoMenuItem.Checked
