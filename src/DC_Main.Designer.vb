@@ -82,7 +82,7 @@ Partial Class DC_Main
     Friend WithEvents OpenFolderMenuStrip As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ScanResults As System.Windows.Forms.ListView
 
-    ' Creates only the menu and the option boxes that have handlers in DC_Main.2.vb.
+    ' Creates only the menu and the option boxes that have handlers in DC_Main.MenuHandlers.vb.
     <DebuggerStepThrough()>
     Private Sub InitializeComponent()
         Me.MainMenu1 = New System.Windows.Forms.MenuStrip()

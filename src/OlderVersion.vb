@@ -1,8 +1,8 @@
 ' What the built older-version classes (DC_Main, Options) need from their own version.
 
 ''' <summary>
-''' The older window's licence object (DC_Main.vb:379, DC_Main.2.vb:32). Its checks ActivationCode,
-''' CheckLicense, LicenseStatus and DaysLeft are called only from DC_Main.4.vb, which is not built.
+''' The older window's licence object (DC_Main.vb:379, DC_Main.MenuHandlers.vb:32). Its checks ActivationCode,
+''' CheckLicense, LicenseStatus and DaysLeft are called only from DC_Main.StartupAndTabs.vb, which is not built.
 ''' </summary>
 Public Class LicenseValidator
 End Class
@@ -13,7 +13,7 @@ End Class
 
 ''' <summary>
 ''' The older window's folder options, set by its Options menu and read back by SetMenuOpts
-''' (DC_Main.4.vb:281-283).
+''' (DC_Main.StartupAndTabs.vb:281-283).
 ''' </summary>
 Friend Module c
     Public cWinSysFldrs, cProgFiles, cExeDLL As Boolean

@@ -51,7 +51,7 @@ Public NotInheritable Class ProgressForm
                 options.MatchContent = options.cbCompareContent
                 options.UseByteHash = options.cbCompareContent
                 ' Name and extension share one stored column: key A alone is the name, key B
-                ' alone the extension. The extension box disables the name box (MainForm.11.vb).
+                ' alone the extension. The extension box disables the name box (MainForm.ResultsListAndFilters.vb).
                 options.MatchKeyA = frm.GetCheckBoxSlot6.Checked And frm.GetCheckBoxSlot6.Enabled
                 options.MatchName = options.MatchKeyA
                 options.MatchKeyB = frm.MatchExtensionCheckBox.Checked
@@ -82,7 +82,7 @@ Public NotInheritable Class ProgressForm
                 options.SimilarityThreshold = frm.MatchPercentUpDown.Value
                 options.CustomField1 = If(frm.ThemeCombo.SelectedIndex > 0, frm.ThemeCombo.Text, String.Empty)
                 options.CustomField2 = If(frm.ThemeCombo2.SelectedIndex > 0, frm.ThemeCombo2.Text, String.Empty)
-                ' The quarter-turn and mirror comparisons, which FilterCombo disables (MainForm.11.vb).
+                ' The quarter-turn and mirror comparisons, which FilterCombo disables (MainForm.ResultsListAndFilters.vb).
                 options.CheckRotations = frm.ToolsMenuItem2.Checked And frm.ToolsMenuItem2.Enabled
                 options.CheckFlips = frm.ViewMenuItem.Checked And frm.ViewMenuItem.Enabled
             Case 2
@@ -98,7 +98,7 @@ Public NotInheritable Class ProgressForm
                 options.MaxDurationDifference = AppSettings.bsk
                 options.FingerprintThreshold = AppSettings.bsl
                 ' Artist, title and album, two boxes each: the first matches the tag in
-                ' FingerprintMatcher and disables the second (MainForm.11.vb), a key of the first
+                ' FingerprintMatcher and disables the second (MainForm.ResultsListAndFilters.vb), a key of the first
                 ' search.
                 options.cbMatchArtist = frm.OptionsMenuItem2.Checked
                 options.cbMatchTitle = frm.RefreshMenuItem.Checked

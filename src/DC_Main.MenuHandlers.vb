@@ -49,7 +49,7 @@ Partial Public Class DC_Main
         Me.Close()
     End Sub
 
-    ' The three items check themselves on click (CheckOnClick); SetMenuOpts (DC_Main.4.vb) reads
+    ' The three items check themselves on click (CheckOnClick); SetMenuOpts (DC_Main.StartupAndTabs.vb) reads
     ' the same fields back.
     Private Sub FolderOption_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mWinSys.Click, mProgfiles.Click, mExeDll.Click
         c.cWinSysFldrs = mWinSys.Checked
