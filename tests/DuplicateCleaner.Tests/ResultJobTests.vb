@@ -52,6 +52,9 @@ Public Class ResultJobTests
     ''' </summary>
     Private Function List(names As String(), ParamArray selected As Integer()) As VirtualObjectListView
         Driver.Run(Sub() FileListColumns.ConfigureFileList(New Import.ScanOptions))
+        ' The list's reloading, which ConfigureFileList turns on, stays off: it would run the hidden
+        ' row query on the load worker, whose error box Mono's Windows Forms can't show off its thread.
+        main.AutoRefresh = False
         Dim rows = main.ResultsListView
         Dim source = DirectCast(rows.VirtualListDataSource, FileListSource)
         source.Table = Driver.ResultTable()

@@ -77,11 +77,13 @@ Public Class ResultsTests
 
     ' The results list, as ConfigureFileList sets it up (sub-item images off),
     ' repaints a checked row without the error box; drawing does not run the group column's image
-    ' getter, whose database query fails here.
+    ' getter, whose database query fails here. The list's reloading, which the set-up turns on, is
+    ' turned off as in the result-job tests.
     <Fact>
     Public Sub ResultsList_CheckedRowRepaints_NoErrorBox()
         Dim main = Driver.OpenMain(), list = main.ResultsListView
         Assert.Empty(Driver.Run(Sub() FileListColumns.ConfigureFileList(AppSettings.ScanInfo)))
+        main.AutoRefresh = False
         main.ChangeFormMode(MainForm.ViewMode.Results, False)
         main.CommandMediatoolstripbutton.PerformClick()
         Dim s = DirectCast(list.VirtualListDataSource, FileListSource)
