@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Imports System.Windows.Forms
 
 ''' <summary>
-''' E4, E5: the marking requests the program's controls send, as ExportWorker receives them.
+''' The marking requests the program's controls send, as ExportWorker receives them.
 ''' </summary>
 Public Class MarkingTests
 
@@ -11,7 +11,7 @@ Public Class MarkingTests
     ''' </summary>
     Private Shared Function Listed() As MainForm
         Dim main = Driver.OpenMain()
-        Dim list = main.GetVirtualListViewSlot1
+        Dim list = main.ResultsListView
         Dim source As New FileListSource(list, False, False, False, False, False) With {.Table = Driver.ResultTable(), .RowCount = 1}
         source.Table.Rows.Add(False, False, 0, "photo.jpg", "C:\data\", 1, 0, Date.Now, Date.Now, -1, False, False)
         list.VirtualListDataSource = source
@@ -43,7 +43,7 @@ Public Class MarkingTests
         Return request
     End Function
 
-    ' E5: with Include children and Skip existing ticked in the marking options, a side-menu rule
+    ' With Include children and Skip existing ticked in the marking options, a side-menu rule
     ' button's request takes BeginMarkRequest's option-reading branch and carries both; the first
     ' column's button (FileManager with column -151144406, no subtree) does not clear first.
     <Fact>
@@ -60,7 +60,7 @@ Public Class MarkingTests
         Assert.False(request.ClearFirst)
     End Sub
 
-    ' E4: "File extensions: on" in the Profile lists sends the focused file's extension with the
+    ' "File extensions: on" in the Profile lists sends the focused file's extension with the
     ' Extension scope that CatalogCommands.UpdateFolderRecord tests, not the file's folder.
     <Fact>
     Public Sub FileExtensionsItem_SendsExtension()

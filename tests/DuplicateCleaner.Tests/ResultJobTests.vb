@@ -52,7 +52,10 @@ Public Class ResultJobTests
     ''' </summary>
     Private Function List(names As String(), ParamArray selected As Integer()) As VirtualObjectListView
         Driver.Run(Sub() FileListColumns.ConfigureFileList(New Import.ScanOptions))
-        Dim rows = main.GetVirtualListViewSlot1
+        ' The list's reloading, which ConfigureFileList turns on, stays off: it would run the hidden
+        ' row query on the load worker, whose error box Mono's Windows Forms can't show off its thread.
+        main.AutoRefresh = False
+        Dim rows = main.ResultsListView
         Dim source = DirectCast(rows.VirtualListDataSource, FileListSource)
         source.Table = Driver.ResultTable()
         For i = 0 To names.Length - 1
@@ -78,7 +81,7 @@ Public Class ResultJobTests
         Return CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
     End Function
 
-    ' D7: the properties item shows the selected file's properties, titled with its name and
+    ' The properties item shows the selected file's properties, titled with its name and
     ' starting with its full path.
     <Fact>
     Public Sub Properties_ShowsSelectedFile()
@@ -88,7 +91,7 @@ Public Class ResultJobTests
         Assert.StartsWith(dir & "b.txt" & vbCrLf, Message(box))
     End Sub
 
-    ' D9: the copy item puts the selected rows' full paths on the clipboard, the separator between
+    ' The copy item puts the selected rows' full paths on the clipboard, the separator between
     ' them.
     <Fact>
     Public Sub CopyNames_PutsSelectedPathsOnClipboard()
@@ -98,7 +101,7 @@ Public Class ResultJobTests
         Assert.Equal(dir & "a.txt" & StringDecoder.Decode(-151137323) & dir & "b.txt", Clipboard.GetText())
     End Sub
 
-    ' D10: the folder info item shows the selected row's folder with the size of its files.
+    ' The folder info item shows the selected row's folder with the size of its files.
     <Fact>
     Public Sub FolderInfo_ShowsFolderAndSize()
         List({"a.txt", "b.txt"}, 0)
@@ -106,7 +109,7 @@ Public Class ResultJobTests
         Assert.Equal(dir & " " & AppSettings.FormatSize(6), Message(box))
     End Sub
 
-    ' D14: the results window button shows the results window owned by the main window, with the
+    ' The results window button shows the results window owned by the main window, with the
     ' last scan's file count.
     <Fact>
     Public Sub ResultsWindow_ShownWithCount()
@@ -120,7 +123,7 @@ Public Class ResultJobTests
         results.Hide()
     End Sub
 
-    ' E1: ticking a row's box stores the mark of that row's ID in filecrchms, through the plain SQL.
+    ' Ticking a row's box stores the mark of that row's ID in filecrchms, through the plain SQL.
     <Fact>
     Public Sub TickRow_StoresMark()
         OpenDatabase("CREATE TABLE filecrchms (ID INTEGER, DELETED INTEGER)", "INSERT INTO filecrchms VALUES (5, 0), (6, 0)")
@@ -132,7 +135,7 @@ Public Class ResultJobTests
         End Using
     End Sub
 
-    ' G4: selecting a folder in the duplicate-folder tree lists its files by name: the one the
+    ' Selecting a folder in the duplicate-folder tree lists its files by name: the one the
     ' scan's results mark for deletion, the other as ignored; the size line gives the size to
     ' delete. The listing's columns are made at the start (InitializeColumns).
     <Fact>
@@ -140,7 +143,7 @@ Public Class ResultJobTests
         main.GetType().GetMethod("InitializeColumns", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main, Nothing)
         OpenDatabase("CREATE TABLE results (scanid INTEGER, filename TEXT, keeper INTEGER)", "CREATE TABLE scans (scanid INTEGER, filenameid INTEGER, bestitemid INTEGER)",
                      "CREATE TABLE fileitem (scanid INTEGER, filename TEXT, size INTEGER, itemid INTEGER)", "INSERT INTO results VALUES (3, 'a.txt', 0)", "INSERT INTO scans VALUES (3, -1, -1)")
-        Dim tree = main.GetTreeListViewSlot1, listing = main.GetFolderListView
+        Dim tree = main.DuplicateFolderTree, listing = main.GetFolderListView
         tree.Roots = {New FileTreeHelper.FileNode(False, 3, dir, 0, 6D, 1, 0, False, False, 1)}
         ' Both lists select and sort once they have their windows, as they do when shown.
         tree.Handle.ToString()
@@ -163,7 +166,7 @@ Public Class ResultJobTests
         Assert.StartsWith(AppUtils.FormatByteSize(4), size)
     End Sub
 
-    ' J2: the preview item shows a selected image file (no media file) in the preview window: its
+    ' The preview item shows a selected image file (no media file) in the preview window: its
     ' picture, full path and size.
     <Fact>
     Public Sub Preview_ShowsImage()

@@ -8,22 +8,22 @@ Public Class ScanCriteriaTests
         Dim frm = AppContext.Forms.MainForm
         Driver.Run(Sub() FormLocalizer.ApplyLocalization())
         frm.MainTabs.SelectedIndex = tab
-        frm.GetObjectListView53().ClearObjects()
+        frm.ScanListView().ClearObjects()
         setCriteria(frm)
         Driver.Run(Sub() AppContext.Forms.ProgressForm.PrepareScan())
         Return AppSettings.ScanInfo
     End Function
 
-    ' C1, issue 14: the files tab's extension, size and name-prefix boxes reach the keys
+    ' The files tab's extension, size and name-prefix boxes reach the keys
     ' SearchRunner and Database read; the extension box disables the name box, so only the
     ' extension is keyed. The date radio buttons are one group: checking one clears the other.
     <Fact>
     Public Sub PrepareScan_FilesTab_CriteriaReachSearchKeys()
         Dim options = Prepare(0, Sub(frm)
                                      frm.GetCheckBoxSlot6.Checked = True
-                                     frm.GetCheckBoxSlot5.Checked = True
-                                     frm.GetCheckBox3.Checked = True
-                                     frm.GetCheckBoxSlot7.Checked = True
+                                     frm.MatchExtensionCheckBox.Checked = True
+                                     frm.MatchSizeCheckBox.Checked = True
+                                     frm.PrefixLengthCheckBox.Checked = True
                                      frm.GetSubOptionControl.Value = 5
                                      frm.CenterRadioButton.Checked = True
                                      frm.LeftRadioButton.Checked = True
@@ -36,7 +36,7 @@ Public Class ScanCriteriaTests
         Assert.Equal(2, options.DateFilterMode)
     End Sub
 
-    ' C3/C4, issue 14: on the images tab the rotation and mirror boxes reach PageSearch's fields
+    ' On the images tab the rotation and mirror boxes reach PageSearch's fields
     ' while FilterCombo leaves them enabled, and the second field combo StartDetection tests
     ' (ShortAudio) is the one whose field is stored and shown.
     <Fact>
@@ -53,7 +53,7 @@ Public Class ScanCriteriaTests
         Assert.Equal(AppContext.Forms.MainForm.ShortAudio.Text, options.PartialTextA)
     End Sub
 
-    ' C5, issue 14: on the audio tab the mode combo StartDetection tests (Same_Type) starts the
+    ' On the audio tab the mode combo StartDetection tests (Same_Type) starts the
     ' fingerprint or the audio-hash stage; each tag's matcher box sets the field FingerprintMatcher
     ' binds and MatchTags, under which it reads the tag, and turns off its partner key; without the
     ' matcher boxes the partners are keys of the first search.

@@ -16,7 +16,7 @@ Public Class ScanListTests
         Return f
     End Function
 
-    ' B1: a found folder is added once, included and scanning its subfolders; given again with the
+    ' A found folder is added once, included and scanning its subfolders; given again with the
     ' other flag it is toggled, with the same flag refused; a missing path is refused, an empty one
     ' ignored.
     <Fact>
@@ -24,7 +24,7 @@ Public Class ScanListTests
         Using f As New MainForm
             Dim folder = NewFolder(), given = folder
             Assert.Equal("", f.AddStartFolder(given, False))
-            Dim entry = f.GetObjectListView53.Objects.Cast(Of ScanEntry).Single()
+            Dim entry = f.ScanListView.Objects.Cast(Of ScanEntry).Single()
             Assert.True(entry.included And entry.scan_subs And Not entry.ignore)
             Assert.Equal(given & StringDecoder.Decode(-151148849), entry.pathname)
             Assert.NotEqual("", f.AddStartFolder((folder), False))
@@ -33,20 +33,20 @@ Public Class ScanListTests
             Assert.False(entry.included)
             Assert.NotEqual("", f.AddStartFolder(folder & "-missing", False))
             Assert.Equal("", f.AddStartFolder("", False))
-            Assert.Single(f.GetObjectListView53.Objects.Cast(Of ScanEntry))
+            Assert.Single(f.ScanListView.Objects.Cast(Of ScanEntry))
         End Using
     End Sub
 
-    ' B1, B3 (issue 13): a row shows its path, status and flags in the columns ConfigureColumns
+    ' A row shows its path, status and flags in the columns ConfigureColumns
     ' makes (captions 403 protect, 402 seed, 300 self scan, 458 uniques, 145 subfolders); the
     ' protect item and the subfolders off-item, reached by its localized name, set their flags.
     <Fact>
     Public Sub ScanList_RowShowsPathAndFlags()
         Using f = StartedMainForm()
-            Dim list = f.GetObjectListView53
+            Dim list = f.ScanListView
             f.AddStartFolder(NewFolder(), False)
             list.SelectObject(list.Objects(0))
-            f.GetToolStripMenuItem65.PerformClick()
+            f.EnableProtectMenuItem.PerformClick()
             f.MenuEntry28.PerformClick()
             Dim yes = AppSettings.Translate(301, "", ""), no = AppSettings.Translate(302, "", "")
             Dim texts = list.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(c) c.Text)
@@ -54,13 +54,13 @@ Public Class ScanListTests
         End Using
     End Sub
 
-    ' B1 (issue 13): a folder dragged from the folder tree reaches the list's own drop handlers,
+    ' A folder dragged from the folder tree reaches the list's own drop handlers,
     ' which add it while the tree node keeps its path; the row dragged back onto the tree is
     ' removed.
     <Fact>
     Public Sub ScanList_DropFromTreeAddsAndBackRemoves()
         Using f = StartedMainForm()
-            Dim list = f.GetObjectListView53, tree = f.GetTreeListView52
+            Dim list = f.ScanListView, tree = f.FolderBrowserTree
             Dim drag = Sub(target As Control, source As BrightIdeasSoftware.ObjectListView, model As Object)
                            Dim data As New DataObject(GetType(BrightIdeasSoftware.DragModels).FullName, New BrightIdeasSoftware.DragModels(source, {model}))
                            Dim e As New DragEventArgs(data, 0, 0, 0, DragDropEffects.All, DragDropEffects.None)
@@ -79,12 +79,12 @@ Public Class ScanListTests
         End Using
     End Sub
 
-    ' B1: at 10,000 rows a new path is refused while a listed one can still be toggled. The rows are
+    ' At 10,000 rows a new path is refused while a listed one can still be toggled. The rows are
     ' padded directly, as adding 10,000 entries one by one rebuilds the list each time.
     <Fact>
     Public Sub AddStartFolder_CapAt10000()
         Using f As New MainForm
-            Dim list = f.GetObjectListView53, listed = NewFolder()
+            Dim list = f.ScanListView, listed = NewFolder()
             Dim pad = Sub() list.Items.AddRange(Enumerable.Range(0, 10000 - list.Items.Count).Select(Function(i) New ListViewItem(CStr(i))).ToArray())
             f.AddStartFolder((listed), False)
             pad()
@@ -96,20 +96,20 @@ Public Class ScanListTests
         End Using
     End Sub
 
-    ' B3: a listed folder inside an included folder that scans its subfolders is ignored, a sibling
-    ' with a longer name is not; the list menu's flags (exclude, include, subfolders, seed, protect)
+    ' A listed folder inside an included folder that scans its subfolders is ignored, also when
+    ' typed in other letter case, a sibling with a longer name is not; the list menu's flags (exclude, include, subfolders, seed, protect)
     ' change the selected entry and the ignore flags and seed state are worked out again.
     <Fact>
     Public Sub ScanFlags_FromMenuAndIgnoreRules()
         Using f As New MainForm
-            Dim list = f.GetObjectListView53
-            For Each p In {"/a/b/", "/a/", "/ab/"}
+            Dim list = f.ScanListView
+            For Each p In {"/a/b/", "/a/", "/ab/", "/C/", "/c/d/"}
                 f.AddStartFolderEntry(p, True, False, False, False, False, True, False, 0)
             Next
             Assert.Empty(Driver.Run(AddressOf f.RecalculateIgnoredFolders))
             Dim e = list.Objects.Cast(Of ScanEntry).ToDictionary(Function(x) x.pathname)
             Dim child = e("/a/b/"), parent = e("/a/")
-            Assert.True(child.ignore)
+            Assert.True(child.ignore And e("/c/d/").ignore)
             Assert.False(parent.ignore Or e("/ab/").ignore)
             Dim click = Sub(entry As ScanEntry, item As ToolStripMenuItem)
                             For Each i As BrightIdeasSoftware.OLVListItem In list.Items
@@ -123,23 +123,23 @@ Public Class ScanListTests
             Assert.True(parent.included And child.ignore)
             click(parent, f.ToolStripMenuItem35)
             Assert.False(parent.scan_subs Or child.ignore)
-            click(child, f.GetToolStripMenuItem64)
+            click(child, f.EnableSeedMenuItem)
             Assert.True(child.IsSeed And f.HasSeedPaths)
             click(parent, f.ToolStripMenuItem34)
             Assert.True(child.ignore)
             Assert.False(f.HasSeedPaths)
-            click(child, f.GetToolStripMenuItem65)
+            click(child, f.EnableProtectMenuItem)
             Assert.True(child.protect)
             Assert.False(parent.protect)
         End Using
     End Sub
 
-    ' B2: on the scan-location page, Remove takes the selected entries off the scan list and works
+    ' On the scan-location page, Remove takes the selected entries off the scan list and works
     ' out the ignore flags again (the child of a removed folder is scanned on its own); the clear
     ' button, answered Yes, empties the list.
     <Fact>
     Public Sub RemoveSelected_AndClearList()
-        Dim main = Driver.OpenMain(), list = main.GetObjectListView53
+        Dim main = Driver.OpenMain(), list = main.ScanListView
         main.ChangeFormMode(MainForm.ViewMode.ScanLocation, False)
         list.ClearObjects()
         For Each p In {"/a/", "/a/b/", "/c/"}
@@ -157,11 +157,11 @@ Public Class ScanListTests
         Assert.Empty(list.Objects)
     End Sub
 
-    ' B4: the tree menu's Refresh lists the special folders first and the network root last; a
+    ' The tree menu's Refresh lists the special folders first and the network root last; a
     ' drive expanded from the tree menu shows its subfolders, by name, once they are read.
     <Fact>
     Public Sub FolderTree_RootsAndExpandedDrive()
-        Dim main = Driver.OpenMain(), tree = main.GetTreeListView52
+        Dim main = Driver.OpenMain(), tree = main.FolderBrowserTree
         main.ChangeFormMode(MainForm.ViewMode.ScanLocation, False)
         main.treeMenuRefreshItem.PerformClick()
         Dim roots = tree.Roots.Cast(Of FileEntry).ToList()
