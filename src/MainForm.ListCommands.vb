@@ -524,7 +524,7 @@ Partial Public NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub OnCheckSlot7Changed(sender As Object, e As System.EventArgs) Handles PrefixLengthCheckBox.CheckedChanged
+    Private Sub OnPrefixLengthChanged(sender As Object, e As System.EventArgs) Handles PrefixLengthCheckBox.CheckedChanged
         ' The sub option control needs slot 7 checked and the sub option unchecked.
         ' OnSubOptionChanged applies the same rule, so both must change together.
         GetSubOptionControl().Enabled = PrefixLengthCheckBox().Checked And Not GetSubOptionCheck().Checked
