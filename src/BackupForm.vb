@@ -687,8 +687,7 @@ Friend Class BackupForm
             If duplicatesCount > 0 And _
                 (actionCode = StringDecoder.Decode(-151139974) Or actionCode = StringDecoder.Decode(-151139977)) Then
 
-                Dim tmpQuestion As String = String.Empty
-                tmpQuestion &= AppSettings.Translate(38, CStr(duplicatesCount), String.Empty)
+                Dim tmpQuestion As String = AppSettings.Translate(38, CStr(duplicatesCount), String.Empty)
                 If MsgBox(tmpQuestion, MsgBoxStyle.YesNo Or MsgBoxStyle.Information, StringDecoder.Decode(-151130636)) = MsgBoxResult.Yes Then
                     AppUtils.StartProcess(searchPath, False)
                 End If
