@@ -340,7 +340,7 @@ Partial Public Class DC_Main
     Private Sub FFLoadTree(ByVal sender As Object, ByVal e As EventArgs)
         FFLoadTree()
     End Sub
-    Private Sub LoadNetworkFiles() Handles FFExcludeBtn.Click
+    Private Sub LoadNetworkFiles()
         Try
             ' An empty Tag marks a node that is not a scan path. It disables the open, copy and
             ' explore menu items and skips the open and closed folder icons.
