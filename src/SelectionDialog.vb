@@ -90,7 +90,7 @@ Partial Friend NotInheritable Class SelectionDialog
     End Sub
 
     Private Sub HelpButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpButton.Click
-        Help.ShowHelp(Me, AppInfo.ReleaseTag, HelpNavigator.TopicId, "Language_Settings.html")
+        Help.ShowHelp(Me, AppInfo.ReleaseTag, HelpNavigator.Topic, "Language_Settings.html")
     End Sub
 
     Private Sub LeftLink_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LeftLink.LinkClicked
