@@ -124,9 +124,9 @@ Partial Public NotInheritable Class MainForm
                 e.Cancel = True
             Else
                 Dim oldname, newname As String
-                ' The paths come from the first selected entry. folder_name is joined to the name
-                ' with no separator, so it must already end with one.
-                Dim itemf = CType(ResultsListView.SelectedObjects.Item(0), MediaEntry)
+                ' The paths come from the focused entry, the row being edited. folder_name is joined
+                ' to the name with no separator, so it must already end with one.
+                Dim itemf = CType(CType(ResultsListView.FocusedItem, OLVListItem).RowObject, MediaEntry)
                 oldname = itemf.folder_name & itemf.filename
                 newname = itemf.folder_name & item
                 Try
