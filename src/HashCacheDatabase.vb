@@ -14,8 +14,8 @@ Module HashCacheDatabase
             connection = New SQLite.SQLiteConnection(Database.ConnectionString)
             connection.Open()
 
-            ' The count is read from the database only when the setting is 0. A nonzero setting is
-            ' reused without checking it.
+            ' The count is read from the database only when the setting is 0. ResetState sets it to 0
+            ' for each new scan, whose folder ids start again.
             If AppSettings.MaxFolderId = 0 Then
                 Using countCommand As New SQLite.SQLiteCommand(StringDecoder.Decode(-151179075), connection)
                     Using countReader As SQLite.SQLiteDataReader = countCommand.ExecuteReader

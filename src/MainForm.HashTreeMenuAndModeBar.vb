@@ -562,6 +562,7 @@ Partial Public NotInheritable Class MainForm
             AppSettings.GreyedItemCount = 0
             AppSettings.ItemsFound = 0
             AppSettings.FoldersFound = 0
+            AppSettings.MaxFolderId = 0
 
             'clear arrays
             AppSettings.AllPaths = Nothing
