@@ -457,17 +457,18 @@ Module Database
 
     ''' <summary>
     ''' Commit comes before Close, since a connection closed with its transaction still pending
-    ''' loses the rows written in it. Any exception here is swallowed, so a failed commit is silent.
-    ''' The commands are left for DisposeCommands.
+    ''' loses the rows written in it. A failed commit is shown, and the connection is released either
+    ''' way. The commands are left for DisposeCommands.
     ''' </summary>
     Public Sub CommitBatch(ByVal cancel As Boolean)
         Try
             batchTransaction.Commit()
             batchTransaction.Dispose()
             batchConnection.Close()
-            batchConnection.Dispose()
-        Catch
-
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        Finally
+            If Not batchConnection Is Nothing Then batchConnection.Dispose()
         End Try
     End Sub
 
